@@ -1,0 +1,54 @@
+Partial Class obbeVik
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboTuaQrDim As System.Windows.Forms.ComboBox
+    Friend WithEvents txtAirFlowVelDim As System.Windows.Forms.TextBox
+    Friend WithEvents txtUiaDim As System.Windows.Forms.TextBox
+    Friend WithEvents txtTiaDim As System.Windows.Forms.TextBox
+    Friend WithEvents lblUiaDim As System.Windows.Forms.Label
+    Friend WithEvents cboAirFlowVelDim As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTiaDim As System.Windows.Forms.Label
+    Friend WithEvents grbDimensionDim As System.Windows.Forms.GroupBox
+    Friend WithEvents lblMatDim As System.Windows.Forms.Label
+    Friend WithEvents cboMatDim As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLDim As System.Windows.Forms.Label
+    Friend WithEvents txtLDim As System.Windows.Forms.TextBox
+    Friend WithEvents txtHDim As System.Windows.Forms.TextBox
+    Friend WithEvents lblHDim As System.Windows.Forms.Label
+    Friend WithEvents grbFinsSpacingDim As System.Windows.Forms.GroupBox
+    Friend WithEvents txtFinThicknessDim As System.Windows.Forms.TextBox
+    Friend WithEvents lblFinThicknessDim As System.Windows.Forms.Label
+    Friend WithEvents cb15Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb14Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb50Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb48Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb45Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb42Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb38Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb40Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb36Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb32Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb30Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb25Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb28Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb23Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb21Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb20Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb18Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb19Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb17Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents cb16Dim As System.Windows.Forms.CheckBox
+    Friend WithEvents picFinsSpacingDim As System.Windows.Forms.PictureBox
+    Friend WithEvents grbFinsTypeDim As System.Windows.Forms.GroupBox
+    Friend WithEvents picFinsTypeDim As System.Windows.Forms.PictureBox
+    Friend WithEvents rbADim As System.Windows.Forms.RadioButton
+    Friend WithEvents rbCDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rbGDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rbIDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rbKDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rbPDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rbSDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rbTDim As System.Windows.Forms.RadioButton
+    Friend WithEvents grbGeomPatternDim As System.Windows.Forms.GroupBox
+    Friend WithEvents rb2017Dim As System.Windows.Forms.RadioButton
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class obbeVik
+    Inherits System.Windows.Forms.Form
+
+End Class

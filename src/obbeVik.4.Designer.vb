@@ -1,0 +1,54 @@
+Partial Class obbeVik
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtGli As System.Windows.Forms.TextBox
+    Friend WithEvents lblGlycol As System.Windows.Forms.Label
+    Friend WithEvents txtTuwFlowVelStep As System.Windows.Forms.TextBox
+    Friend WithEvents txtTuwFlowVelMax As System.Windows.Forms.TextBox
+    Friend WithEvents txtTuwFlowVelMin As System.Windows.Forms.TextBox
+    Friend WithEvents txtTwiStep As System.Windows.Forms.TextBox
+    Friend WithEvents txtTwiMax As System.Windows.Forms.TextBox
+    Friend WithEvents txtTwiMin As System.Windows.Forms.TextBox
+    Friend WithEvents cboTuwFlowVel As System.Windows.Forms.ComboBox
+    Friend WithEvents lblWaterStep As System.Windows.Forms.Label
+    Friend WithEvents lblWaterMax As System.Windows.Forms.Label
+    Friend WithEvents lblWaterMin As System.Windows.Forms.Label
+    Friend WithEvents lblTwi As System.Windows.Forms.Label
+    Friend WithEvents grbRefrCondDim As System.Windows.Forms.GroupBox
+    Friend WithEvents txtTsubCondDim As System.Windows.Forms.TextBox
+    Friend WithEvents txtTsurCondDim As System.Windows.Forms.TextBox
+    Friend WithEvents txtTeCondDim As System.Windows.Forms.TextBox
+    Friend WithEvents txtTcCondDim As System.Windows.Forms.TextBox
+    Friend WithEvents lblTsubCondDim As System.Windows.Forms.Label
+    Friend WithEvents lblToveCondDim As System.Windows.Forms.Label
+    Friend WithEvents lblTcCondDim As System.Windows.Forms.Label
+    Friend WithEvents cboRefrCondDim As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRefrCondDim As System.Windows.Forms.Label
+    Friend WithEvents lblTeCondDim As System.Windows.Forms.Label
+    Friend WithEvents grbWaterDim As System.Windows.Forms.GroupBox
+    Friend WithEvents txtMaxDPWDim As System.Windows.Forms.TextBox
+    Friend WithEvents lblMaxDPWDim As System.Windows.Forms.Label
+    Friend WithEvents txtGliDim As System.Windows.Forms.TextBox
+    Friend WithEvents lblGliDim As System.Windows.Forms.Label
+    Friend WithEvents txtTwuFlowVelDim As System.Windows.Forms.TextBox
+    Friend WithEvents txtTwiDim As System.Windows.Forms.TextBox
+    Friend WithEvents cboTwuFlowVelDim As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTwiDim As System.Windows.Forms.Label
+    Friend WithEvents grbWaterCoolDim As System.Windows.Forms.GroupBox
+    Friend WithEvents txtMaxDPWCoolDim As System.Windows.Forms.TextBox
+    Friend WithEvents lblMaxDPWCoolDim As System.Windows.Forms.Label
+    Friend WithEvents txtGliCoolDim As System.Windows.Forms.TextBox
+    Friend WithEvents lblGliCoolDim As System.Windows.Forms.Label
+    Friend WithEvents txtTwuFlowVelCoolDim As System.Windows.Forms.TextBox
+    Friend WithEvents txtTwiCoolDim As System.Windows.Forms.TextBox
+    Friend WithEvents cboTwuFlowVelCoolDim As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTwiCoolDim As System.Windows.Forms.Label
+    Friend WithEvents tabEvapCondHeatCoolVer As System.Windows.Forms.TabControl
+    Friend WithEvents tabEvapVer As System.Windows.Forms.TabPage
+    Friend WithEvents tabCondVer As System.Windows.Forms.TabPage
+    Friend WithEvents tabHeatVer As System.Windows.Forms.TabPage
+    Friend WithEvents tabCoolVer As System.Windows.Forms.TabPage
+    Friend WithEvents grbWaterCool As System.Windows.Forms.GroupBox
+    Friend WithEvents txtGliCool As System.Windows.Forms.TextBox
+    Friend WithEvents lblGliCool As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class obbeVik
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtTuwFlowVelCoolStep As System.Windows.Forms.TextBox
+    Friend WithEvents txtTuwFlowVelCoolMax As System.Windows.Forms.TextBox
+    Friend WithEvents txtTuwFlowVelCoolMin As System.Windows.Forms.TextBox
+    Friend WithEvents txtTwiCoolStep As System.Windows.Forms.TextBox
+    Friend WithEvents txtTwiCoolMax As System.Windows.Forms.TextBox
+    Friend WithEvents txtTwiCoolMin As System.Windows.Forms.TextBox
+    Friend WithEvents cboTuwFlowVelCool As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTwiCoolStep As System.Windows.Forms.Label
+    Friend WithEvents lblTwiCoolMax As System.Windows.Forms.Label
+    Friend WithEvents lblTwiCollMin As System.Windows.Forms.Label
+    Friend WithEvents lblTwiCool As System.Windows.Forms.Label
+    Friend WithEvents colTS As System.Windows.Forms.ColumnHeader
+    Friend WithEvents cboPrintLanguage As System.Windows.Forms.ComboBox
+    Friend WithEvents tsdSep1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSendToPrinter As System.Windows.Forms.Button
+    Friend WithEvents cmdSendToPrinterDim As System.Windows.Forms.Button
+    Friend WithEvents tsdReleaseHistory As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lstReleaseHistory As System.Windows.Forms.ListBox
+    Friend WithEvents tsmSetupPrintLegend As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents colLamin As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colLaminVer As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents colAlfaI As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colAlfaE As System.Windows.Forms.ColumnHeader
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents ElementHost1 As System.Windows.Forms.Integration.ElementHost
+    Friend WithEvents tsmSetupCalcolatrice As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tslCalculationToPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ProgressBarDimVer As System.Windows.Forms.ProgressBar
+    Friend WithEvents tslCalculationToPrintDim As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txtKappaEvapDPR As System.Windows.Forms.TextBox
+    Friend WithEvents txtKappaCondDPR As System.Windows.Forms.TextBox
+    Friend WithEvents rb0700L As System.Windows.Forms.RadioButton
+    Friend WithEvents rb0700R As System.Windows.Forms.RadioButton
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents rb0700RDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rb0700LDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rb4035Dim As System.Windows.Forms.RadioButton
+    Friend WithEvents rb4035 As System.Windows.Forms.RadioButton
+    Friend WithEvents colHeaDeum As System.Windows.Forms.ColumnHeader
+    Friend WithEvents rb1200SDim As System.Windows.Forms.RadioButton
+    Friend WithEvents rb1200S As System.Windows.Forms.RadioButton
+    Friend WithEvents Deum As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lblVolInt As System.Windows.Forms.Label
+End Class
