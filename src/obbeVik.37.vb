@@ -3,6 +3,22 @@ Option Compare Text
 Partial Public Class obbeVik
     Inherits System.Windows.Forms.Form
 
+    Private Sub tsmLanguageUK_Click(sender As Object, e As EventArgs) Handles tsmLanguageUK.Click
+        Call SetLanguageText("UK.LNG")
+    End Sub
+
+    Private Sub tsmLanguageIT_Click(sender As Object, e As EventArgs) Handles tsmLanguageIT.Click
+        Call SetLanguageText("IT.LNG")
+    End Sub
+
+    Private Sub tsmLanguageDE_Click(sender As Object, e As EventArgs) Handles tsmLanguageDE.Click
+        Call SetLanguageText("DE.LNG")
+    End Sub
+
+    Private Sub tsmLanguageFR_Click(sender As Object, e As EventArgs) Handles tsmLanguageFR.Click
+        Call SetLanguageText("FR.LNG")
+    End Sub
+
 #Region "ENGLISH LANGUAGE"
     ''' <summary>
     ''' Reads the language file line by line, in a fixed order: each LineInput fills the next

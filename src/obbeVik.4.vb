@@ -14,7 +14,7 @@ Partial Public Class obbeVik
     Inherits System.Windows.Forms.Form
 
 
-    Public Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LOAD_PROGRAMM = True
 
         If My.Computer.FileSystem.FileExists(Path & "\obbeVikLicense6.DAT") Then

@@ -34,7 +34,7 @@ Partial Public Class obbeVik
             ' The record number is taken from the last five characters of the combo text. For
             ' example, "Project X 00042" gives 42. Val returns 0 when those characters are not
             ' numeric.
-            main.CurrentRecord = Val(Right(cboProjects.Text, 5))
+            main.CurrentRecord = Val(Strings.Right(cboProjects.Text, 5))
             FileOpen(1, main.Path & "\obbeVikDATABASE6.DAT", OpenMode.Random, , , intRecordLen)
             ' Random-access records are numbered from 1, so 0 cannot be read. It falls back to the
             ' first record, and CurrentRecord is set to match so the label shows 1.

@@ -1,0 +1,34 @@
+' Shared helpers: the form is created behind the licence check (its Load is never raised),
+' and modal message boxes are answered by a timer while they wait.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module TestSupport
+    ''' <summary>Creates the main form without raising Load (which runs the licence check).</summary>
+    Function NewForm() As Global.obbeVik.obbeVik
+        Dim f As New Global.obbeVik.obbeVik()
+        f.CreateControl()
+        Return f
+    End Function
+
+    ''' <summary>Texts of the message boxes answered while running the action, each answered with the given result.</summary>
+    Function AnswerBoxes(action As Action, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If frm.Modal Then
+                                       seen.Add(String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & frm.Text)
+                                       frm.DialogResult = answer
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+        Return seen
+    End Function
+End Module
