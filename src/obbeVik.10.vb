@@ -49,7 +49,7 @@ Partial Public Class obbeVik
                 ' ends with the boxes already switched and the spacing picture not yet cleared.
                 ' The name is appended with a leading backslash, so main.Path is expected without
                 ' a trailing separator.
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_2017_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_2017_A.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0794LDim.Checked Or rb0794RDim.Checked) Then
                 'h 25 22 573 (109*73*4.2) we recommend start tube imperial 5 1/2 as 140 mmm
                 cb50Dim.Enabled = True
@@ -74,7 +74,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 ' The fin picture depends only on the geometry, so all three 2522 branches load
                 ' the same file.
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_2522_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_2522_A.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0952LDim.Checked Or rb0952RDim.Checked) Then
                 'h 25 22 573 (109*73*4.2) we recommend start tube imperial 5 1/2 as 140 mmm
                 cb50Dim.Enabled = True
@@ -97,7 +97,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_2522_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_2522_A.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0700LDim.Checked Or rb0700RDim.Checked) Then
                 'h 25 22 573 (109*73*4.2) we recommend start tube imperial 5 1/2 as 140 mmm
                 cb50Dim.Enabled = False
@@ -120,7 +120,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = True
                 cb14Dim.Enabled = True
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_2522_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_2522_A.jpg")
             ElseIf rb2512Dim.Checked Then
                 'h 25 12 503 (98*60*4.2) we recommend start tube imperial 5 as 80 mmm
                 cb50Dim.Enabled = False
@@ -143,7 +143,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_2512_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_2512_A.jpg")
             ElseIf rb2525Dim.Checked Then
                 'h 25 25 643
                 cb50Dim.Enabled = True
@@ -166,7 +166,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_2525_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_2525_A.jpg")
             ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked Or rb0952RDim.Checked) Then
                 'h 30 26 813
                 'h 30 26 763 (127*85*4.2)
@@ -190,7 +190,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_3026_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_3026_A.jpg")
             ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked Or rb1200RDim.Checked) Then
                 'h 30 26 813
                 'h 30 26 763 (127*85*4.2)
@@ -214,7 +214,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_3026_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_3026_A.jpg")
             ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked Or rb1200RDim.Checked) Then
                 'h 46 35 1143
                 cb50Dim.Enabled = False
@@ -237,7 +237,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_4035_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_4035_A.jpg")
             ElseIf rb4035Dim.Checked = True And rb1200SDim.Checked Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -259,7 +259,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "\fin_4035_A.jpg")
+                picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_4035_A.jpg")
             End If
             ' The spacing picture is cleared because FinSpaDim was reset. It sits after the If, so
             ' it runs on every path, including when no branch matched.
@@ -335,7 +335,7 @@ Partial Public Class obbeVik
                 rb15.Enabled = True
                 rb14.Enabled = True
                 ' Both operands are String, so & here and + elsewhere join the path the same way.
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_2017_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_2017_A.jpg")
             ElseIf rb2522.Checked And (rb0794L.Checked Or rb0794R.Checked) Then
                 'h 25 22 573 (109*73*4.2) we recommend start tube imperial 5 1/2 as 140 mmm
                 rb50.Enabled = True
@@ -368,7 +368,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_2522_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_2522_A.jpg")
             ElseIf rb2522.Checked And (rb0952L.Checked Or rb0952R.Checked) Then
                 'h 25 22 573 (109*73*4.2) we recommend start tube imperial 5 1/2 as 140 mmm
                 rb50.Enabled = True
@@ -399,7 +399,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path + "\fin_2522_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path + "/fin_2522_A.jpg")
             ElseIf rb2522.Checked And (rb0700L.Checked Or rb0700R.Checked) Then
                 'h 25 22 573 (109*73*4.2) we recommend start tube imperial 5 1/2 as 140 mmm
                 rb50.Enabled = False
@@ -438,7 +438,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = True
                 rb15.Enabled = True
                 rb14.Enabled = True
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_2522_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_2522_A.jpg")
             ElseIf rb2512.Checked Then
                 'h 25 12 503 (98*60*4.2) we recommend start tube imperial 5 as 80 mmm
                 rb50.Enabled = False
@@ -505,7 +505,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_2512_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_2512_A.jpg")
             ElseIf rb2525.Checked Then
                 'h 25 25 643
                 rb50.Enabled = True
@@ -537,7 +537,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_2525_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_2525_A.jpg")
             ElseIf rb3026.Checked And (rb0952L.Checked Or rb0952R.Checked) Then
                 'h 30 26 813
                 'h 30 26 763 (127*85*4.2)
@@ -581,7 +581,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_3026_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_3026_A.jpg")
             ElseIf rb3026.Checked And (rb1200L.Checked Or rb1200R.Checked) Then
                 'h 30 26 813
                 'h 30 26 763 (127*85*4.2)
@@ -625,7 +625,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_3026_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_3026_A.jpg")
             ElseIf rb4035.Checked And (rb1200L.Checked Or rb1200R.Checked) Then
                 'h 46 35 1143
                 rb50.Enabled = False
@@ -668,7 +668,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_4035_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_4035_A.jpg")
             ElseIf rb4035.Checked And (rb1200S.Checked) Then
                 'h 46 35 1143
                 rb50.Enabled = False
@@ -711,7 +711,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "\fin_4035_A.jpg")
+                picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_4035_A.jpg")
             End If
             ' The spacing picture is cleared because FinSpa is 0 again. It runs on every path,
             ' including when no branch matched.

@@ -50,7 +50,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 ' Image.FromFile throws if the file is missing or is not a valid image. The file
                 ' stays locked while the image is in use.
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_2017_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_2017_C.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0794LDim.Checked = True Or rb0794RDim.Checked = True) Then
                 ' With 2522 and the 0794 tube, cb45 down to cb16 are enabled (18 boxes), and cb50,
                 ' cb48, cb15 and cb14 stay off.
@@ -74,7 +74,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_2522_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_2522_C.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 ' With 2522 and the 0952 tube, the range narrows to cb32 down to cb16 (11 boxes).
                 cb50Dim.Enabled = False
@@ -99,7 +99,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 ' All three 2522 tube branches show the same drawing. Only the enabled heights
                 ' differ.
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_2522_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_2522_C.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0700LDim.Checked = True Or rb0700RDim.Checked = True) Then
                 ' With 2522 and the 0700 tube, the range is cb32 down to cb14, the only branch
                 ' here that enables cb15 and cb14.
@@ -123,7 +123,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = True
                 cb14Dim.Enabled = True
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_2522_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_2522_C.jpg")
             ElseIf rb2512Dim.Checked = True Then
                 ' For 2512 only cb18 is enabled, whatever the tube radios show.
                 cb50Dim.Enabled = False
@@ -146,7 +146,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_2512_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_2512_C.jpg")
             ElseIf rb2525Dim.Checked = True Then
                 ' For 2525, cb32 down to cb16 are enabled, the same set as 2522 with the 0952
                 ' tube, and the tube radios are not checked.
@@ -170,7 +170,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_2525_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_2525_C.jpg")
             ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 ' For 3026 with the 0952 tube, every height box is disabled, so no height can be
                 ' picked while "C" is chosen.
@@ -194,7 +194,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_3026_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_3026_C.jpg")
             ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
                 ' For 3026 with the 1200 L or R tube, every height box is also disabled. The
                 ' drawing is the same as in the 0952 branch.
@@ -218,7 +218,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_3026_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_3026_C.jpg")
             ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
                 ' For 4035 with the 1200 L or R tube, every height box is disabled.
                 cb50Dim.Enabled = False
@@ -241,7 +241,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_4035_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_4035_C.jpg")
             ElseIf rb4035Dim.Checked = True And rb1200SDim.Checked = True Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -263,7 +263,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\" & "fin_4035_C.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_4035_C.jpg")
             End If
 
             ' The spacing drawing is cleared every time "C" is picked, including when no profile

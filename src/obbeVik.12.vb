@@ -134,7 +134,7 @@ Partial Public Class obbeVik
                 ' Image.FromFile throws FileNotFoundException when the file is missing and
                 ' OutOfMemoryException when it is not a valid image. The file stays locked while
                 ' the image is in use.
-                picFinsType.Image = Image.FromFile(Path & "\fin_2017_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2017_C.jpg")
             ElseIf rb2522.Checked = True And (rb0794L.Checked = True Or rb0794R.Checked = True) Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -177,7 +177,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_C.jpg")
             ElseIf rb2522.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -237,7 +237,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_C.jpg")
             ElseIf rb2522.Checked = True And (rb0700L.Checked = True Or rb0700R.Checked = True) Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -290,7 +290,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = True
                 ' All three rb2522 branches load the same picture, so the fin picture depends on
                 ' geometry alone. Only the set of allowed spacings changes with tube size.
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_C.jpg")
             ElseIf rb2512.Checked = True Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -390,7 +390,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2512_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2512_C.jpg")
             ElseIf rb2525.Checked = True Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -450,7 +450,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2525_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2525_C.jpg")
             ElseIf rb3026.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -553,7 +553,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
                 ' Picture chosen by geometry, shared with the rb1200 branch below.
-                picFinsType.Image = Image.FromFile(Path & "\fin_3026_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_3026_C.jpg")
             ElseIf rb3026.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -655,7 +655,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_3026_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_3026_C.jpg")
             ElseIf rb4035.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -757,7 +757,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_4035_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_4035_C.jpg")
             ElseIf rb4035.Checked = True And rb1200S.Checked = True Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -860,7 +860,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
                 ' Same picture as the rb1200L and rb1200R branch; only the geometry selects it.
-                picFinsType.Image = Image.FromFile(Path & "\fin_4035_C.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_4035_C.jpg")
             End If
             ' The spacing picture is cleared on every path, including when no branch matched,
             ' because no spacing is selected after this handler.

@@ -42,7 +42,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2017_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2017_G.jpg")
 
             ElseIf (rb2522Dim.Checked And (rb0794LDim.Checked Or rb0794RDim.Checked)) Then
 
@@ -70,7 +70,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 ' Image.FromFile throws if the file is missing under main.Path. The handler then
                 ' stops before the spacing picture is cleared.
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2522_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_G.jpg")
 
             ElseIf (rb2522Dim.Checked And (rb0952LDim.Checked Or rb0952RDim.Checked)) Then
 
@@ -96,7 +96,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb15Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2522_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_G.jpg")
 
             ElseIf (rb2522Dim.Checked And (rb0700LDim.Checked Or rb0700RDim.Checked)) Then
 
@@ -121,7 +121,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb15Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2522_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_G.jpg")
 
             ElseIf rb2512Dim.Checked Then
 
@@ -147,7 +147,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2512_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2512_G.jpg")
 
             ElseIf rb2525Dim.Checked Then
 
@@ -173,7 +173,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2525_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2525_G.jpg")
 
             ElseIf (rb3026Dim.Checked And (rb0952LDim.Checked Or rb0952RDim.Checked)) Then
 
@@ -199,7 +199,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_3026_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_3026_G.jpg")
 
             ElseIf (rb3026Dim.Checked And (rb1200LDim.Checked Or rb1200RDim.Checked)) Then
 
@@ -224,7 +224,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_3026_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_3026_G.jpg")
 
             ElseIf (rb4035Dim.Checked And (rb1200LDim.Checked Or rb1200RDim.Checked)) Then
 
@@ -250,7 +250,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_4035_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_4035_G.jpg")
 
             ElseIf (rb4035Dim.Checked And rb1200SDim.Checked) Then
 
@@ -276,7 +276,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_4035_G.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_4035_G.jpg")
 
             End If
             ' Runs after any branch, or when none matched, so no spacing picture from an earlier

@@ -130,7 +130,7 @@ Partial Public Class obbeVik
                 ' The file name is joined with a leading backslash; with main.Path "data" this
                 ' opens "data\fin_2017_G.jpg". FromFile keeps the file open for as long as the
                 ' Image exists.
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2017_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2017_G.jpg")
             ElseIf (rb2522.Checked And (rb0794L.Checked Or rb0794R.Checked)) Then
                 ' The parentheses in the condition above matter because And binds tighter than Or.
                 ' Without them, rb0794R alone would select this branch whatever geometry is
@@ -194,7 +194,7 @@ Partial Public Class obbeVik
                 End If
                 ' The rb2522 picture depends only on rb2522, not on which of rb0794, rb0952 or
                 ' rb0700 is checked.
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_G.jpg")
             ElseIf (rb2522.Checked And (rb0952L.Checked Or rb0952R.Checked)) Then
                 ' This branch and the rb0700 branch repeat the rb0794 branch line for line. A
                 ' change to the allowed spacing range for rb2522 must be made in all three, or the
@@ -251,7 +251,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0.0#
                 End If
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_G.jpg")
             ElseIf (rb2522.Checked And (rb0700L.Checked Or rb0700R.Checked)) Then
                 rb50.Enabled = False
                 If (rb50.Checked) Then
@@ -306,7 +306,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0.0#
                 End If
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_G.jpg")
             ElseIf (rb2512.Checked) Then
                 ' rb2512 is tested without any of rb0700L through rb1200S, so it matches whichever
                 ' of them is checked. All twenty spacing options are disabled.
@@ -412,7 +412,7 @@ Partial Public Class obbeVik
                 End If
                 ' Like every branch except the rb2522 ones, this one leaves no spacing option
                 ' enabled.
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2512_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2512_G.jpg")
             ElseIf (rb2525.Checked) Then
                 ' Like rb2512, rb2525 matches regardless of rb0700L through rb1200S, and all
                 ' spacing options are disabled.
@@ -516,7 +516,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0.0#
                 End If
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2525_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2525_G.jpg")
             ElseIf (rb3026.Checked And (rb0952L.Checked Or rb0952R.Checked)) Then
                 ' rb3026 matches only with rb0952L/R here or rb1200L/R in the next branch. With
                 ' rb0794 or rb0700 checked, no branch runs.
@@ -620,7 +620,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0.0#
                 End If
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_3026_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_3026_G.jpg")
             ElseIf (rb3026.Checked And (rb1200L.Checked Or rb1200R.Checked)) Then
                 ' Same effect and same picture as the rb0952 branch above. Only the condition
                 ' differs.
@@ -724,7 +724,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0.0#
                 End If
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_3026_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_3026_G.jpg")
             ElseIf (rb4035.Checked And (rb1200L.Checked Or rb1200R.Checked)) Then
                 ' rb4035 matches with rb1200L/R here and with rb1200S in the next branch. Both
                 ' branches disable all spacing options and load fin_4035_G.jpg.
@@ -828,7 +828,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0.0#
                 End If
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_4035_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_G.jpg")
             ElseIf (rb4035.Checked And rb1200S.Checked) Then
                 ' This is the only branch that reads rb1200S. rb1200S with any geometry other than
                 ' rb4035 matches no branch.
@@ -932,7 +932,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = 0.0#
                 End If
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_4035_G.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_G.jpg")
             End If
             ' Runs after every branch and also when no branch matched, for example rb2522 with
             ' rb1200L, rb3026 with rb0794L, or no geometry checked. In that case the spacing

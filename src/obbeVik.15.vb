@@ -56,7 +56,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = True
                 cb14Dim.Enabled = True
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_2017_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_2017_I.jpg")
 
             ElseIf rb2522Dim.Checked = True And (rb0794LDim.Checked = True Or rb0794RDim.Checked = True) Then
                 ' For 2522 with 0794 tubes, 16 to 45 are allowed; 14, 15, 48 and 50 are off.
@@ -83,7 +83,7 @@ Partial Public Class obbeVik
 
                 ' All three 2522 tube-size branches load fin_2522_I.jpg. Only their enabled ranges
                 ' differ.
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_2522_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_2522_I.jpg")
 
             ElseIf rb2522Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 ' For 2522 with 0952 tubes, 16 to 42 are allowed. Here 45 is off, unlike the 0794
@@ -109,7 +109,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_2522_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_2522_I.jpg")
 
             ElseIf rb2522Dim.Checked = True And (rb0700LDim.Checked = True Or rb0700RDim.Checked = True) Then
                 ' For 2522 with 0700 tubes, the range is 16 to 42, the same as the 0952 case.
@@ -134,7 +134,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_2522_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_2522_I.jpg")
 
             ElseIf rb2512Dim.Checked = True Then 'INVALID FIN DIMENSIONS AND FIN SPACING
                 ' For 2512 the range is 16 to 42, whichever tube button is checked.
@@ -159,7 +159,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_2512_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_2512_I.jpg")
 
             ElseIf rb2525Dim.Checked = True Then 'INVALID FIN DIMENSIONS AND FIN SPACING
                 ' For 2525 the range is 16 to 45, the same as 2522 with 0794.
@@ -184,7 +184,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_2525_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_2525_I.jpg")
 
             ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked = True And rb0952RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
 
@@ -211,7 +211,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_3026_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_3026_I.jpg")
 
             ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked = True And rb1200RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
 
@@ -237,7 +237,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_3026_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_3026_I.jpg")
 
             ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked = True And rb1200RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
 
@@ -264,7 +264,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_4035_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_4035_I.jpg")
 
             ElseIf rb4035Dim.Checked = True And rb1200SDim.Checked = True Then 'INVALID FIN DIMENSIONS AND FIN SPACING
 
@@ -290,7 +290,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(main.Path & "\fin_4035_I.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_4035_I.jpg")
 
             End If
             ' This runs whether or not a branch matched, so the spacing picture is blanked even
@@ -382,7 +382,7 @@ Partial Public Class obbeVik
 
                 ' This uses the same file naming as the Dim set: fin code plus type, e.g.
                 ' fin_2017_I.jpg. A missing file throws out of the handler.
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2017_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2017_I.jpg")
 
             ElseIf rb2522.Checked = True And (rb0794L.Checked = True Or rb0794R.Checked = True) Then
                 ' For 2522 with 0794, 48 and 50 are cleared first, 16 to 45 are enabled, and 14
@@ -429,7 +429,7 @@ Partial Public Class obbeVik
                 End If
 
                 ' This picture is shared by all three 2522 tube-size branches.
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_I.jpg")
 
             ElseIf rb2522.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
                 ' For 2522 with 0952, 45, 48 and 50 are cleared, leaving 16 to 42 usable.
@@ -479,7 +479,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_I.jpg")
 
             ElseIf rb2522.Checked = True And (rb0700L.Checked = True Or rb0700R.Checked = True) Then
                 ' For 2522 with 0700, the range is the same as 0952: 16 to 42.
@@ -529,7 +529,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_I.jpg")
 
             ElseIf rb2512.Checked = True Then 'INVALID FIN DIMENSIONS AND FIN SPACING
                 ' For 2512, 16 to 42 are allowed whatever tube button is checked.
@@ -579,7 +579,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2512_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2512_I.jpg")
 
             ElseIf rb2525.Checked = True Then 'INVALID FIN DIMENSIONS AND FIN SPACING
                 ' For 2525, 16 to 45 are allowed, the same as 2522 with 0794.
@@ -623,7 +623,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2525_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2525_I.jpg")
 
             ElseIf rb3026.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
                 ' For 3026 with 0952, 32 through 50 are cleared along with 14 and 15, so only 16
@@ -698,7 +698,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_3026_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_3026_I.jpg")
 
             ElseIf rb3026.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
                 ' For 3026 with 1200, 16 to 32 are allowed.
@@ -767,7 +767,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_3026_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_3026_I.jpg")
 
             ElseIf rb4035.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
                 ' For 4035 with 1200 L or R, 16 to 32 are allowed.
@@ -836,7 +836,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_4035_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_I.jpg")
 
             ElseIf rb4035.Checked = True And rb1200S.Checked = True Then 'INVALID FIN DIMENSIONS AND FIN SPACING
                 ' For 4035 with 1200S, the range is the same as the case above: 16 to 32.
@@ -905,7 +905,7 @@ Partial Public Class obbeVik
                     FinSpa = 0
                 End If
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_4035_I.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_I.jpg")
 
             End If
             ' This runs after any branch, or after none. Together with FinSpa at 0, no spacing is

@@ -41,7 +41,7 @@ Partial Public Class obbeVik
                 ' ends this handler before the spacing picture is cleared. The file also stays
                 ' open while the Image is in use. The name starts with a backslash, so main.Path
                 ' is joined without adding a separator.
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2017_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2017_K.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0794LDim.Checked = True Or rb0794RDim.Checked = True) Then
                 ' The parentheses are needed because And binds tighter than Or in VB. Without
                 ' them, any selected 0794R would match whatever the layout. For 2522 with 0794,
@@ -66,7 +66,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2522_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_K.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 ' 2522 with 0952 enables the same set as 0794 except cb45, which stops the range
                 ' at cb42. All 2522 diameters show the same picture.
@@ -90,7 +90,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2522_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_K.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0700LDim.Checked = True Or rb0700RDim.Checked = True) Then
                 ' 0700 uses the same set as 0952 for layout 2522.
                 cb50Dim.Enabled = False
@@ -113,7 +113,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2522_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_K.jpg")
             ElseIf rb2512Dim.Checked = True Then
                 ' With 2512, every checkbox is disabled and only the picture changes. The same
                 ' holds for 2525, 3026 and 4035 below.
@@ -137,7 +137,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2512_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2512_K.jpg")
             ElseIf rb2525Dim.Checked = True Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -159,7 +159,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_2525_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2525_K.jpg")
             ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -181,7 +181,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_3026_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_3026_K.jpg")
             ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
                 ' 3026 matches only with 0952 or 1200. Any other diameter falls through without
                 ' changes.
@@ -205,7 +205,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_3026_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_3026_K.jpg")
             ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -227,7 +227,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_4035_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_4035_K.jpg")
             ElseIf rb4035Dim.Checked = True And rb1200SDim.Checked = True Then
                 ' 1200S is tested only together with 4035.
                 cb50Dim.Enabled = False
@@ -250,7 +250,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(main.Path + "\fin_4035_K.jpg")
+                picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_4035_K.jpg")
             End If
             ' This runs after every branch, including when none matched, so a new fin type always
             ' drops the shown spacing. This keeps the picture in step with FinSpaDim reset to 0

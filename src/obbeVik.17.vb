@@ -52,7 +52,7 @@ Partial Public Class obbeVik
                 ' picFinsSpacing is then not cleared either. The file stays open for as long as
                 ' the loaded image is in use. The file name is joined to main.Path with a
                 ' backslash.
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_2017_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_2017_K.jpg")
             ElseIf rb2522.Checked And (rb0794L.Checked Or rb0794R.Checked) Then
                 ' With rb2522 and rb0794L or rb0794R, rb16 through rb45 are allowed. rb48 and rb50
                 ' at the top are blocked, and so are rb14 and rb15 at the bottom.
@@ -79,7 +79,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
                 ' All three rb2522 tube-size branches show fin_2522_K.jpg; only the allowed
                 ' spacing range differs between them.
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_K.jpg")
             ElseIf rb2522.Checked And (rb0952L.Checked Or rb0952R.Checked) Then
                 ' With rb0952L or rb0952R, the range is one step narrower than with rb0794: rb45
                 ' is blocked too, leaving rb16 through rb42.
@@ -103,7 +103,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = True
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_K.jpg")
             ElseIf rb2522.Checked And (rb0700L.Checked Or rb0700R.Checked) Then
                 ' With rb0700L or rb0700R, the range is the same as with rb0952, rb16 through
                 ' rb42.
@@ -127,7 +127,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = True
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_K.jpg")
             ElseIf rb2512.Checked Then
                 ' rb2512 blocks every spacing whatever the tube size, so no spacing can be picked
                 ' and FinSpa stays 0.
@@ -151,7 +151,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_2512_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_2512_K.jpg")
             ElseIf rb2525.Checked Then
                 ' rb2525 also blocks every spacing with any tube size.
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
@@ -174,7 +174,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_2525_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_2525_K.jpg")
             ElseIf rb3026.Checked And (rb0952L.Checked Or rb0952R.Checked) Then
                 ' rb3026 blocks every spacing, but only with rb0952L/R or rb1200L/R. Any other
                 ' tube size reaches no branch and leaves the spacing buttons as they were.
@@ -198,7 +198,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_3026_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_3026_K.jpg")
             ElseIf rb3026.Checked And (rb1200L.Checked Or rb1200R.Checked) Then
                 ' This is the same fully blocked list and the same picture as the rb0952 branch
                 ' above, kept separate only by tube size.
@@ -222,7 +222,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_3026_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_3026_K.jpg")
             ElseIf rb4035.Checked And (rb1200L.Checked Or rb1200R.Checked) Then
                 ' For rb4035, both rb1200L/R and rb1200S block every spacing and show
                 ' fin_4035_K.jpg.
@@ -246,7 +246,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_4035_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_K.jpg")
             ElseIf rb4035.Checked And rb1200S.Checked Then
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
                 rb48.Enabled = False : If rb48.Checked Then rb48.Checked = False : FinSpa = 0
@@ -268,7 +268,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                Me.picFinsType.Image = Image.FromFile(main.Path & "\fin_4035_K.jpg")
+                Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_K.jpg")
             End If
             ' The spacing picture is cleared on every path, including when no branch matched,
             ' because it belongs to the earlier spacing choice. This line is reached only if the

@@ -55,7 +55,7 @@ Partial Public Class obbeVik
                 ' exception leaves this handler. It also keeps the file open for as long as the
                 ' Image lives. Path is used as a folder name, and a backslash and the file name
                 ' are appended to it.
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2017_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2017_P.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0794LDim.Checked = True Or rb0794RDim.Checked = True) Then
                 ' 2522 with 0794, left or right, allows eleven spacings, 32 down to 16. The same
                 ' set is used for 0700, 3026 and 4035 below.
@@ -81,7 +81,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 ' All three 2522 diameter cases load fin_2522_P.jpg. Only the set of enabled
                 ' spacings differs between them.
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2522_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2522_P.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 ' 2522 with 0952 is the widest set, eighteen spacings from 50 down to 16. Only 15
                 ' and 14 stay off.
@@ -105,7 +105,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2522_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2522_P.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0700LDim.Checked = True Or rb0700RDim.Checked = True) Then
                 ' 2522 with 0700 uses the same eleven spacings as 0794, 32 down to 16.
                 cb50Dim.Enabled = False
@@ -128,7 +128,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2522_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2522_P.jpg")
             ElseIf rb2512Dim.Checked = True Then
                 ' With geometry 2512 every spacing control is disabled. The only other change is
                 ' the picture, so no spacing can be chosen on this tab.
@@ -152,7 +152,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2512_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2512_P.jpg")
             ElseIf rb2525Dim.Checked = True Then
                 ' Geometry 2525 is handled like 2512: every spacing control is disabled and only
                 ' the picture differs.
@@ -176,7 +176,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2525_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2525_P.jpg")
             ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 ' 3026 with 0952 allows 32 down to 16. The 1200 branch below has the same set and
                 ' the same picture.
@@ -200,7 +200,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_3026_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_3026_P.jpg")
             ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
                 ' 3026 with 1200, left or right, has the same set as 3026 with 0952.
                 cb50Dim.Enabled = False
@@ -223,7 +223,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_3026_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_3026_P.jpg")
             ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
                 ' 4035 with 1200 L or R and 4035 with 1200S share the set 32 down to 16 and the
                 ' picture fin_4035_P.jpg.
@@ -247,7 +247,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_4035_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_4035_P.jpg")
             ElseIf rb4035Dim.Checked = True And rb1200SDim.Checked = True Then
                 ' 4035 with 1200S is its own condition. It is not covered by the L or R test
                 ' above, and it yields the same result.
@@ -271,7 +271,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_4035_P.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_4035_P.jpg")
             End If
             ' Runs after every branch, including when none matched, so the spacing picture is
             ' blank whenever FinSpaDim has just been reset.
@@ -370,7 +370,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = True
                 ' The picture file follows the pattern fin_ plus geometry plus _P.jpg in the Path
                 ' folder. The same exceptions apply as on the dimensioning tab.
-                picFinsType.Image = Image.FromFile(Path & "\fin_2017_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2017_P.jpg")
             ElseIf rb2522.Checked = True And (rb0794L.Checked = True Or rb0794R.Checked = True) Then
                 rb50.Enabled = False
                 If rb50.Checked = True Then
@@ -430,7 +430,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_P.jpg")
             ElseIf rb2522.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
                 ' 2522 with 0952 enables all eighteen spacings from 50 down to 16. A button that
                 ' stays enabled keeps its Checked state. Only 15 and 14 are disabled and
@@ -463,7 +463,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_P.jpg")
             ElseIf rb2522.Checked = True And (rb0700L.Checked = True Or rb0700R.Checked = True) Then
                 ' 2522 with 0700 uses the same eleven spacings as 0794, 32 down to 16. The seven
                 ' from 50 to 36 and the two at 15 and 14 are cleared.
@@ -523,7 +523,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_P.jpg")
             ElseIf rb2512.Checked = True Then
                 ' With geometry 2512 all twenty spacing buttons are disabled and unchecked. After
                 ' this branch no spacing can be selected for the plain fin.
@@ -627,7 +627,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2512_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2512_P.jpg")
             ElseIf rb2525.Checked = True Then
                 ' Geometry 2525 is handled like 2512: all twenty buttons are disabled and
                 ' unchecked, and only the picture differs.
@@ -731,7 +731,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_2525_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2525_P.jpg")
             ElseIf rb3026.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
                 ' 3026 with 0952 allows 32 down to 16. The 1200 branch below has the same set and
                 ' the same picture.
@@ -791,7 +791,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_3026_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_3026_P.jpg")
             ElseIf rb3026.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then
                 ' 3026 with 1200, left or right, has the same set as 3026 with 0952.
                 rb50.Enabled = False
@@ -850,7 +850,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_3026_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_3026_P.jpg")
             ElseIf rb4035.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then
                 ' 4035 with 1200 L or R and 4035 with 1200S share the set 32 down to 16 and the
                 ' picture fin_4035_P.jpg.
@@ -910,7 +910,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_4035_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_4035_P.jpg")
             ElseIf rb4035.Checked = True And rb1200S.Checked = True Then
                 ' 4035 with 1200S is its own condition. It is not covered by the L or R test
                 ' above, and it yields the same result.
@@ -970,7 +970,7 @@ Partial Public Class obbeVik
                     rb14.Checked = False
                     FinSpa = Nothing
                 End If
-                picFinsType.Image = Image.FromFile(Path & "\fin_4035_P.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_4035_P.jpg")
             End If
             ' Runs after every branch, including when none matched, so the spacing picture is
             ' blank whenever FinSpa has just been reset.

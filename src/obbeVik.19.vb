@@ -45,7 +45,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 ' Image.FromFile throws if the file is missing or is not a readable image. The
                 ' file stays locked for as long as the loaded Image exists.
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_2017_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_2017_S.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0794LDim.Checked = True Or rb0794RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -67,7 +67,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_2522_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_2522_S.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -89,7 +89,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_2522_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_2522_S.jpg")
             ElseIf rb2522Dim.Checked = True And (rb0700LDim.Checked = True Or rb0700RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -111,7 +111,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_2522_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_2522_S.jpg")
             ElseIf rb2512Dim.Checked = True Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -133,7 +133,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_2512_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_2512_S.jpg")
             ElseIf rb2525.Checked = True Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -155,7 +155,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_2525_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_2525_S.jpg")
             ElseIf rb3026.Checked = True And (rb0952LDim.Checked = True And rb0952RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -177,7 +177,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_3026_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_3026_S.jpg")
             ElseIf rb3026.Checked = True And (rb1200LDim.Checked = True And rb1200RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -199,7 +199,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_3026_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_3026_S.jpg")
             ElseIf rb4035.Checked = True And (rb1200LDim.Checked = True And rb1200RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -221,7 +221,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_4035_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_4035_S.jpg")
             ElseIf rb4035.Checked = True And rb1200SDim.Checked = True Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -243,7 +243,7 @@ Partial Public Class obbeVik
                 cb16Dim.Enabled = False
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
-                picFinsTypeDim.Image = Image.FromFile(Path + "\fin_4035_S.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path + "/fin_4035_S.jpg")
             End If
             ' The spacing picture belongs to an earlier choice that picking a fin style resets. It
             ' is cleared on every S click, whether or not a branch matched.

@@ -49,7 +49,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
                 ' Image.FromFile throws if the file is missing or is not a valid image, and keeps
                 ' the file open while the Image is alive.
-                picFinsType.Image = Image.FromFile(Path & "\fin_2017_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2017_S.jpg")
             ElseIf rb2522.Checked = True And (rb0794L.Checked = True Or rb0794R.Checked = True) Then
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
                 rb48.Enabled = False : If rb48.Checked Then rb48.Checked = False : FinSpa = 0
@@ -76,7 +76,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
                 ' All three rb2522 branches load this same picture. The tube choice changes only
                 ' which spacings are allowed, not the image.
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_S.jpg")
             ElseIf rb2522.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
                 rb48.Enabled = False : If rb48.Checked Then rb48.Checked = False : FinSpa = 0
@@ -100,7 +100,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_S.jpg")
             ElseIf rb2522.Checked = True And (rb0700L.Checked = True Or rb0700R.Checked = True) Then
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
                 rb48.Enabled = False : If rb48.Checked Then rb48.Checked = False : FinSpa = 0
@@ -124,7 +124,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                picFinsType.Image = Image.FromFile(Path & "\fin_2522_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2522_S.jpg")
             ElseIf rb2512.Checked = True Then
                 ' Every spacing is disabled for rb2512, so no spacing can be chosen while this
                 ' combination is selected.
@@ -148,7 +148,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                picFinsType.Image = Image.FromFile(Path & "\fin_2512_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2512_S.jpg")
             ElseIf rb2525.Checked = True Then
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
                 rb48.Enabled = False : If rb48.Checked Then rb48.Checked = False : FinSpa = 0
@@ -172,7 +172,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                picFinsType.Image = Image.FromFile(Path & "\fin_2525_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_2525_S.jpg")
             ElseIf rb3026.Checked = True And (rb0952L.Checked = True And rb0952R.Checked = True) Then
                 ' Every spacing is disabled in this branch as well, so no spacing can be chosen
                 ' for this combination.
@@ -196,7 +196,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                picFinsType.Image = Image.FromFile(Path & "\fin_3026_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_3026_S.jpg")
             ElseIf rb3026.Checked = True And (rb1200L.Checked = True And rb1200R.Checked = True) Then
                 ' Every spacing is disabled here too, and this branch loads the same picture as
                 ' the rb3026 branch above.
@@ -220,7 +220,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                picFinsType.Image = Image.FromFile(Path & "\fin_3026_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_3026_S.jpg")
             ElseIf rb4035.Checked = True And (rb1200L.Checked = True And rb1200R.Checked = True) Then
                 ' Every spacing is disabled here. This branch and the rb1200S branch below both
                 ' show the rb4035 picture.
@@ -244,7 +244,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                picFinsType.Image = Image.FromFile(Path & "\fin_4035_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_4035_S.jpg")
             ElseIf rb4035.Checked = True And rb1200S.Checked = True Then
                 ' The same full lockout as the branch above, reached through rb1200S instead of
                 ' the rb1200L and rb1200R test.
@@ -268,7 +268,7 @@ Partial Public Class obbeVik
                 rb16.Enabled = False : If rb16.Checked Then rb16.Checked = False : FinSpa = 0
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
-                picFinsType.Image = Image.FromFile(Path & "\fin_4035_S.jpg")
+                picFinsType.Image = Image.FromFile(Path & "/fin_4035_S.jpg")
             End If
             ' This runs after every branch and also when no branch matches, so the spacing picture
             ' is always cleared when S is chosen. When nothing matches, the spacing buttons keep

@@ -55,7 +55,7 @@ Partial Public Class obbeVik
                 ' Image.FromFile throws if the file is missing or is not a valid image, and it
                 ' keeps the file open while the image is in use. The file name is appended to Path
                 ' with a leading backslash.
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2017_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2017_T.jpg")
 
             ElseIf rb2522Dim.Checked = True And (rb0794LDim.Checked = True Or rb0794RDim.Checked = True) Then
 
@@ -81,7 +81,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2522_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2522_T.jpg")
 
             ElseIf rb2522Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
 
@@ -107,7 +107,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2522_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2522_T.jpg")
 
             ElseIf rb2522Dim.Checked = True And (rb0700LDim.Checked = True Or rb0700RDim.Checked = True) Then
 
@@ -136,7 +136,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2522_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2522_T.jpg")
 
             ElseIf rb2512Dim.Checked = True Then
 
@@ -165,7 +165,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2512_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2512_T.jpg")
 
             ElseIf rb2525.Checked = True Then
 
@@ -191,7 +191,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_2525_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2525_T.jpg")
 
             ElseIf rb3026.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
 
@@ -217,7 +217,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_3026_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_3026_T.jpg")
 
             ElseIf rb3026.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
 
@@ -243,7 +243,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_3026_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_3026_T.jpg")
 
             ElseIf rb4035.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
 
@@ -269,7 +269,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_4035_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_4035_T.jpg")
 
             ElseIf rb4035.Checked = True And rb1200SDim.Checked = True Then
 
@@ -295,7 +295,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
 
-                picFinsTypeDim.Image = Image.FromFile(Path & "\fin_4035_T.jpg")
+                picFinsTypeDim.Image = Image.FromFile(Path & "/fin_4035_T.jpg")
 
             End If
 

@@ -65,7 +65,7 @@ Partial Public Class obbeVik
                 ' missing picture stops this handler. FinSpa has already been zeroed by then and
                 ' cmdCalc disabled. Any buttons after the failing load keep their earlier state.
                 ' The loaded file stays locked while the image is in use.
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2017_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2017_T.jpg")
 
             ElseIf rb2522.Checked = True And (rb0794L.Checked = True Or rb0794R.Checked = True) Then
 
@@ -95,7 +95,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_T.jpg")
 
             ElseIf rb2522.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
 
@@ -124,7 +124,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_T.jpg")
 
             ElseIf rb2522.Checked = True And (rb0700L.Checked = True Or rb0700R.Checked = True) Then
 
@@ -158,7 +158,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2522_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2522_T.jpg")
 
             ElseIf rb2512.Checked = True Then
 
@@ -206,7 +206,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2512_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2512_T.jpg")
 
             ElseIf rb2525.Checked = True Then
 
@@ -253,7 +253,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_2525_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_2525_T.jpg")
 
             ElseIf rb3026.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
 
@@ -300,7 +300,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_3026_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_3026_T.jpg")
 
             ElseIf rb3026.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then
 
@@ -347,7 +347,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_3026_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_3026_T.jpg")
 
             ElseIf rb4035.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then
 
@@ -393,7 +393,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_4035_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_T.jpg")
 
             ElseIf rb4035.Checked = True And rb1200S.Checked = True Then
 
@@ -440,7 +440,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False
                 If rb14.Checked = True Then rb14.Checked = False : FinSpa = 0
 
-                picFinsType.Image = Image.FromFile(main.Path & "\fin_4035_T.jpg")
+                picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_T.jpg")
 
             End If
 
@@ -462,7 +462,7 @@ Partial Public Class obbeVik
 
         ' The same picture file is shown for every spacing value, and it is loaded again on each
         ' click.
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 1.4
         ' cmdCalc is enabled only after FinSpa holds a nonzero value. That value is the last one
         ' written before the calculation can start.
@@ -472,7 +472,7 @@ Partial Public Class obbeVik
 
     Private Sub rb15_Click(sender As Object, e As EventArgs) Handles rb15.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 1.5
         cmdCalc.Enabled = True
 
@@ -480,7 +480,7 @@ Partial Public Class obbeVik
 
     Private Sub rb16_Click(sender As Object, e As EventArgs) Handles rb16.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 1.6
         cmdCalc.Enabled = True
 
@@ -488,7 +488,7 @@ Partial Public Class obbeVik
 
     Private Sub rb17_Click(sender As Object, e As EventArgs) Handles rb17.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 1.7
         cmdCalc.Enabled = True
 
@@ -496,7 +496,7 @@ Partial Public Class obbeVik
 
     Private Sub rb18_Click(sender As Object, e As EventArgs) Handles rb18.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 1.8
         cmdCalc.Enabled = True
 
@@ -504,7 +504,7 @@ Partial Public Class obbeVik
 
     Private Sub rb19_Click(sender As Object, e As EventArgs) Handles rb19.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 1.9
         cmdCalc.Enabled = True
 
@@ -512,7 +512,7 @@ Partial Public Class obbeVik
 
     Private Sub rb20_Click(sender As Object, e As EventArgs) Handles rb20.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         ' 2 is the value for rb20, written without a decimal part. It equals 2.0.
         FinSpa = 2
         cmdCalc.Enabled = True
@@ -521,7 +521,7 @@ Partial Public Class obbeVik
 
     Private Sub rb21_Click(sender As Object, e As EventArgs) Handles rb21.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 2.1
         cmdCalc.Enabled = True
 
@@ -529,7 +529,7 @@ Partial Public Class obbeVik
 
     Private Sub rb23_Click(sender As Object, e As EventArgs) Handles rb23.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 2.3
         cmdCalc.Enabled = True
 
@@ -537,7 +537,7 @@ Partial Public Class obbeVik
 
     Private Sub rb25_Click(sender As Object, e As EventArgs) Handles rb25.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 2.5
         cmdCalc.Enabled = True
 
@@ -545,7 +545,7 @@ Partial Public Class obbeVik
 
     Private Sub rb28_Click(sender As Object, e As EventArgs) Handles rb28.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 2.8
         cmdCalc.Enabled = True
 
@@ -553,7 +553,7 @@ Partial Public Class obbeVik
 
     Private Sub rb30_Click(sender As Object, e As EventArgs) Handles rb30.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         ' 3 is the value for rb30, written without a decimal part.
         FinSpa = 3
         cmdCalc.Enabled = True
@@ -562,7 +562,7 @@ Partial Public Class obbeVik
 
     Private Sub rb32_Click(sender As Object, e As EventArgs) Handles rb32.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 3.2
         cmdCalc.Enabled = True
 
@@ -570,7 +570,7 @@ Partial Public Class obbeVik
 
     Private Sub rb36_Click(sender As Object, e As EventArgs) Handles rb36.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 3.6
         cmdCalc.Enabled = True
 
@@ -578,7 +578,7 @@ Partial Public Class obbeVik
 
     Private Sub rb38_Click(sender As Object, e As EventArgs) Handles rb38.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 3.8
         cmdCalc.Enabled = True
 
@@ -586,7 +586,7 @@ Partial Public Class obbeVik
 
     Private Sub rb40_Click(sender As Object, e As EventArgs) Handles rb40.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         ' 4 is the value for rb40, written without a decimal part.
         FinSpa = 4
         cmdCalc.Enabled = True
@@ -595,7 +595,7 @@ Partial Public Class obbeVik
 
     Private Sub rb42_Click(sender As Object, e As EventArgs) Handles rb42.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 4.2
         cmdCalc.Enabled = True
 
@@ -603,7 +603,7 @@ Partial Public Class obbeVik
 
     Private Sub rb45_Click(sender As Object, e As EventArgs) Handles rb45.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 4.5
         cmdCalc.Enabled = True
 
@@ -611,7 +611,7 @@ Partial Public Class obbeVik
 
     Private Sub rb48_Click(sender As Object, e As EventArgs) Handles rb48.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         FinSpa = 4.8
         cmdCalc.Enabled = True
 
@@ -619,7 +619,7 @@ Partial Public Class obbeVik
 
     Private Sub rb50_Click(sender As Object, e As EventArgs) Handles rb50.Click
 
-        picFinsSpacing.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacing.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         ' 5 is the largest spacing value and the only one rb2522 with the 0794 or 0952 tube
         ' reaches above 4.8.
         FinSpa = 5
@@ -638,105 +638,105 @@ Partial Public Class obbeVik
 
         ' Every Dim box loads the same finspacing.jpg into picFinsSpacingDim. The image is
         ' replaced on each click, whichever box was clicked.
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb15Dim_Click(sender As Object, e As EventArgs) Handles cb15Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb16Dim_Click(sender As Object, e As EventArgs) Handles cb16Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb17Dim_Click(sender As Object, e As EventArgs) Handles cb17Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb18Dim_Click(sender As Object, e As EventArgs) Handles cb18Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb19Dim_Click(sender As Object, e As EventArgs) Handles cb19Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb20Dim_Click(sender As Object, e As EventArgs) Handles cb20Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb21Dim_Click(sender As Object, e As EventArgs) Handles cb21Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb23Dim_Click(sender As Object, e As EventArgs) Handles cb23Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb25Dim_Click(sender As Object, e As EventArgs) Handles cb25Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb28Dim_Click(sender As Object, e As EventArgs) Handles cb28Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb30Dim_Click(sender As Object, e As EventArgs) Handles cb30Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb32Dim_Click(sender As Object, e As EventArgs) Handles cb32Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb36Dim_Click(sender As Object, e As EventArgs) Handles cb36Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub
 
     Private Sub cb38Dim_Click(sender As Object, e As EventArgs) Handles cb38Dim.Click
 
-        picFinsSpacingDim.Image = Image.FromFile(main.Path & "\finspacing.jpg")
+        picFinsSpacingDim.Image = Image.FromFile(main.Path & "/finspacing.jpg")
         cmdCalcDim.Enabled = True
 
     End Sub

@@ -19,7 +19,7 @@ Partial Public Class obbeVik
     Private Sub cb40Dim_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb40Dim.Click
 
         ' If the file is missing, FromFile throws before cmdCalcDim is enabled.
-        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "\finspacing.jpg")
+        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "/finspacing.jpg")
         Me.cmdCalcDim.Enabled = True
 
     End Sub
@@ -30,7 +30,7 @@ Partial Public Class obbeVik
 
     Private Sub cb42Dim_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb42Dim.Click
 
-        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "\finspacing.jpg")
+        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "/finspacing.jpg")
         Me.cmdCalcDim.Enabled = True
 
     End Sub
@@ -41,7 +41,7 @@ Partial Public Class obbeVik
 
     Private Sub cb45Dim_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb45Dim.Click
 
-        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "\finspacing.jpg")
+        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "/finspacing.jpg")
         Me.cmdCalcDim.Enabled = True
 
     End Sub
@@ -52,7 +52,7 @@ Partial Public Class obbeVik
 
     Private Sub cb48Dim_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb48Dim.Click
 
-        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "\finspacing.jpg")
+        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "/finspacing.jpg")
 
         Me.cmdCalcDim.Enabled = True
 
@@ -64,7 +64,7 @@ Partial Public Class obbeVik
 
     Private Sub cb50Dim_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb50Dim.Click
 
-        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "\finspacing.jpg")
+        Me.picFinsSpacingDim.Image = Image.FromFile(Path & "/finspacing.jpg")
         Me.cmdCalcDim.Enabled = True
 
     End Sub

@@ -41,7 +41,7 @@ Partial Public Class obbeVik
         tsddbLanguage.Text = LineInput(1)
         ' This line holds an image file name relative to path, not a text. Image.FromFile throws
         ' if that file is missing.
-        tsddbLanguage.Image = Image.FromFile(path & "\" & LineInput(1))
+        tsddbLanguage.Image = Image.FromFile(path & "/" & LineInput(1))
         tsbNewCalc.Text = LineInput(1)
         ' The line is always read, even when it is then blanked below, so that the lines after it
         ' stay aligned.

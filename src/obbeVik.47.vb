@@ -11,10 +11,10 @@ Partial Public Class obbeVik
         ' Image.FromFile throws if the file is missing under main.Path.
         If tsmSetupPrintLegend.Checked Then
             tsmSetupPrintLegend.Checked = False
-            tsmSetupPrintLegend.Image = Image.FromFile(main.Path & "\ko.png")
+            tsmSetupPrintLegend.Image = Image.FromFile(main.Path & "/ko.png")
         Else
             tsmSetupPrintLegend.Checked = True
-            tsmSetupPrintLegend.Image = Image.FromFile(main.Path & "\ok.png")
+            tsmSetupPrintLegend.Image = Image.FromFile(main.Path & "/ok.png")
         End If
     End Sub
 

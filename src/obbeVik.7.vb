@@ -605,7 +605,7 @@ Partial Public Class obbeVik
             cb14Dim.Enabled = False
 
             'Graphics
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_0500L.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_0500L.jpg")
             ' Image.FromFile in the line above throws if the picture is missing from the main.Path
             ' folder. In that case these resets and the tooltip reset are skipped.
             picGeomPatternDim.Image = Nothing
@@ -673,7 +673,7 @@ Partial Public Class obbeVik
             rb14.Enabled = False
 
             'Graphics
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_0500L.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_0500L.jpg")
             ' If the tube picture in the line above cannot be loaded, the exception skips the
             ' remaining preview and tooltip resets.
             picGeomPattern.Image = Nothing

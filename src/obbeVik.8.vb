@@ -70,7 +70,7 @@ Partial Public Class obbeVik
             ' Image.FromFile throws if this file is not in the main.Path folder. The picture boxes
             ' and tooltips below then stay as they were, although the variables above are already
             ' cleared and the calculate button is off.
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_0500R.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_0500R.jpg")
             ' The pattern, fin type and spacing pictures are emptied to match the cleared
             ' selections.
             picGeomPatternDim.Image = Nothing
@@ -133,7 +133,7 @@ Partial Public Class obbeVik
             rb14.Enabled = False
 
             ' Same picture file as the dimensioning handler, read from disk again on each click.
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_0500R.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_0500R.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -188,7 +188,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
 
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_0700L.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_0700L.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing
@@ -244,7 +244,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
 
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_0700L.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_0700L.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -297,7 +297,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
 
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_0700R.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_0700R.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing
@@ -353,7 +353,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
 
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_0700R.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_0700R.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -412,7 +412,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
 
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_0794L.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_0794L.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing
@@ -468,7 +468,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
 
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_0794L.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_0794L.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -523,7 +523,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
 
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_0794R.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_0794R.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing
@@ -581,7 +581,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
 
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_0794R.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_0794R.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -641,7 +641,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
 
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_0952L.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_0952L.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing
@@ -698,7 +698,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
 
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_0952L.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_0952L.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -754,7 +754,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
 
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_0952R.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_0952R.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing
@@ -809,7 +809,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
 
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_0952R.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_0952R.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -869,7 +869,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
 
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_1200L.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_1200L.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing
@@ -926,7 +926,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
 
-            picGeomTube.Image = Image.FromFile(main.Path & "\tube_1200L.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path & "/tube_1200L.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -982,7 +982,7 @@ Partial Public Class obbeVik
 
             ' Picture names follow "tube_" plus the four-digit size, the L or R letter and ".jpg",
             ' so this one is tube_1200R.jpg.
-            picGeomTubeDim.Image = Image.FromFile(main.Path & "\tube_1200R.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path & "/tube_1200R.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing

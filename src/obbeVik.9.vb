@@ -52,7 +52,7 @@ Partial Public Class obbeVik
             ' Image.FromFile throws if the picture file is missing under main.Path, and the
             ' exception escapes this click handler. The pattern and fin pictures are cleared
             ' because those choices were just reset.
-            picGeomTube.Image = Image.FromFile(main.Path + "\tube_1200R.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path + "/tube_1200R.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -105,7 +105,7 @@ Partial Public Class obbeVik
             cb18Dim.Enabled = False
             cb17Dim.Enabled = False
             cb16Dim.Enabled = False
-            picGeomTubeDim.Image = Image.FromFile(main.Path + "\tube_1200F.jpg")
+            picGeomTubeDim.Image = Image.FromFile(main.Path + "/tube_1200F.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
             picFinsSpacingDim.Image = Nothing
@@ -160,7 +160,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
             ' 12S loads tube_1200F.jpg, not a file named after 12S.
-            picGeomTube.Image = Image.FromFile(main.Path + "\tube_1200F.jpg")
+            picGeomTube.Image = Image.FromFile(main.Path + "/tube_1200F.jpg")
             picGeomPattern.Image = Nothing
             picFinsType.Image = Nothing
             picFinsSpacing.Image = Nothing
@@ -284,7 +284,7 @@ Partial Public Class obbeVik
         End If
         ' These three lines sit outside the If, so the pattern picture is loaded and the fin
         ' pictures are cleared even when rb2017Dim reports unchecked.
-        picGeomPatternDim.Image = Image.FromFile(main.Path + "\geom_2017_A.gif")
+        picGeomPatternDim.Image = Image.FromFile(main.Path + "/geom_2017_A.gif")
         picFinsTypeDim.Image = Nothing
         picFinsSpacingDim.Image = Nothing
     End Sub
@@ -331,7 +331,7 @@ Partial Public Class obbeVik
         End If
         ' Outside the If, so the picture swap runs whether or not rb2017 is checked. The same
         ' holds in every pattern handler below.
-        picGeomPattern.Image = Image.FromFile(main.Path + "\geom_2017_A.gif")
+        picGeomPattern.Image = Image.FromFile(main.Path + "/geom_2017_A.gif")
         picFinsType.Image = Nothing
         picFinsSpacing.Image = Nothing
     End Sub
@@ -374,7 +374,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
         End If
-        picGeomPatternDim.Image = Image.FromFile(main.Path + "\geom_2512_A.gif")
+        picGeomPatternDim.Image = Image.FromFile(main.Path + "/geom_2512_A.gif")
         picFinsTypeDim.Image = Nothing
         picFinsSpacingDim.Image = Nothing
     End Sub
@@ -417,7 +417,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
         End If
-        picGeomPattern.Image = Image.FromFile(main.Path + "\geom_2512_A.gif")
+        picGeomPattern.Image = Image.FromFile(main.Path + "/geom_2512_A.gif")
         picFinsType.Image = Nothing
         picFinsSpacing.Image = Nothing
     End Sub
@@ -460,7 +460,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
         End If
-        picGeomPatternDim.Image = Image.FromFile(main.Path + "\geom_2522_A.gif")
+        picGeomPatternDim.Image = Image.FromFile(main.Path + "/geom_2522_A.gif")
         picFinsTypeDim.Image = Nothing
         picFinsSpacingDim.Image = Nothing
     End Sub
@@ -503,7 +503,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
         End If
-        picGeomPattern.Image = Image.FromFile(main.Path + "\geom_2522_A.gif")
+        picGeomPattern.Image = Image.FromFile(main.Path + "/geom_2522_A.gif")
         picFinsType.Image = Nothing
         picFinsSpacing.Image = Nothing
     End Sub
@@ -543,7 +543,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
         End If
-        picGeomPatternDim.Image = Image.FromFile(main.Path + "\geom_2525_A.gif")
+        picGeomPatternDim.Image = Image.FromFile(main.Path + "/geom_2525_A.gif")
         picFinsTypeDim.Image = Nothing
         picFinsSpacingDim.Image = Nothing
     End Sub
@@ -583,7 +583,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
         End If
-        picGeomPattern.Image = Image.FromFile(main.Path + "\geom_2525_A.gif")
+        picGeomPattern.Image = Image.FromFile(main.Path + "/geom_2525_A.gif")
         picFinsType.Image = Nothing
         picFinsSpacing.Image = Nothing
     End Sub
@@ -627,7 +627,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
         End If
-        picGeomPatternDim.Image = Image.FromFile(main.Path + "\geom_3026_A.gif")
+        picGeomPatternDim.Image = Image.FromFile(main.Path + "/geom_3026_A.gif")
         picFinsTypeDim.Image = Nothing
         picFinsSpacingDim.Image = Nothing
     End Sub
@@ -667,7 +667,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
         End If
-        picGeomPattern.Image = Image.FromFile(main.Path + "\geom_3026_A.gif")
+        picGeomPattern.Image = Image.FromFile(main.Path + "/geom_3026_A.gif")
         picFinsType.Image = Nothing
         picFinsSpacing.Image = Nothing
     End Sub
@@ -711,7 +711,7 @@ Partial Public Class obbeVik
             cb15Dim.Enabled = False
             cb14Dim.Enabled = False
         End If
-        picGeomPatternDim.Image = Image.FromFile(main.Path + "\geom_4035_A.gif")
+        picGeomPatternDim.Image = Image.FromFile(main.Path + "/geom_4035_A.gif")
         picFinsTypeDim.Image = Nothing
         picFinsSpacingDim.Image = Nothing
     End Sub
@@ -751,7 +751,7 @@ Partial Public Class obbeVik
             rb15.Enabled = False
             rb14.Enabled = False
         End If
-        picGeomPattern.Image = Image.FromFile(main.Path + "\geom_4035_A.gif")
+        picGeomPattern.Image = Image.FromFile(main.Path + "/geom_4035_A.gif")
         picFinsType.Image = Nothing
         picFinsSpacing.Image = Nothing
     End Sub
