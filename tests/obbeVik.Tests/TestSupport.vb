@@ -17,7 +17,9 @@ Module TestSupport
         AddHandler t.Tick, Sub()
                                For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If frm.Modal Then
-                                       seen.Add(String.Join(" ", frm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & frm.Text)
+                                       ' Mono's message box draws its text itself and keeps it in msgbox_text.
+                                       Dim text = frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                       seen.Add(If(text Is Nothing, "", CStr(text.GetValue(frm)) & " ") & frm.Text)
                                        frm.DialogResult = answer
                                    End If
                                Next
