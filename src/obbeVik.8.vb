@@ -144,7 +144,7 @@ Partial Public Class obbeVik
 #End Region
 
 #Region "0.700"
-    Private Sub rb0700LDim_Click(sender As Object, e As EventArgs)
+    Private Sub rb0700LDim_Click(sender As Object, e As EventArgs) Handles rb0700LDim.Click
         If rb0700LDim.Checked Then
             TubeDim = "07"
 
@@ -253,7 +253,7 @@ Partial Public Class obbeVik
         End If
     End Sub
 
-    Private Sub rb0700RDim_Click(sender As Object, e As EventArgs)
+    Private Sub rb0700RDim_Click(sender As Object, e As EventArgs) Handles rb0700RDim.Click
         If rb0700RDim.Checked Then
             TubeDim = "07R"
 
