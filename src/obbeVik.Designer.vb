@@ -470,20 +470,6 @@ Partial Class obbeVik
         Me.ToolStripLanguage.Name = "ToolStripLanguage"
         Me.ToolStripLanguage.Size = New System.Drawing.Size(1200, 25)
         Me.ToolStripLanguage.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsddbLanguage, Me.tsbSep1, Me.tsbNewCalc, Me.tsCurrentCalcDEL, Me.tslblProjetcs, Me.tslblRecordNr, Me.tsbSep2, Me.tsbPrinterSelection, Me.tsmSetupPrintLegend, Me.tslCalculationToPrintDim, Me.tslCalculationToPrint, Me.ToolStripSeparator1, Me.tsmSetupCalcolatrice, Me.tsdReleaseHistory, Me.tsdSep1, Me.tsdInfo})
-        '
-        'tsddbLanguage
-        '
-        Me.tsddbLanguage.Name = "tsddbLanguage"
-        Me.tsddbLanguage.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmLanguageUK, Me.tsmLanguageIT, Me.tsmLanguageDE, Me.tsmLanguageFR})
-        Me.tsddbLanguage.Tag = "UK"
-        Me.tsmLanguageUK.Name = "tsmLanguageUK"
-        Me.tsmLanguageUK.Text = "English"
-        Me.tsmLanguageIT.Name = "tsmLanguageIT"
-        Me.tsmLanguageIT.Text = "Italiano"
-        Me.tsmLanguageDE.Name = "tsmLanguageDE"
-        Me.tsmLanguageDE.Text = "Deutsch"
-        Me.tsmLanguageFR.Name = "tsmLanguageFR"
-        Me.tsmLanguageFR.Text = "Français"
         Me.tsbSep1.Name = "tsbSep1"
         Me.tsbNewCalc.Name = "tsbNewCalc"
         Me.tsCurrentCalcDEL.Name = "tsCurrentCalcDEL"
@@ -504,6 +490,20 @@ Partial Class obbeVik
         Me.tsdSep1.Name = "tsdSep1"
         Me.tsdInfo.Name = "tsdInfo"
         Me.tsdInfo.Text = "Info"
+        '
+        'tsddbLanguage
+        '
+        Me.tsddbLanguage.Name = "tsddbLanguage"
+        Me.tsddbLanguage.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmLanguageUK, Me.tsmLanguageIT, Me.tsmLanguageDE, Me.tsmLanguageFR})
+        Me.tsddbLanguage.Tag = "UK"
+        Me.tsmLanguageUK.Name = "tsmLanguageUK"
+        Me.tsmLanguageUK.Text = "English"
+        Me.tsmLanguageIT.Name = "tsmLanguageIT"
+        Me.tsmLanguageIT.Text = "Italiano"
+        Me.tsmLanguageDE.Name = "tsmLanguageDE"
+        Me.tsmLanguageDE.Text = "Deutsch"
+        Me.tsmLanguageFR.Name = "tsmLanguageFR"
+        Me.tsmLanguageFR.Text = "Français"
         Me.lstReleaseHistory.Name = "lstReleaseHistory"
         Me.lstReleaseHistory.Visible = False
         '
@@ -518,12 +518,6 @@ Partial Class obbeVik
         Me.tabDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblCustomer, Me.txtCustomer, Me.lblProject, Me.txtProject, Me.cboProjects, Me.tabEvapCondHeatCoolDim, Me.lswDim})
         Me.tabDim.Name = "tabDim"
         Me.tabDim.Text = "Dimensioning"
-        '
-        'tabVer
-        '
-        Me.tabVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.tabEvapCondHeatCoolVer, Me.lswVer, Me.TextBox1, Me.TextBox2, Me.txtKappaEvapDPR, Me.txtKappaCondDPR, Me.Label1, Me.Label2, Me.lblVolInt, Me.ElementHost1})
-        Me.tabVer.Name = "tabVer"
-        Me.tabVer.Text = "Verification"
         Me.lblCustomer.Location = New System.Drawing.Point(6, 10)
         Me.lblCustomer.Name = "lblCustomer"
         Me.lblCustomer.Size = New System.Drawing.Size(75, 13)
@@ -548,158 +542,30 @@ Partial Class obbeVik
         Me.tabEvapCondHeatCoolDim.Size = New System.Drawing.Size(1186, 440)
         Me.tabEvapCondHeatCoolDim.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         '
-        'lswDim
-        '
-        Me.lswDim.Location = New System.Drawing.Point(3, 477)
-        Me.lswDim.Name = "lswDim"
-        Me.lswDim.Size = New System.Drawing.Size(1186, 266)
-        Me.lswDim.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lswDim.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColPrice, Me.colHeaSigla, Me.colHeaNR, Me.colHeaFinSpa, Me.colHeaNC, Me.colHeaQA, Me.colHeaVA, Me.colHuaDPA, Me.colHeaTia, Me.colHeaTua, Me.colHeaQtot, Me.colHeaQsen, Me.colHeaDeum, Me.colHeaTwi, Me.colHeaQW, Me.colHeaVW, Me.colHeaDPF, Me.ColCollIn, Me.ColCollOut, Me.FrameType, Me.FrameThickness, Me.TubeType, Me.TubeThickness, Me.FinsType, Me.FinsThickness, Me.SupEst, Me.IntVol, Me.colProfLamDim, Me.colTS, Me.colLamin})
-        Me.lswDim.FullRowSelect = True
-        Me.lswDim.View = System.Windows.Forms.View.Details
-        Me.ColPrice.Name = "ColPrice"
-        Me.colHeaSigla.Name = "colHeaSigla"
-        Me.colHeaNR.Name = "colHeaNR"
-        Me.colHeaFinSpa.Name = "colHeaFinSpa"
-        Me.colHeaNC.Name = "colHeaNC"
-        Me.colHeaQA.Name = "colHeaQA"
-        Me.colHeaVA.Name = "colHeaVA"
-        Me.colHuaDPA.Name = "colHuaDPA"
-        Me.colHeaTia.Name = "colHeaTia"
-        Me.colHeaTua.Name = "colHeaTua"
-        Me.colHeaQtot.Name = "colHeaQtot"
-        Me.colHeaQsen.Name = "colHeaQsen"
-        Me.colHeaDeum.Name = "colHeaDeum"
-        Me.colHeaTwi.Name = "colHeaTwi"
-        Me.colHeaQW.Name = "colHeaQW"
-        Me.colHeaVW.Name = "colHeaVW"
-        Me.colHeaDPF.Name = "colHeaDPF"
-        Me.ColCollIn.Name = "ColCollIn"
-        Me.ColCollOut.Name = "ColCollOut"
-        Me.FrameType.Name = "FrameType"
-        Me.FrameThickness.Name = "FrameThickness"
-        Me.TubeType.Name = "TubeType"
-        Me.TubeThickness.Name = "TubeThickness"
-        Me.FinsType.Name = "FinsType"
-        Me.FinsThickness.Name = "FinsThickness"
-        Me.SupEst.Name = "SupEst"
-        Me.IntVol.Name = "IntVol"
-        Me.colProfLamDim.Name = "colProfLamDim"
-        Me.colTS.Name = "colTS"
-        Me.colLamin.Name = "colLamin"
-        '
         'tabEvapDim
         '
         Me.tabEvapDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbGeomTubeDim, Me.grbGeomPatternDim, Me.grbFinsTypeDim, Me.grbFinsSpacingDim, Me.grbDimensionDim, Me.grbAirDim, Me.grbRefrEvapDim, Me.cmdCalcDim, Me.ProgressBarDimVer, Me.cboPrintLanguage, Me.cmdSendToPrinterDim, Me.cmdCopyDim, Me.cmdEndDim})
         Me.tabEvapDim.Name = "tabEvapDim"
         Me.tabEvapDim.Text = "EVAP"
-        '
-        'tabCondDim
-        '
-        Me.tabCondDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbRefrCondDim})
-        Me.tabCondDim.Name = "tabCondDim"
-        Me.tabCondDim.Text = "COND"
-        '
-        'tabHeatDim
-        '
-        Me.tabHeatDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbWaterDim})
-        Me.tabHeatDim.Name = "tabHeatDim"
-        Me.tabHeatDim.Text = "HEAT"
-        '
-        'tabCoolDim
-        '
-        Me.tabCoolDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbWaterCoolDim})
-        Me.tabCoolDim.Name = "tabCoolDim"
-        Me.tabCoolDim.Text = "COOL"
-        '
-        'tabEvapCondHeatCoolVer
-        '
-        Me.tabEvapCondHeatCoolVer.TabPages.AddRange(New System.Windows.Forms.TabPage() {Me.tabEvapVer, Me.tabCondVer, Me.tabHeatVer, Me.tabCoolVer})
-        Me.tabEvapCondHeatCoolVer.Location = New System.Drawing.Point(3, 33)
-        Me.tabEvapCondHeatCoolVer.Name = "tabEvapCondHeatCoolVer"
-        Me.tabEvapCondHeatCoolVer.Size = New System.Drawing.Size(1186, 440)
-        Me.tabEvapCondHeatCoolVer.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        '
-        'lswVer
-        '
-        Me.lswVer.Location = New System.Drawing.Point(3, 477)
-        Me.lswVer.Name = "lswVer"
-        Me.lswVer.Size = New System.Drawing.Size(1186, 266)
-        Me.lswVer.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lswVer.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.Price, Me.QairE, Me.VairE, Me.DpaE, Me.TiaE, Me.HiaE, Me.TuaE, Me.HuaE, Me.QtotE, Me.QsenE, Me.TevaE, Me.TsurE, Me.TconE, Me.TsubE, Me.QrefE, Me.DpfE, Me.CollIn, Me.CollOut, Me.colFrameType, Me.colFrameThickness, Me.colTubeType, Me.colTubeThickness, Me.colFinsType, Me.colFinsThickness, Me.colSE, Me.colVI, Me.colProfLam, Me.colLaminVer, Me.colAlfaI, Me.colAlfaE, Me.Deum})
-        Me.lswVer.FullRowSelect = True
-        Me.lswVer.View = System.Windows.Forms.View.Details
-        Me.Price.Name = "Price"
-        Me.QairE.Name = "QairE"
-        Me.VairE.Name = "VairE"
-        Me.DpaE.Name = "DpaE"
-        Me.TiaE.Name = "TiaE"
-        Me.HiaE.Name = "HiaE"
-        Me.TuaE.Name = "TuaE"
-        Me.HuaE.Name = "HuaE"
-        Me.QtotE.Name = "QtotE"
-        Me.QsenE.Name = "QsenE"
-        Me.TevaE.Name = "TevaE"
-        Me.TsurE.Name = "TsurE"
-        Me.TconE.Name = "TconE"
-        Me.TsubE.Name = "TsubE"
-        Me.QrefE.Name = "QrefE"
-        Me.DpfE.Name = "DpfE"
-        Me.CollIn.Name = "CollIn"
-        Me.CollOut.Name = "CollOut"
-        Me.colFrameType.Name = "colFrameType"
-        Me.colFrameThickness.Name = "colFrameThickness"
-        Me.colTubeType.Name = "colTubeType"
-        Me.colTubeThickness.Name = "colTubeThickness"
-        Me.colFinsType.Name = "colFinsType"
-        Me.colFinsThickness.Name = "colFinsThickness"
-        Me.colSE.Name = "colSE"
-        Me.colVI.Name = "colVI"
-        Me.colProfLam.Name = "colProfLam"
-        Me.colLaminVer.Name = "colLaminVer"
-        Me.colAlfaI.Name = "colAlfaI"
-        Me.colAlfaE.Name = "colAlfaE"
-        Me.Deum.Name = "Deum"
-        '
-        'tabEvapVer
-        '
-        Me.tabEvapVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbGeomTube, Me.grbGeomPattern, Me.grbFinsType, Me.grbFinsSpacing, Me.grbDimension, Me.grbAir, Me.grbRefrEvap, Me.cmdCalc, Me.cmdSendToPrinter, Me.cmdCopy, Me.cmdEnd})
-        Me.tabEvapVer.Name = "tabEvapVer"
-        Me.tabEvapVer.Text = "EVAP"
-        '
-        'tabCondVer
-        '
-        Me.tabCondVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbRefrCond})
-        Me.tabCondVer.Name = "tabCondVer"
-        Me.tabCondVer.Text = "COND"
-        '
-        'tabHeatVer
-        '
-        Me.tabHeatVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbWater})
-        Me.tabHeatVer.Name = "tabHeatVer"
-        Me.tabHeatVer.Text = "HEAT"
-        '
-        'tabCoolVer
-        '
-        Me.tabCoolVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbWaterCool})
-        Me.tabCoolVer.Name = "tabCoolVer"
-        Me.tabCoolVer.Text = "COOL"
-        Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Visible = False
-        Me.TextBox2.Name = "TextBox2"
-        Me.TextBox2.Visible = False
-        Me.txtKappaEvapDPR.Name = "txtKappaEvapDPR"
-        Me.txtKappaEvapDPR.Visible = False
-        Me.txtKappaCondDPR.Name = "txtKappaCondDPR"
-        Me.txtKappaCondDPR.Visible = False
-        Me.Label1.Name = "Label1"
-        Me.Label1.Visible = False
-        Me.Label2.Name = "Label2"
-        Me.Label2.Visible = False
-        Me.lblVolInt.Name = "lblVolInt"
-        Me.lblVolInt.Visible = False
-        Me.ElementHost1.Name = "ElementHost1"
-        Me.ElementHost1.Visible = False
+        Me.cmdCalcDim.Location = New System.Drawing.Point(924, 218)
+        Me.cmdCalcDim.Name = "cmdCalcDim"
+        Me.cmdCalcDim.Size = New System.Drawing.Size(248, 40)
+        Me.ProgressBarDimVer.Location = New System.Drawing.Point(924, 218)
+        Me.ProgressBarDimVer.Name = "ProgressBarDimVer"
+        Me.ProgressBarDimVer.Size = New System.Drawing.Size(248, 40)
+        Me.ProgressBarDimVer.Visible = False
+        Me.cboPrintLanguage.Location = New System.Drawing.Point(924, 268)
+        Me.cboPrintLanguage.Name = "cboPrintLanguage"
+        Me.cboPrintLanguage.Size = New System.Drawing.Size(248, 21)
+        Me.cmdSendToPrinterDim.Location = New System.Drawing.Point(924, 295)
+        Me.cmdSendToPrinterDim.Name = "cmdSendToPrinterDim"
+        Me.cmdSendToPrinterDim.Size = New System.Drawing.Size(248, 30)
+        Me.cmdCopyDim.Location = New System.Drawing.Point(924, 331)
+        Me.cmdCopyDim.Name = "cmdCopyDim"
+        Me.cmdCopyDim.Size = New System.Drawing.Size(248, 30)
+        Me.cmdEndDim.Location = New System.Drawing.Point(924, 367)
+        Me.cmdEndDim.Name = "cmdEndDim"
+        Me.cmdEndDim.Size = New System.Drawing.Size(248, 30)
         '
         'grbGeomTubeDim
         '
@@ -1010,6 +876,12 @@ Partial Class obbeVik
         Me.cboRefrDim.Name = "cboRefrDim"
         Me.cboRefrDim.Size = New System.Drawing.Size(120, 21)
         '
+        'tabCondDim
+        '
+        Me.tabCondDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbRefrCondDim})
+        Me.tabCondDim.Name = "tabCondDim"
+        Me.tabCondDim.Text = "COND"
+        '
         'grbRefrCondDim
         '
         Me.grbRefrCondDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblTcCondDim, Me.txtTcCondDim, Me.lblTeCondDim, Me.txtTeCondDim, Me.lblToveCondDim, Me.txtTsurCondDim, Me.lblTsubCondDim, Me.txtTsubCondDim, Me.lblRefrCondDim, Me.cboRefrCondDim})
@@ -1047,6 +919,12 @@ Partial Class obbeVik
         Me.cboRefrCondDim.Name = "cboRefrCondDim"
         Me.cboRefrCondDim.Size = New System.Drawing.Size(120, 21)
         '
+        'tabHeatDim
+        '
+        Me.tabHeatDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbWaterDim})
+        Me.tabHeatDim.Name = "tabHeatDim"
+        Me.tabHeatDim.Text = "HEAT"
+        '
         'grbWaterDim
         '
         Me.grbWaterDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblTwiDim, Me.txtTwiDim, Me.cboTwuFlowVelDim, Me.txtTwuFlowVelDim, Me.lblGliDim, Me.txtGliDim, Me.lblMaxDPWDim, Me.txtMaxDPWDim})
@@ -1078,6 +956,12 @@ Partial Class obbeVik
         Me.txtMaxDPWDim.Name = "txtMaxDPWDim"
         Me.txtMaxDPWDim.Size = New System.Drawing.Size(60, 20)
         '
+        'tabCoolDim
+        '
+        Me.tabCoolDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbWaterCoolDim})
+        Me.tabCoolDim.Name = "tabCoolDim"
+        Me.tabCoolDim.Text = "COOL"
+        '
         'grbWaterCoolDim
         '
         Me.grbWaterCoolDim.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblTwiCoolDim, Me.txtTwiCoolDim, Me.cboTwuFlowVelCoolDim, Me.txtTwuFlowVelCoolDim, Me.lblGliCoolDim, Me.txtGliCoolDim, Me.lblMaxDPWCoolDim, Me.txtMaxDPWCoolDim})
@@ -1108,25 +992,94 @@ Partial Class obbeVik
         Me.txtMaxDPWCoolDim.Location = New System.Drawing.Point(170, 98)
         Me.txtMaxDPWCoolDim.Name = "txtMaxDPWCoolDim"
         Me.txtMaxDPWCoolDim.Size = New System.Drawing.Size(60, 20)
-        Me.cmdCalcDim.Location = New System.Drawing.Point(924, 218)
-        Me.cmdCalcDim.Name = "cmdCalcDim"
-        Me.cmdCalcDim.Size = New System.Drawing.Size(248, 40)
-        Me.ProgressBarDimVer.Location = New System.Drawing.Point(924, 218)
-        Me.ProgressBarDimVer.Name = "ProgressBarDimVer"
-        Me.ProgressBarDimVer.Size = New System.Drawing.Size(248, 40)
-        Me.ProgressBarDimVer.Visible = False
-        Me.cboPrintLanguage.Location = New System.Drawing.Point(924, 268)
-        Me.cboPrintLanguage.Name = "cboPrintLanguage"
-        Me.cboPrintLanguage.Size = New System.Drawing.Size(248, 21)
-        Me.cmdSendToPrinterDim.Location = New System.Drawing.Point(924, 295)
-        Me.cmdSendToPrinterDim.Name = "cmdSendToPrinterDim"
-        Me.cmdSendToPrinterDim.Size = New System.Drawing.Size(248, 30)
-        Me.cmdCopyDim.Location = New System.Drawing.Point(924, 331)
-        Me.cmdCopyDim.Name = "cmdCopyDim"
-        Me.cmdCopyDim.Size = New System.Drawing.Size(248, 30)
-        Me.cmdEndDim.Location = New System.Drawing.Point(924, 367)
-        Me.cmdEndDim.Name = "cmdEndDim"
-        Me.cmdEndDim.Size = New System.Drawing.Size(248, 30)
+        '
+        'lswDim
+        '
+        Me.lswDim.Location = New System.Drawing.Point(3, 477)
+        Me.lswDim.Name = "lswDim"
+        Me.lswDim.Size = New System.Drawing.Size(1186, 266)
+        Me.lswDim.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lswDim.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColPrice, Me.colHeaSigla, Me.colHeaNR, Me.colHeaFinSpa, Me.colHeaNC, Me.colHeaQA, Me.colHeaVA, Me.colHuaDPA, Me.colHeaTia, Me.colHeaTua, Me.colHeaQtot, Me.colHeaQsen, Me.colHeaDeum, Me.colHeaTwi, Me.colHeaQW, Me.colHeaVW, Me.colHeaDPF, Me.ColCollIn, Me.ColCollOut, Me.FrameType, Me.FrameThickness, Me.TubeType, Me.TubeThickness, Me.FinsType, Me.FinsThickness, Me.SupEst, Me.IntVol, Me.colProfLamDim, Me.colTS, Me.colLamin})
+        Me.lswDim.FullRowSelect = True
+        Me.lswDim.View = System.Windows.Forms.View.Details
+        Me.ColPrice.Name = "ColPrice"
+        Me.colHeaSigla.Name = "colHeaSigla"
+        Me.colHeaNR.Name = "colHeaNR"
+        Me.colHeaFinSpa.Name = "colHeaFinSpa"
+        Me.colHeaNC.Name = "colHeaNC"
+        Me.colHeaQA.Name = "colHeaQA"
+        Me.colHeaVA.Name = "colHeaVA"
+        Me.colHuaDPA.Name = "colHuaDPA"
+        Me.colHeaTia.Name = "colHeaTia"
+        Me.colHeaTua.Name = "colHeaTua"
+        Me.colHeaQtot.Name = "colHeaQtot"
+        Me.colHeaQsen.Name = "colHeaQsen"
+        Me.colHeaDeum.Name = "colHeaDeum"
+        Me.colHeaTwi.Name = "colHeaTwi"
+        Me.colHeaQW.Name = "colHeaQW"
+        Me.colHeaVW.Name = "colHeaVW"
+        Me.colHeaDPF.Name = "colHeaDPF"
+        Me.ColCollIn.Name = "ColCollIn"
+        Me.ColCollOut.Name = "ColCollOut"
+        Me.FrameType.Name = "FrameType"
+        Me.FrameThickness.Name = "FrameThickness"
+        Me.TubeType.Name = "TubeType"
+        Me.TubeThickness.Name = "TubeThickness"
+        Me.FinsType.Name = "FinsType"
+        Me.FinsThickness.Name = "FinsThickness"
+        Me.SupEst.Name = "SupEst"
+        Me.IntVol.Name = "IntVol"
+        Me.colProfLamDim.Name = "colProfLamDim"
+        Me.colTS.Name = "colTS"
+        Me.colLamin.Name = "colLamin"
+        '
+        'tabVer
+        '
+        Me.tabVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.tabEvapCondHeatCoolVer, Me.lswVer, Me.TextBox1, Me.TextBox2, Me.txtKappaEvapDPR, Me.txtKappaCondDPR, Me.Label1, Me.Label2, Me.lblVolInt, Me.ElementHost1})
+        Me.tabVer.Name = "tabVer"
+        Me.tabVer.Text = "Verification"
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Visible = False
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Visible = False
+        Me.txtKappaEvapDPR.Name = "txtKappaEvapDPR"
+        Me.txtKappaEvapDPR.Visible = False
+        Me.txtKappaCondDPR.Name = "txtKappaCondDPR"
+        Me.txtKappaCondDPR.Visible = False
+        Me.Label1.Name = "Label1"
+        Me.Label1.Visible = False
+        Me.Label2.Name = "Label2"
+        Me.Label2.Visible = False
+        Me.lblVolInt.Name = "lblVolInt"
+        Me.lblVolInt.Visible = False
+        Me.ElementHost1.Name = "ElementHost1"
+        Me.ElementHost1.Visible = False
+        '
+        'tabEvapCondHeatCoolVer
+        '
+        Me.tabEvapCondHeatCoolVer.TabPages.AddRange(New System.Windows.Forms.TabPage() {Me.tabEvapVer, Me.tabCondVer, Me.tabHeatVer, Me.tabCoolVer})
+        Me.tabEvapCondHeatCoolVer.Location = New System.Drawing.Point(3, 33)
+        Me.tabEvapCondHeatCoolVer.Name = "tabEvapCondHeatCoolVer"
+        Me.tabEvapCondHeatCoolVer.Size = New System.Drawing.Size(1186, 440)
+        Me.tabEvapCondHeatCoolVer.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        '
+        'tabEvapVer
+        '
+        Me.tabEvapVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbGeomTube, Me.grbGeomPattern, Me.grbFinsType, Me.grbFinsSpacing, Me.grbDimension, Me.grbAir, Me.grbRefrEvap, Me.cmdCalc, Me.cmdSendToPrinter, Me.cmdCopy, Me.cmdEnd})
+        Me.tabEvapVer.Name = "tabEvapVer"
+        Me.tabEvapVer.Text = "EVAP"
+        Me.cmdCalc.Location = New System.Drawing.Point(924, 218)
+        Me.cmdCalc.Name = "cmdCalc"
+        Me.cmdCalc.Size = New System.Drawing.Size(248, 40)
+        Me.cmdSendToPrinter.Location = New System.Drawing.Point(924, 295)
+        Me.cmdSendToPrinter.Name = "cmdSendToPrinter"
+        Me.cmdSendToPrinter.Size = New System.Drawing.Size(248, 30)
+        Me.cmdCopy.Location = New System.Drawing.Point(924, 331)
+        Me.cmdCopy.Name = "cmdCopy"
+        Me.cmdCopy.Size = New System.Drawing.Size(248, 30)
+        Me.cmdEnd.Location = New System.Drawing.Point(924, 367)
+        Me.cmdEnd.Name = "cmdEnd"
+        Me.cmdEnd.Size = New System.Drawing.Size(248, 30)
         '
         'grbGeomTube
         '
@@ -1496,6 +1449,12 @@ Partial Class obbeVik
         Me.cboRefr.Name = "cboRefr"
         Me.cboRefr.Size = New System.Drawing.Size(164, 21)
         '
+        'tabCondVer
+        '
+        Me.tabCondVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbRefrCond})
+        Me.tabCondVer.Name = "tabCondVer"
+        Me.tabCondVer.Text = "COND"
+        '
         'grbRefrCond
         '
         Me.grbRefrCond.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblMinCond, Me.lblMaxCond, Me.lblStepCond, Me.lblTcCond, Me.txtTcMin, Me.txtTcMax, Me.txtTcStep, Me.lblTeCond, Me.txtTe, Me.lblTsurCond, Me.txtTsurCond, Me.lblTsubCond, Me.txtTsubCond, Me.lblRefrCond, Me.cboRefrCond})
@@ -1551,6 +1510,12 @@ Partial Class obbeVik
         Me.cboRefrCond.Name = "cboRefrCond"
         Me.cboRefrCond.Size = New System.Drawing.Size(164, 21)
         '
+        'tabHeatVer
+        '
+        Me.tabHeatVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbWater})
+        Me.tabHeatVer.Name = "tabHeatVer"
+        Me.tabHeatVer.Text = "HEAT"
+        '
         'grbWater
         '
         Me.grbWater.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblWaterMin, Me.lblWaterMax, Me.lblWaterStep, Me.lblTwi, Me.txtTwiMin, Me.txtTwiMax, Me.txtTwiStep, Me.cboTuwFlowVel, Me.txtTuwFlowVelMin, Me.txtTuwFlowVelMax, Me.txtTuwFlowVelStep, Me.lblGlycol, Me.txtGli})
@@ -1600,6 +1565,12 @@ Partial Class obbeVik
         Me.txtGli.Name = "txtGli"
         Me.txtGli.Size = New System.Drawing.Size(52, 20)
         '
+        'tabCoolVer
+        '
+        Me.tabCoolVer.Controls.AddRange(New System.Windows.Forms.Control() {Me.grbWaterCool})
+        Me.tabCoolVer.Name = "tabCoolVer"
+        Me.tabCoolVer.Text = "COOL"
+        '
         'grbWaterCool
         '
         Me.grbWaterCool.Controls.AddRange(New System.Windows.Forms.Control() {Me.lblTwiCollMin, Me.lblTwiCoolMax, Me.lblTwiCoolStep, Me.lblTwiCool, Me.txtTwiCoolMin, Me.txtTwiCoolMax, Me.txtTwiCoolStep, Me.cboTuwFlowVelCool, Me.txtTuwFlowVelCoolMin, Me.txtTuwFlowVelCoolMax, Me.txtTuwFlowVelCoolStep, Me.lblGliCool, Me.txtGliCool})
@@ -1648,18 +1619,47 @@ Partial Class obbeVik
         Me.txtGliCool.Location = New System.Drawing.Point(120, 84)
         Me.txtGliCool.Name = "txtGliCool"
         Me.txtGliCool.Size = New System.Drawing.Size(52, 20)
-        Me.cmdCalc.Location = New System.Drawing.Point(924, 218)
-        Me.cmdCalc.Name = "cmdCalc"
-        Me.cmdCalc.Size = New System.Drawing.Size(248, 40)
-        Me.cmdSendToPrinter.Location = New System.Drawing.Point(924, 295)
-        Me.cmdSendToPrinter.Name = "cmdSendToPrinter"
-        Me.cmdSendToPrinter.Size = New System.Drawing.Size(248, 30)
-        Me.cmdCopy.Location = New System.Drawing.Point(924, 331)
-        Me.cmdCopy.Name = "cmdCopy"
-        Me.cmdCopy.Size = New System.Drawing.Size(248, 30)
-        Me.cmdEnd.Location = New System.Drawing.Point(924, 367)
-        Me.cmdEnd.Name = "cmdEnd"
-        Me.cmdEnd.Size = New System.Drawing.Size(248, 30)
+        '
+        'lswVer
+        '
+        Me.lswVer.Location = New System.Drawing.Point(3, 477)
+        Me.lswVer.Name = "lswVer"
+        Me.lswVer.Size = New System.Drawing.Size(1186, 266)
+        Me.lswVer.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lswVer.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.Price, Me.QairE, Me.VairE, Me.DpaE, Me.TiaE, Me.HiaE, Me.TuaE, Me.HuaE, Me.QtotE, Me.QsenE, Me.TevaE, Me.TsurE, Me.TconE, Me.TsubE, Me.QrefE, Me.DpfE, Me.CollIn, Me.CollOut, Me.colFrameType, Me.colFrameThickness, Me.colTubeType, Me.colTubeThickness, Me.colFinsType, Me.colFinsThickness, Me.colSE, Me.colVI, Me.colProfLam, Me.colLaminVer, Me.colAlfaI, Me.colAlfaE, Me.Deum})
+        Me.lswVer.FullRowSelect = True
+        Me.lswVer.View = System.Windows.Forms.View.Details
+        Me.Price.Name = "Price"
+        Me.QairE.Name = "QairE"
+        Me.VairE.Name = "VairE"
+        Me.DpaE.Name = "DpaE"
+        Me.TiaE.Name = "TiaE"
+        Me.HiaE.Name = "HiaE"
+        Me.TuaE.Name = "TuaE"
+        Me.HuaE.Name = "HuaE"
+        Me.QtotE.Name = "QtotE"
+        Me.QsenE.Name = "QsenE"
+        Me.TevaE.Name = "TevaE"
+        Me.TsurE.Name = "TsurE"
+        Me.TconE.Name = "TconE"
+        Me.TsubE.Name = "TsubE"
+        Me.QrefE.Name = "QrefE"
+        Me.DpfE.Name = "DpfE"
+        Me.CollIn.Name = "CollIn"
+        Me.CollOut.Name = "CollOut"
+        Me.colFrameType.Name = "colFrameType"
+        Me.colFrameThickness.Name = "colFrameThickness"
+        Me.colTubeType.Name = "colTubeType"
+        Me.colTubeThickness.Name = "colTubeThickness"
+        Me.colFinsType.Name = "colFinsType"
+        Me.colFinsThickness.Name = "colFinsThickness"
+        Me.colSE.Name = "colSE"
+        Me.colVI.Name = "colVI"
+        Me.colProfLam.Name = "colProfLam"
+        Me.colLaminVer.Name = "colLaminVer"
+        Me.colAlfaI.Name = "colAlfaI"
+        Me.colAlfaE.Name = "colAlfaE"
+        Me.Deum.Name = "Deum"
         '
         'obbeVik
         '
