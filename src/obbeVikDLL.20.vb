@@ -172,6 +172,104 @@ Partial Public Class obbeVikDLL
 
     End Function
 
+    'funzione che trova la pressione di saturazione (bar assoluti) partendo dalla temperatura
+
+    Private Function RPVapSat(t As Single, Refri As String) As Single
+
+        Dim PressMin As Single = 1.7
+        Dim PressMax As Single = 45
+        Dim TempK As Single = t + 273.15
+        Dim TempMin As Single
+        Dim PressInte As Single
+        Dim i As Integer
+
+        ' As in the siblings, a name with no matching Case leaves the result at 0.
+        Select Case Refri
+            ' DeltaT1 holds no data for these four. They use ln p = A - B / (t + C) fitted to
+            ' published saturation tables; for R448A and R452B the line runs through the dew point
+            ' at 1.01325 bar and the critical point (R448A -39.8 °C and 83.7 °C, 46.6 bar; R452B
+            ' -50.3 °C and 77.1 °C, 52.2 bar).
+            Case "R22"
+                RPVapSat = System.Math.Exp(9.7838 - 2047.17 / (t + 250.3))
+            Case "R448A"
+                RPVapSat = System.Math.Exp(11.0753 - 2581.4 / (t + 273.15))
+            Case "R452B"
+                RPVapSat = System.Math.Exp(10.8503 - 2415.1 / (t + 273.15))
+            Case "R744"
+                ' Above the critical point (31 °C) the fit goes on rising.
+                RPVapSat = System.Math.Exp(10.8846 - 2015.71 / (t + 274.95))
+            Case "1234yf", "1234ze", "R134a", "R152a", "R290", "R32", "R404A", "R407C", "R410A",
+                 "R449A", "R450A", "R454B", "R454C", "R507", "R513A", "R515B"
+                ' DeltaT1 gives the saturation temperature in K at a pressure in bar; it is inverted
+                ' here. Its fits hold from about PressMin up. Below that the curve goes on with ln p
+                ' linear in 1/T (Clausius-Clapeyron), with the slope DeltaT1 has between PressMin
+                ' and twice PressMin, so evaporating temperatures down to -45 °C stay sensible.
+                TempMin = DeltaT1(PressMin, Refri)
+                If TempK <= TempMin Then
+                    RPVapSat = PressMin * System.Math.Exp(System.Math.Log(2) * (1 / TempMin - 1 / TempK) / (1 / TempMin - 1 / DeltaT1(2 * PressMin, Refri)))
+                    Exit Function
+                End If
+                ' Bisection between PressMin and PressMax. Where a fit bends back below PressMax
+                ' (R404A above about 34 bar) the result stops rising but never falls.
+                For i = 1 To 30
+                    PressInte = (PressMin + PressMax) / 2
+                    If DeltaT1(PressInte, Refri) < TempK Then
+                        PressMin = PressInte
+                    Else
+                        PressMax = PressInte
+                    End If
+                Next i
+                RPVapSat = (PressMin + PressMax) / 2
+        End Select
+
+
+    End Function
+
+    'funzione che trova l'entalpia del liquido saturo integrando RCslq da 0 °C (200 kJ/kg a 0 °C)
+
+    Private Function REntLiq(t As Single, Refri As String) As Single
+
+        ' RCslq follows the data between TempMin and TempMax; outside that range the specific
+        ' heat is held at its value at the edge, so the enthalpy goes on in a straight line.
+        Dim TempMin As Single = -50
+        Dim TempMax As Single = 65
+        Dim Passo As Single = t / 20
+        Dim Somma As Single = 0
+        Dim Peso As Single
+        Dim i As Integer
+
+        Select Case Refri
+            Case "1234yf", "R152a", "R404A", "R410A", "R450A", "R454C", "R507", "R515B"
+            Case "1234ze", "R134a", "R22", "R290", "R513A"
+                TempMin = -20
+            Case "R32", "R407C", "R448A", "R449A", "R452B", "R454B"
+                TempMin = -5
+            Case "R744"
+                ' No liquid above the critical point (31 °C).
+                TempMin = -5
+                TempMax = 25
+            Case Else
+                ' An unknown name returns 0, as in the siblings.
+                Exit Function
+        End Select
+
+        ' Simpson's rule over 20 steps from 0 °C to t. R134a at 40 °C gives about 256.4.
+        For i = 0 To 20
+            If i = 0 Or i = 20 Then
+                Peso = 1
+            ElseIf i Mod 2 = 1 Then
+                Peso = 4
+            Else
+                Peso = 2
+            End If
+            Somma += Peso * RCslq(System.Math.Min(TempMax, System.Math.Max(TempMin, i * Passo)), Refri)
+        Next i
+
+        REntLiq = 200 + Somma * Passo / 3
+
+
+    End Function
+
     'funzione che trova la temperatura partendo dall'entalpia del vapore
     Private Function EntaMic(Enta As Single, Pres As Single, Refri As String, Te2 As Single) As Single
 
