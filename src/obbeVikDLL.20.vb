@@ -209,8 +209,8 @@ Partial Public Class obbeVikDLL
                     RPVapSat = PressMin * System.Math.Exp(System.Math.Log(2) * (1 / TempMin - 1 / TempK) / (1 / TempMin - 1 / DeltaT1(2 * PressMin, Refri)))
                     Exit Function
                 End If
-                ' Bisection between PressMin and PressMax. Where a fit bends back below PressMax
-                ' (R404A above about 34 bar) the result stops rising but never falls.
+                ' Bisection between PressMin and PressMax. Past the top of a fit that bends back below
+                ' PressMax (R404A near 67 °C) the result goes to PressMax, so it never falls.
                 For i = 1 To 30
                     PressInte = (PressMin + PressMax) / 2
                     If DeltaT1(PressInte, Refri) < TempK Then
