@@ -528,7 +528,7 @@ L0:
         ' In Visual Basic, comparing a String with Nothing also matches the empty string, so both
         ' an unassigned and a blank line take this branch.
         If LastProject = Nothing Then 'Il file LastCalc è vuoto
-            cboProjects.SelectedIndex = cboProjects.Items.Count
+            cboProjects.SelectedIndex = cboProjects.Items.Count - 1
         Else
             'Ricerca il progetto presente nella lista
             For m As Integer = 0 To cboProjects.Items.Count - 1
