@@ -294,6 +294,7 @@ Partial Public Class obbeVik
 
             ' The remaining dimensioning values are plain field copies into text boxes and
             ' selection indexes. They are set after the option handlers above have run.
+            txtFinThicknessDim.Text = aRecord.FinThicknessDim
             txtHDim.Text = aRecord.HDim
             txtLDim.Text = aRecord.LDim
             SelectedIndexMatDim = aRecord.flgMatDim
@@ -304,6 +305,7 @@ Partial Public Class obbeVik
             txtUiaDim.Text = aRecord.UiaDim
             SelectedIndexAirFlowVelDim = aRecord.flgAFVDim
             txtAirFlowVelDim.Text = aRecord.AFVDim
+            txtAltitudeDim.Text = aRecord.AltitudeDim
             SelectedIndexRefrDim = aRecord.flgRefrDim
             txtTeDim.Text = aRecord.TeDim
             txtTcDim.Text = aRecord.TcDim
@@ -381,7 +383,7 @@ Partial Public Class obbeVik
                 rb1200R_Click(sender, e)
             End If
 
-            rb1200S.Checked = aRecord.R1200
+            rb1200S.Checked = aRecord.F1200
             If rb1200S.Checked Then
                 rb1200S_Click(sender, e)
             End If
@@ -575,6 +577,7 @@ Partial Public Class obbeVik
             txtAirFlowVelMin.Text = aRecord.AFVmin
             txtAirFlowVelMax.Text = aRecord.AFVmax
             txtAirFlowVelStep.Text = aRecord.AFVstp
+            txtAltitude.Text = aRecord.Altitude
             SelectedIndexRefr = aRecord.flgRefr
             txtTeMin.Text = aRecord.TeMin
             txtTeMax.Text = aRecord.TeMax

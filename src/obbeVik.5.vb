@@ -125,7 +125,7 @@ Partial Public Class obbeVik
             If rb1200RDim.Checked Then rb1200Rdim_Click(Me, New System.EventArgs())
 
 
-            rb1200SDim.Checked = SearchedProject.R1200Dim <> 0
+            rb1200SDim.Checked = SearchedProject.F1200Dim <> 0
             If rb1200SDim.Checked Then rb1200Sdim_Click(Me, New System.EventArgs())
 
             rb2017Dim.Checked = SearchedProject.G2017Dim <> 0
@@ -321,7 +321,7 @@ Partial Public Class obbeVik
             If rb1200R.Checked Then rb1200R_Click(Me, New System.EventArgs())
 
 
-            rb1200S.Checked = SearchedProject.R1200 <> 0
+            rb1200S.Checked = SearchedProject.F1200 <> 0
             If rb1200S.Checked Then rb1200S_Click(Me, New System.EventArgs())
 
             rb2017.Checked = SearchedProject.G2017 <> 0
@@ -487,6 +487,7 @@ Partial Public Class obbeVik
 ' L0 is reached both after a normal load and after a failure. Resume Next lets FileClose pass even
 ' when file 1 was never opened.
 L0:
+            On Error GoTo -1 ' ends the handling of a failure, so that Resume Next below catches again
             On Error Resume Next
             FileClose(1)
 

@@ -14,7 +14,7 @@ Public Class ProjectTests
     ' Removes only the data files these tests create (never the licence file).
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each name In DataFiles
-            File.Delete(Path.Combine(Global.obbeVik.main.Path, name))
+            File.Delete(System.IO.Path.Combine(Global.obbeVik.main.Path, name))
         Next
     End Sub
 
@@ -91,7 +91,7 @@ Public Class ProjectTests
 
         Enter(f, "Zeta", "10", "300", True, 3)
         Run(f, "SaveDataOfLastCalc")
-        File.WriteAllText(Path.Combine(Global.obbeVik.main.Path, "obbeVikLASTCALC6.DAT"), vbCrLf)
+        File.WriteAllText(System.IO.Path.Combine(Global.obbeVik.main.Path, "obbeVikLASTCALC6.DAT"), vbCrLf)
         Dim g = Start()
         Shows(g, "Zeta", "10", "300", True, 3)
     End Sub
