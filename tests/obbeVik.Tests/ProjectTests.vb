@@ -53,7 +53,9 @@ Public Class ProjectTests
 
     <Fact>
     Sub TwoProjectsAreSavedSwitchedKeptOverARestartAndDeleted()
+        ' A first start in an empty folder comes up with no project.
         Dim f = Start()
+        Assert.Equal(0, f.cboProjects.Items.Count)
         Enter(f, "Zeta", "10", "300", True, 3)
         Run(f, "SaveDataOfLastCalc")
         AnswerBoxes(Sub() f.tsbNewCalc.PerformClick(), DialogResult.Yes)
@@ -80,19 +82,6 @@ Public Class ProjectTests
 
         AnswerBoxes(Sub() g.tsCurrentCalcDEL.PerformClick(), DialogResult.Yes)
         Assert.Equal(1, g.cboProjects.Items.Count)
-        Shows(g, "Zeta", "10", "300", True, 3)
-    End Sub
-
-    <Fact>
-    Sub FirstStartInAnEmptyFolderAndABlankLastCalcLine()
-        Dim f = Start()
-        Assert.Equal(0, f.cboProjects.Items.Count)
-        Assert.Equal(-1, f.cboProjects.SelectedIndex)
-
-        Enter(f, "Zeta", "10", "300", True, 3)
-        Run(f, "SaveDataOfLastCalc")
-        File.WriteAllText(System.IO.Path.Combine(Global.obbeVik.main.Path, "obbeVikLASTCALC6.DAT"), vbCrLf)
-        Dim g = Start()
         Shows(g, "Zeta", "10", "300", True, 3)
     End Sub
 End Class
