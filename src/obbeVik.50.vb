@@ -1,0 +1,78 @@
+Option Compare Text
+
+Partial Public Class obbeVik
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' The shortcut keys of the help list (tsdReleaseHistory_Click), each joined to the Sub that
+    ''' already does the job. CTRL+A, CTRL+Z and CTRL+Q work only with WithDimension, as the list
+    ''' shows them only then. Any other key goes on as usual.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        Select Case keyData
+            Case Keys.Escape
+                ' Closes the help list if open, otherwise stops a running dimensioning at its next row count.
+                If lstReleaseHistory.Visible Then lstReleaseHistory.Visible = False Else UscitaCalcoloDim = True
+            Case Keys.F1
+                tsdReleaseHistory_Click(tsdReleaseHistory, EventArgs.Empty)
+            Case Keys.F2
+                ' The calculation of the tab on show, only when its button is enabled.
+                If tabDimVer.SelectedTab Is tabDim Then
+                    If cmdCalcDim.Enabled Then cmdCalcDim_Click(cmdCalcDim, EventArgs.Empty)
+                ElseIf cmdCalc.Enabled Then
+                    cmdCalc_Click(cmdCalc, EventArgs.Empty)
+                End If
+            Case Keys.F12
+                tsmSetupCalcolatrice_Click(tsmSetupCalcolatrice, EventArgs.Empty)
+            Case Keys.Control Or Keys.L
+                tsmSetupPrintLegend_Click(tsmSetupPrintLegend, EventArgs.Empty)
+            Case Keys.Control Or Keys.A, Keys.Control Or Keys.Z
+                If Not WithDimension Then Return MyBase.ProcessCmdKey(msg, keyData)
+                ' Each enabled spacing not yet as wanted is clicked, so its own Click handler runs.
+                For Each cb As CheckBox In grbFinsSpacingDim.Controls.OfType(Of CheckBox)().ToList()
+                    If cb.Enabled And cb.Checked <> (keyData = (Keys.Control Or Keys.A)) Then InvokeOnClick(cb, EventArgs.Empty)
+                Next
+            Case Keys.Control Or Keys.Q
+                If Not WithDimension Or lswDim.SelectedItems.Count = 0 Then Return MyBase.ProcessCmdKey(msg, keyData)
+                CopyDimRowToVer(lswDim.SelectedItems(0))
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
+        End Select
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' CTRL+Q: the selected dimensioning row goes into the verification inputs, on the same type
+    ''' tab. Tube, pattern and fin type are the dimensioning choices, then the spacing of the row
+    ''' (FS "2.1" is rb21), each clicked in that order so its own handler runs; rows, circuits and
+    ''' unused tubes come from the row, the other inputs from the dimensioning ones. A single
+    ''' dimensioning value becomes both ends of the verification range.
+    ''' </summary>
+    Private Sub CopyDimRowToVer(row As ListViewItem)
+        tabDimVer.SelectedIndex = 1
+        tabEvapCondHeatCoolVer.SelectedIndex = tabEvapCondHeatCoolDim.SelectedIndex
+        tabDimVer_Click(tabDimVer, EventArgs.Empty)
+        For Each rb As RadioButton In {grbGeomTubeDim, grbGeomPatternDim, grbFinsTypeDim}.SelectMany(Function(g) g.Controls.OfType(Of RadioButton)()).Where(Function(r) r.Checked).ToList()
+            InvokeOnClick(Controls.Find(Strings.Left(rb.Name, Len(rb.Name) - 3), True)(0), EventArgs.Empty)
+        Next
+        InvokeOnClick(Controls.Find("rb" & Replace(Replace(row.SubItems(3).Text, ".", ""), ",", ""), True)(0), EventArgs.Empty)
+        txtRow.Text = row.SubItems(2).Text : txtCirc.Text = row.SubItems(4).Text : txtUnusedTube.Text = row.SubItems(27).Text
+        txtH.Text = txtHDim.Text : txtL.Text = txtLDim.Text : txtFinThicknessVerify.Text = txtFinThicknessDim.Text
+        cboMat.SelectedIndex = cboMatDim.SelectedIndex : txtAltitude.Text = txtAltitudeDim.Text
+        txtTiaMin.Text = txtTiaDim.Text : txtTiaMax.Text = txtTiaDim.Text : txtUiaMin.Text = txtUiaDim.Text : txtUiaMax.Text = txtUiaDim.Text
+        cboAirFlowVel.SelectedIndex = cboAirFlowVelDim.SelectedIndex : txtAirFlowVelMin.Text = txtAirFlowVelDim.Text : txtAirFlowVelMax.Text = txtAirFlowVelDim.Text
+        'EVAP
+        cboRefr.SelectedIndex = cboRefrDim.SelectedIndex : txtTeMin.Text = txtTeDim.Text : txtTeMax.Text = txtTeDim.Text
+        txtTc.Text = txtTcDim.Text : txtTsur.Text = txtTsurDim.Text : txtTsub.Text = txtTsubDim.Text
+        'COND
+        cboRefrCond.SelectedIndex = cboRefrCondDim.SelectedIndex : txtTcMin.Text = txtTcCondDim.Text : txtTcMax.Text = txtTcCondDim.Text
+        txtTe.Text = txtTeCondDim.Text : txtTsurCond.Text = txtTsurCondDim.Text : txtTsubCond.Text = txtTsubCondDim.Text
+        'HEAT
+        txtTwiMin.Text = txtTwiDim.Text : txtTwiMax.Text = txtTwiDim.Text : txtGli.Text = txtGliDim.Text
+        cboTuwFlowVel.SelectedIndex = cboTwuFlowVelDim.SelectedIndex : txtTuwFlowVelMin.Text = txtTwuFlowVelDim.Text : txtTuwFlowVelMax.Text = txtTwuFlowVelDim.Text
+        'COOL
+        txtTwiCoolMin.Text = txtTwiCoolDim.Text : txtTwiCoolMax.Text = txtTwiCoolDim.Text : txtGliCool.Text = txtGliCoolDim.Text
+        cboTuwFlowVelCool.SelectedIndex = cboTwuFlowVelCoolDim.SelectedIndex : txtTuwFlowVelCoolMin.Text = txtTwuFlowVelCoolDim.Text : txtTuwFlowVelCoolMax.Text = txtTwuFlowVelCoolDim.Text
+    End Sub
+
+End Class
