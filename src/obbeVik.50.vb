@@ -1,5 +1,3 @@
-Option Compare Text
-
 Partial Public Class obbeVik
     Inherits System.Windows.Forms.Form
 
@@ -33,8 +31,10 @@ Partial Public Class obbeVik
                     If cb.Enabled And cb.Checked <> (keyData = (Keys.Control Or Keys.A)) Then InvokeOnClick(cb, EventArgs.Empty)
                 Next
             Case Keys.Control Or Keys.Q
-                If Not WithDimension Or lswDim.SelectedItems.Count = 0 Then Return MyBase.ProcessCmdKey(msg, keyData)
-                CopyDimRowToVer(lswDim.SelectedItems(0))
+                ' The first selected row, found as cmdCopyDim_Click finds them.
+                Dim row As ListViewItem = lswDim.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Selected)
+                If Not WithDimension Or row Is Nothing Then Return MyBase.ProcessCmdKey(msg, keyData)
+                CopyDimRowToVer(row)
             Case Else
                 Return MyBase.ProcessCmdKey(msg, keyData)
         End Select

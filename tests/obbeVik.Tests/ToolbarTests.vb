@@ -33,7 +33,7 @@ Public Class ToolbarTests
         f.tsdInfo.PerformClick()
         Dim info = Application.OpenForms.OfType(Of Global.obbeVik.frmInfo)().Single()
         Try
-            Assert.Equal(Application.ProductName & "  " & Application.ProductVersion, info.lblName.Text)
+            Assert.Equal("obbeVik  " & info.GetType().Assembly.GetName().Version.ToString(), info.lblName.Text)
             Assert.NotNull(info.picLogo.Image)
         Finally
             info.Close()
@@ -119,7 +119,7 @@ Public Class ToolbarTests
         Assert.True(Press(f, Keys.Control Or Keys.Q))
         Assert.Same(f.tabVer, f.tabDimVer.SelectedTab)
         Assert.Same(f.tabEvapVer, f.tabEvapCondHeatCoolVer.SelectedTab)
-        Assert.True(f.rb0952L.Checked And f.rb2522.Checked And f.rbA.Checked And f.rb21.Checked)
+        Assert.Equal({True, True, True, True}, {f.rb0952L.Checked, f.rb2522.Checked, f.rbA.Checked, f.rb21.Checked})
         Assert.True(f.cmdCalc.Enabled)
         Assert.Equal({"4", "6", "1", "500", "1200", "12", "12", "-8", "-8"},
                      {f.txtRow.Text, f.txtCirc.Text, f.txtUnusedTube.Text, f.txtH.Text, f.txtL.Text, f.txtTiaMin.Text, f.txtTiaMax.Text, f.txtTeMin.Text, f.txtTeMax.Text})
