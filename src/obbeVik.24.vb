@@ -21,7 +21,7 @@ Partial Public Class obbeVik
         Dim Ste As Single = 0
         Dim FinPitch As Single = 0
         Dim NcminDPR, N1, NeOld As Integer
-        Dim ResPrice As Integer = 0
+        Dim ResPrice As Single = 0
         Dim TubesPerRow_str As String = Nothing
         Dim FinThickness_str As String = Nothing
         Dim FinPitch_str As String = Nothing
