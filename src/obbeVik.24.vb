@@ -108,9 +108,9 @@ Partial Public Class obbeVik
 
                 Dim SteStd As Single = 0
                 Dim RispostaSpessore As Integer = 0
-                GetGeometricCharacteristics(Geometry, Dpa, Dpc, Geom, Dpr)
+                GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr, TubeDim)
 
-                SteStd = SetFinSpacingStd(Geom, Fins, CcrLoop, 0)
+                SteStd = SetFinSpacingStd(Geom, FinsDim, CcrLoop, 0)
 
                 ' A No answer replaces the entered thickness with the standard one, and Yes keeps
                 ' the entered value. Neither answer cancels the run. If the language Tag matches
@@ -149,7 +149,7 @@ Partial Public Class obbeVik
         Next
 
         lswDim.Items.Clear()
-        GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr)
+        GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr, TubeDim)
 
         NrMin = 1
         ' The buttons are disabled because DoEvents inside the loop keeps the form live; otherwise

@@ -151,10 +151,10 @@ Partial Public Class obbeVik
 
                 Dim FinSpacingSTD As Single = 0
                 Dim Code As Integer = 0
-                ' This check uses Geometry. The sizing below calls GetGeometricCharacteristics
-                ' again with GeometryDim.
-                GetGeometricCharacteristics(Geometry, A1, TubesPerFeetTubes, Geom, RowStep)
-                FinSpacingSTD = SetFinSpacingStd(Geom, Fins, Kappa, 0)
+                ' This check uses the sizing tab's pattern, tube and fin type, as the sizing
+                ' below does.
+                GetGeometricCharacteristics(GeometryDim, A1, TubesPerFeetTubes, Geom, RowStep, TubeDim)
+                FinSpacingSTD = SetFinSpacingStd(Geom, FinsDim, Kappa, 0)
 
                 ' This prompts only when the entered thickness exceeds the standard one. An empty
                 ' or non-numeric box gives 0 through Val and never prompts.
@@ -189,7 +189,7 @@ Partial Public Class obbeVik
         ' Rows from the previous run are dropped, so Trovato reflects only this run.
         lswDim.Items.Clear()
 
-        GetGeometricCharacteristics(GeometryDim, A1, TubesPerFeetTubes, Geom, RowStep)
+        GetGeometricCharacteristics(GeometryDim, A1, TubesPerFeetTubes, Geom, RowStep, TubeDim)
 
         j = 1
 

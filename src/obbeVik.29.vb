@@ -136,9 +136,9 @@ Partial Public Class obbeVik
                 Dim FinSpacingCheck As Single = 0
                 Dim Answer As Integer = 0
 
-                GetGeometricCharacteristics(Geometry, InterasseTub, EspAltTub, Geom, A1)
+                GetGeometricCharacteristics(GeometryDim, InterasseTub, EspAltTub, Geom, A1, TubeDim)
 
-                FinSpacingCheck = SetFinSpacingStd(Geom, Fins, PassoAltT, 0)
+                FinSpacingCheck = SetFinSpacingStd(Geom, FinsDim, PassoAltT, 0)
 
                 ' The user is asked only when the entered value is above the standard. Answering
                 ' No writes the standard back to the text box, and the search later reads that box
@@ -168,7 +168,7 @@ Partial Public Class obbeVik
         ' GetGeometricCharacteristics returns the geometry of the selected coil: InterasseTub
         ' divides H into tubes per row, EspAltTub bounds the row count, and A1 enters the frame
         ' depth.
-        GetGeometricCharacteristics(GeometryDim, InterasseTub, EspAltTub, Geom, A1)
+        GetGeometricCharacteristics(GeometryDim, InterasseTub, EspAltTub, Geom, A1, TubeDim)
 
         ' Buttons are disabled for the run and re-enabled at the end, and that end is also reached
         ' when the user stops early.

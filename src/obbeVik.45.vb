@@ -342,19 +342,19 @@ Partial Public Class obbeVik
     End Sub
 
     ''' <summary>
-    ''' The Geometry and Geom parameters hide the class fields of the same name, while Tube is read
-    ''' from the class field. A Geometry with no matching case leaves every ByRef output as the
+    ''' The Geometry and Geom parameters hide the class fields of the same name. The tube is TubeSel
+    ''' when given (the Dimensioning tab passes TubeDim), else the class field Tube. A Geometry with no matching case leaves every ByRef output as the
     ''' caller passed it. When only Tube fails to match, PASSOT and Rmax are still set, but Geom and
     ''' PassoRanghi keep their old values.
     ''' </summary>
-    Private Sub GetGeometricCharacteristics(Geometry As String, ByRef PASSOT As Single, ByRef Rmax As Single, ByRef Geom As String, ByRef PassoRanghi As Single)
+    Private Sub GetGeometricCharacteristics(Geometry As String, ByRef PASSOT As Single, ByRef Rmax As Single, ByRef Geom As String, ByRef PassoRanghi As Single, Optional TubeSel As String = Nothing)
         ' Option Compare Text makes these string cases match without regard to case, so "05r"
         ' selects the same entry as "05R".
         Select Case Geometry
             Case "17"
                 PASSOT = 20
                 Rmax = 12
-                Select Case Tube
+                Select Case If(TubeSel, Tube)
                     Case "05"
                         Geom = "0517"
                         PassoRanghi = 17.32
@@ -365,7 +365,7 @@ Partial Public Class obbeVik
             Case "22"
                 PASSOT = 25
                 Rmax = 24
-                Select Case Tube
+                Select Case If(TubeSel, Tube)
                     Case "07"
                         Geom = "0722"
                         PassoRanghi = 21.65
@@ -388,7 +388,7 @@ Partial Public Class obbeVik
             Case "12"
                 PASSOT = 25
                 Rmax = 24
-                Select Case Tube
+                Select Case If(TubeSel, Tube)
                     Case "10"
                         Geom = "2512"
                         PassoRanghi = 12.5
@@ -399,7 +399,7 @@ Partial Public Class obbeVik
             Case "25"
                 PASSOT = 25
                 Rmax = 24
-                Select Case Tube
+                Select Case If(TubeSel, Tube)
                     Case "10"
                         Geom = "2525"
                         PassoRanghi = 25
@@ -410,7 +410,7 @@ Partial Public Class obbeVik
             Case "26"
                 PASSOT = 30
                 Rmax = 24
-                Select Case Tube
+                Select Case If(TubeSel, Tube)
                     Case "10"
                         Geom = "1026"
                         PassoRanghi = 26
@@ -427,7 +427,7 @@ Partial Public Class obbeVik
             Case "35"
                 PASSOT = 40
                 Rmax = 24
-                Select Case Tube
+                Select Case If(TubeSel, Tube)
                     Case "12"
                         Geom = "1235"
                         PassoRanghi = 35

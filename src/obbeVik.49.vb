@@ -88,7 +88,7 @@ Partial Public Class obbeVik
 
                 Dim SteStd As Single = 0
                 Dim RispostaSpessore As Integer = 0
-                GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr)
+                GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr, TubeDim)
 
                 SteStd = SetFinSpacingStd(Geom, FinsDim, CcrLoop, 0)
 
@@ -119,7 +119,7 @@ Partial Public Class obbeVik
         Next
 
         lswDim.Items.Clear()
-        GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr)
+        GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr, TubeDim)
 
         cmdEndDim.Enabled = False
         cmdCalcDim.Enabled = False

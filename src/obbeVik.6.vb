@@ -96,9 +96,9 @@ Partial Public Class obbeVik
                     lswDim.Columns.Item(1).Text = "Designation"
                     lswDim.Columns.Item(1).Width = 190
                 End If
-                ' The evaporator layout puts the refrigerant columns at 13 to 16 and the hidden
-                ' CollIn to colTS columns at 17 to 28. Condenser and heating shift these one index
-                ' lower (16 to 27), and cooling uses the evaporator positions. Any code that reads
+                ' The evaporator layout puts the refrigerant columns at 12 to 15 (its rows carry no
+                ' dehumidification value) and the hidden CollIn to colTS columns at 16 to 27, as
+                ' condenser, heating and cooling do. Any code that reads
                 ' or writes subitems by index must follow the layout of the current CalcTypeDim.
                 lswDim.Columns.Item(2).Text = "NR"
                 lswDim.Columns.Item(2).Width = 35
@@ -123,45 +123,45 @@ Partial Public Class obbeVik
                 lswDim.Columns.Item(10).Width = 65
                 lswDim.Columns.Item(11).Text = "QSEN(kW)"
                 lswDim.Columns.Item(11).Width = 65
-                lswDim.Columns.Item(12).Text = "DEUM(l/h)"
+                lswDim.Columns.Item(12).Text = "TE/TS(°C/K)"
                 lswDim.Columns.Item(12).Width = 85
-                lswDim.Columns.Item(13).Text = "TE/TS(°C/K)"
+                lswDim.Columns.Item(13).Text = "TC/TU(°C/K)"
                 lswDim.Columns.Item(13).Width = 85
-                lswDim.Columns.Item(14).Text = "TC/TU(°C/K)"
-                lswDim.Columns.Item(14).Width = 85
+                lswDim.Columns.Item(14).Text = "QR(kg/h)"
+                lswDim.Columns.Item(14).Width = 70
 
-                lswDim.Columns.Item(15).Text = "QR(kg/h)"
-                lswDim.Columns.Item(15).Width = 70
-                lswDim.Columns.Item(16).Text = "DPR(KPa)"
-                lswDim.Columns.Item(16).Width = 88
+                lswDim.Columns.Item(15).Text = "DPR(KPa)"
+                lswDim.Columns.Item(15).Width = 88
+                lswDim.Columns.Item(16).Text = "CollIn"
+                lswDim.Columns.Item(16).Width = 0
                 ' Width 0 keeps these columns, and their subitems in each row, in the list while
                 ' hiding them from view.
-                lswDim.Columns.Item(17).Text = "CollIn"
+                lswDim.Columns.Item(17).Text = "CollOut"
                 lswDim.Columns.Item(17).Width = 0
-                lswDim.Columns.Item(18).Text = "CollOut"
+                lswDim.Columns.Item(18).Text = "FrameType"
                 lswDim.Columns.Item(18).Width = 0
-                lswDim.Columns.Item(19).Text = "FrameType"
+                lswDim.Columns.Item(19).Text = "FrameThickness"
                 lswDim.Columns.Item(19).Width = 0
-                lswDim.Columns.Item(20).Text = "FrameThickness"
+                lswDim.Columns.Item(20).Text = "TubeType"
                 lswDim.Columns.Item(20).Width = 0
-                lswDim.Columns.Item(21).Text = "TubeType"
+                lswDim.Columns.Item(21).Text = "TubeThickness"
                 lswDim.Columns.Item(21).Width = 0
-                lswDim.Columns.Item(22).Text = "TubeThickness"
+                lswDim.Columns.Item(22).Text = "FinsType"
                 lswDim.Columns.Item(22).Width = 0
-                lswDim.Columns.Item(23).Text = "FinsType"
-                lswDim.Columns.Item(23).Width = 0
-                ' Among columns 17 to 28 only the fin-thickness column is given a width.
-                lswDim.Columns.Item(24).Text = "F.th.(mm)"
-                ' Visible widths on this tab add to 1379 pixels, whichever way P_enabled is set.
-                ' The cooling tab also totals 1379, heating 1349 and the condenser 1294.
-                lswDim.Columns.Item(24).Width = 75
-                lswDim.Columns.Item(25).Text = "SE"
+                lswDim.Columns.Item(23).Text = "F.th.(mm)"
+                lswDim.Columns.Item(23).Width = 75
+                ' Among columns 16 to 27 only the fin-thickness column is given a width.
+                lswDim.Columns.Item(24).Text = "SE"
+                ' Visible widths on this tab add to 1294 pixels, whichever way P_enabled is set.
+                ' The cooling tab and the condenser also total 1294, heating 1349.
+                lswDim.Columns.Item(24).Width = 0
+                lswDim.Columns.Item(25).Text = "VI"
                 lswDim.Columns.Item(25).Width = 0
-                lswDim.Columns.Item(26).Text = "VI"
+                lswDim.Columns.Item(26).Text = "colProfLam"
                 lswDim.Columns.Item(26).Width = 0
-                lswDim.Columns.Item(27).Text = "colProfLam"
+                lswDim.Columns.Item(27).Text = "colTS"
                 lswDim.Columns.Item(27).Width = 0
-                lswDim.Columns.Item(28).Text = "colTS"
+                lswDim.Columns.Item(28).Text = ""
                 lswDim.Columns.Item(28).Width = 0
                 lswDim.Columns.Item(29).Text = ""
                 lswDim.Columns.Item(29).Width = 0
@@ -244,7 +244,7 @@ Partial Public Class obbeVik
                 lswDim.Columns.Item(7).Text = "DPA(Pa)"
                 lswDim.Columns.Item(7).Width = 60
                 ' Condenser and heating air columns carry temperature only, so they show no
-                ' humidity, sensible load or dehumidification columns.
+                ' humidity or sensible load columns.
                 lswDim.Columns.Item(8).Text = "TAI(°C)"
                 lswDim.Columns.Item(8).Width = 95
                 lswDim.Columns.Item(9).Text = "TAO(°C)"
@@ -252,7 +252,7 @@ Partial Public Class obbeVik
                 lswDim.Columns.Item(10).Text = "QTOT(kW)"
                 lswDim.Columns.Item(10).Width = 86
                 ' Condensing temperature comes before evaporating temperature here, the reverse of
-                ' the evaporator order at 13 and 14.
+                ' the evaporator order at 12 and 13.
                 lswDim.Columns.Item(11).Text = "TC/TU(°C/K)"
                 lswDim.Columns.Item(11).Width = 107
                 lswDim.Columns.Item(12).Text = "TE/TS(°C/K)"
@@ -261,8 +261,8 @@ Partial Public Class obbeVik
                 lswDim.Columns.Item(13).Width = 70
                 lswDim.Columns.Item(14).Text = "DPR(KPa)"
                 lswDim.Columns.Item(14).Width = 88
-                ' Column 15 is left blank and hidden, which moves the shared hidden columns one
-                ' place earlier than on the evaporator tab.
+                ' Column 15 is left blank and hidden, so the shared hidden columns start at 16 as
+                ' on the evaporator tab.
                 lswDim.Columns.Item(15).Text = ""
                 lswDim.Columns.Item(15).Width = 0
                 lswDim.Columns.Item(16).Text = "CollIn"
@@ -417,8 +417,7 @@ Partial Public Class obbeVik
                 lswDim.Columns.Item(26).Width = 0
                 lswDim.Columns.Item(27).Text = "colTS"
                 lswDim.Columns.Item(27).Width = 0
-                ' Heating shows Lamin at 28. Cooling has it at 29 because its shared hidden
-                ' columns sit one index later.
+                ' Heating and cooling show Lamin at 28, after the shared hidden columns.
                 lswDim.Columns.Item(28).Text = "Lamin"
                 lswDim.Columns.Item(28).Width = 55
                 lswDim.Columns.Item(29).Text = ""
@@ -510,45 +509,46 @@ Partial Public Class obbeVik
                 lswDim.Columns.Item(10).Width = 65
                 lswDim.Columns.Item(11).Text = "QSEN(kW)"
                 lswDim.Columns.Item(11).Width = 65
-                lswDim.Columns.Item(12).Text = "DEUM(l/h)"
+                ' Water columns follow the humidity and sensible load columns (the rows carry no
+                ' dehumidification value), filling 12 to 15 as the refrigerant columns do on the
+                ' evaporator tab.
+                lswDim.Columns.Item(12).Text = "TWI/TWO(°C)"
                 lswDim.Columns.Item(12).Width = 85
-                ' Water columns follow the humidity, sensible load and dehumidification columns,
-                ' filling 13 to 16 as the refrigerant columns do on the evaporator tab.
-                lswDim.Columns.Item(13).Text = "TWI/TWO(°C)"
-                lswDim.Columns.Item(13).Width = 85
-                lswDim.Columns.Item(14).Text = "QW(l/h)"
-                lswDim.Columns.Item(14).Width = 65
-                lswDim.Columns.Item(15).Text = "VW(m/s)"
-                lswDim.Columns.Item(15).Width = 55
-                lswDim.Columns.Item(16).Text = "DPW(KPa)"
-                lswDim.Columns.Item(16).Width = 78
-                lswDim.Columns.Item(17).Text = "CollIn"
+                lswDim.Columns.Item(13).Text = "QW(l/h)"
+                lswDim.Columns.Item(13).Width = 65
+                lswDim.Columns.Item(14).Text = "VW(m/s)"
+                lswDim.Columns.Item(14).Width = 55
+                lswDim.Columns.Item(15).Text = "DPW(KPa)"
+                lswDim.Columns.Item(15).Width = 78
+                lswDim.Columns.Item(16).Text = "CollIn"
+                lswDim.Columns.Item(16).Width = 0
+                lswDim.Columns.Item(17).Text = "CollOut"
                 lswDim.Columns.Item(17).Width = 0
-                lswDim.Columns.Item(18).Text = "CollOut"
+                lswDim.Columns.Item(18).Text = "FrameType"
                 lswDim.Columns.Item(18).Width = 0
-                lswDim.Columns.Item(19).Text = "FrameType"
+                lswDim.Columns.Item(19).Text = "FrameThickness"
                 lswDim.Columns.Item(19).Width = 0
-                lswDim.Columns.Item(20).Text = "FrameThickness"
+                lswDim.Columns.Item(20).Text = "TubeType"
                 lswDim.Columns.Item(20).Width = 0
-                lswDim.Columns.Item(21).Text = "TubeType"
+                lswDim.Columns.Item(21).Text = "TubeThickness"
                 lswDim.Columns.Item(21).Width = 0
-                lswDim.Columns.Item(22).Text = "TubeThickness"
+                lswDim.Columns.Item(22).Text = "FinsType"
                 lswDim.Columns.Item(22).Width = 0
-                lswDim.Columns.Item(23).Text = "FinsType"
-                lswDim.Columns.Item(23).Width = 0
-                lswDim.Columns.Item(24).Text = "F.th.(mm)"
-                lswDim.Columns.Item(24).Width = 70
-                lswDim.Columns.Item(25).Text = "SE"
+                lswDim.Columns.Item(23).Text = "F.th.(mm)"
+                lswDim.Columns.Item(23).Width = 70
+                lswDim.Columns.Item(24).Text = "SE"
+                lswDim.Columns.Item(24).Width = 0
+                lswDim.Columns.Item(25).Text = "VI"
                 lswDim.Columns.Item(25).Width = 0
-                lswDim.Columns.Item(26).Text = "VI"
+                lswDim.Columns.Item(26).Text = "colProfLam"
                 lswDim.Columns.Item(26).Width = 0
-                lswDim.Columns.Item(27).Text = "colProfLam"
+                lswDim.Columns.Item(27).Text = "colTS"
                 lswDim.Columns.Item(27).Width = 0
-                lswDim.Columns.Item(28).Text = "colTS"
-                lswDim.Columns.Item(28).Width = 0
-                ' Last column, after colTS at 28, in the same index layout as the evaporator tab.
-                lswDim.Columns.Item(29).Text = "Lamin"
-                lswDim.Columns.Item(29).Width = 50
+                lswDim.Columns.Item(28).Text = "Lamin"
+                lswDim.Columns.Item(28).Width = 50
+                ' Last column, blank and hidden as on the evaporator tab.
+                lswDim.Columns.Item(29).Text = ""
+                lswDim.Columns.Item(29).Width = 0
                 lswDim.Items.Clear()
         End Select
     End Sub

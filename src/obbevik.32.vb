@@ -157,7 +157,7 @@ Partial Public Class obbeVik
                              "NC" & vbTab & "UT" & vbTab & "FTH" & vbTab & "H a.s.l." & vbTab & "QA" & vbTab & "VA" & _
                              vbTab & "DPA" & vbTab & _
                              "TAI" & vbTab & "RH" & vbTab & "TAO" & vbTab & "RH" & vbTab & "QTOT" & vbTab & _
-                             "QSEN" & vbTab & "DEUM" & vbTab & _
+                             "QSEN" & vbTab & _
                              "TE" & vbTab & "TS" & vbTab & "TC" & vbTab & "TU" & vbTab & "REFR" & vbTab & "QR" & vbTab & "DPR")
                 ' SelectedIndex 2 changes only the unit shown for QA (kg/h instead of m3/h). The
                 ' data cells are copied the same way either way.
@@ -167,7 +167,6 @@ Partial Public Class obbeVik
                            "mm" & vbTab & " " & vbTab & " " & vbTab & "mm" & vbTab & "m" & vbTab & "kg/h" & vbTab & "m/s" & vbTab & _
                            "Pa" & vbTab & _
                            "°C" & vbTab & "%" & vbTab & "°C" & vbTab & "%" & vbTab & "kW" & vbTab & "kW" & vbTab & _
-                           "l/h" & vbTab & _
                            "°C" & vbTab & "K" & vbTab & "°C" & vbTab & "K" & vbTab & " " & vbTab & "kg/h" & vbTab & "kPa")
                 Else
                     PrintLine(1, " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & _
@@ -175,7 +174,6 @@ Partial Public Class obbeVik
                            "mm" & vbTab & " " & vbTab & " " & vbTab & "mm" & vbTab & "m" & vbTab & "m3/h" & vbTab & "m/s" & vbTab & _
                            "Pa" & vbTab & _
                            "°C" & vbTab & "%" & vbTab & "°C" & vbTab & "%" & vbTab & "kW" & vbTab & "kW" & vbTab & _
-                           "l/h" & vbTab & _
                            "°C" & vbTab & "K" & vbTab & "°C" & vbTab & "K" & vbTab & " " & vbTab & "kg/h" & vbTab & "kPa")
                 End If
                 'check if some data are selected
@@ -243,16 +241,15 @@ Partial Public Class obbeVik
                         textline = textline & Mid(lswDim.Items(I).SubItems(9).Text, lswDim.Items(I).SubItems(9).Text.IndexOf("/") + 2) & vbTab
                         textline = textline & String.Format("{0,8:0}", lswDim.Items(I).SubItems(10).Text) & vbTab
                         textline = textline & String.Format("{0,8:0}", lswDim.Items(I).SubItems(11).Text) & vbTab
-                        textline = textline & String.Format("{0,7:0}", lswDim.Items(I).SubItems(12).Text) & vbTab
+                        textline = textline & Strings.Left(lswDim.Items(I).SubItems(12).Text, lswDim.Items(I).SubItems(12).Text.IndexOf("/")) & vbTab
+                        textline = textline & Mid(lswDim.Items(I).SubItems(12).Text, lswDim.Items(I).SubItems(12).Text.IndexOf("/") + 2) & vbTab
                         textline = textline & Strings.Left(lswDim.Items(I).SubItems(13).Text, lswDim.Items(I).SubItems(13).Text.IndexOf("/")) & vbTab
                         textline = textline & Mid(lswDim.Items(I).SubItems(13).Text, lswDim.Items(I).SubItems(13).Text.IndexOf("/") + 2) & vbTab
-                        textline = textline & Strings.Left(lswDim.Items(I).SubItems(14).Text, lswDim.Items(I).SubItems(14).Text.IndexOf("/")) & vbTab
-                        textline = textline & Mid(lswDim.Items(I).SubItems(14).Text, lswDim.Items(I).SubItems(14).Text.IndexOf("/") + 2) & vbTab
                         textline = textline & String.Format("{0,6}", cboRefrDim.Text) & vbTab
-                        textline = textline & String.Format("{0,6:0}", lswDim.Items(I).SubItems(15).Text) & vbTab
+                        textline = textline & String.Format("{0,6:0}", lswDim.Items(I).SubItems(14).Text) & vbTab
                         ' The last cell has no trailing tab, so the row has exactly as many cells
-                        ' as the header's 32.
-                        textline = textline & String.Format("{0,5:0}", lswDim.Items(I).SubItems(16).Text)
+                        ' as the header's 31.
+                        textline = textline & String.Format("{0,5:0}", lswDim.Items(I).SubItems(15).Text)
                         PrintLine(1, textline)
                         textline = ""
                     End If
@@ -405,7 +402,7 @@ Partial Public Class obbeVik
                              "NC" & vbTab & "UT" & vbTab & "FTH" & vbTab & "H a.s.l." & vbTab & "QA" & vbTab & "VA" & _
                              vbTab & "DPA" & vbTab & _
                              "TAI" & vbTab & "RH" & vbTab & "TAO" & vbTab & "RH" & vbTab & "QTOT" & vbTab & _
-                             "QSEN" & vbTab & "DEUM" & vbTab & _
+                             "QSEN" & vbTab & _
                              "TWI" & vbTab & "TWO" & vbTab & "GLI" & vbTab & "QW" & vbTab & "VW" & vbTab & "DPW")
                 If cboAirFlowVelDim.SelectedIndex = 2 Then
                     PrintLine(1, " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & _
@@ -413,7 +410,6 @@ Partial Public Class obbeVik
                            "mm" & vbTab & " " & vbTab & " " & vbTab & "mm" & vbTab & "m" & vbTab & "kg/h" & vbTab & "m/s" & vbTab & _
                            "Pa" & vbTab & _
                            "°C" & vbTab & "%" & vbTab & "°C" & vbTab & "%" & vbTab & "kW" & vbTab & "kW" & vbTab & _
-                           "l/h" & vbTab & _
                            "°C" & vbTab & "°C" & vbTab & "%" & vbTab & "l/h" & vbTab & "m/s" & vbTab & "KPa")
                 Else
                     PrintLine(1, " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & " " & vbTab & _
@@ -421,7 +417,6 @@ Partial Public Class obbeVik
                            "mm" & vbTab & " " & vbTab & " " & vbTab & "mm" & vbTab & "m" & vbTab & "m3/h" & vbTab & "m/s" & vbTab & _
                            "Pa" & vbTab & _
                            "°C" & vbTab & "%" & vbTab & "°C" & vbTab & "%" & vbTab & "kW" & vbTab & "kW" & vbTab & _
-                           "l/h" & vbTab & _
                            "°C" & vbTab & "°C" & vbTab & "%" & vbTab & "l/h" & vbTab & "m/s" & vbTab & "KPa")
                 End If
                 'check if some data are selected
@@ -463,15 +458,14 @@ Partial Public Class obbeVik
                         textline = textline & Mid(lswDim.Items(I).SubItems(9).Text, lswDim.Items(I).SubItems(9).Text.IndexOf("/") + 2) & vbTab
                         textline = textline & String.Format("{0,8:0}", lswDim.Items(I).SubItems(10).Text) & vbTab
                         textline = textline & String.Format("{0,8:0}", lswDim.Items(I).SubItems(11).Text) & vbTab
-                        textline = textline & String.Format("{0,7:0}", lswDim.Items(I).SubItems(12).Text) & vbTab
-                        textline = textline & Strings.Left(lswDim.Items(I).SubItems(13).Text, lswDim.Items(I).SubItems(13).Text.IndexOf("/")) & vbTab
-                        textline = textline & Mid(lswDim.Items(I).SubItems(13).Text, lswDim.Items(I).SubItems(13).Text.IndexOf("/") + 2) & vbTab
-                        textline = textline & String.Format("{0,5:0}", txtGliDim.Text) & vbTab
-                        textline = textline & String.Format("{0,7:0}", lswDim.Items(I).SubItems(14).Text) & vbTab
-                        textline = textline & String.Format("{0,5:0}", lswDim.Items(I).SubItems(15).Text) & vbTab
-                        ' Subitems 16 and 29 are likewise joined into the last cell, matching the
+                        textline = textline & Strings.Left(lswDim.Items(I).SubItems(12).Text, lswDim.Items(I).SubItems(12).Text.IndexOf("/")) & vbTab
+                        textline = textline & Mid(lswDim.Items(I).SubItems(12).Text, lswDim.Items(I).SubItems(12).Text.IndexOf("/") + 2) & vbTab
+                        textline = textline & String.Format("{0,5:0}", txtGliCoolDim.Text) & vbTab
+                        textline = textline & String.Format("{0,7:0}", lswDim.Items(I).SubItems(13).Text) & vbTab
+                        textline = textline & String.Format("{0,5:0}", lswDim.Items(I).SubItems(14).Text) & vbTab
+                        ' Subitems 15 and 28 are likewise joined into the last cell, matching the
                         ' header's count.
-                        textline = textline & String.Format("{0,4:0}", lswDim.Items(I).SubItems(16).Text & lswDim.Items(I).SubItems(29).Text)
+                        textline = textline & String.Format("{0,4:0}", lswDim.Items(I).SubItems(15).Text & lswDim.Items(I).SubItems(28).Text)
                         PrintLine(1, textline)
                         textline = ""
                     End If
