@@ -134,7 +134,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(Path + "/fin_2512_S.jpg")
-            ElseIf rb2525.Checked = True Then
+            ElseIf rb2525Dim.Checked = True Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
                 cb45Dim.Enabled = False
