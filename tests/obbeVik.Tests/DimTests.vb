@@ -13,20 +13,15 @@ Public Class DimTests
     End Sub
 
     Private Shared Sub Pick(cbo As ComboBox, index As Integer)
-        If cbo.Items.Count = 0 Then
-            For i = 0 To 20 : cbo.Items.Add("item" & i) : Next
-        End If
         cbo.SelectedIndex = index
     End Sub
 
     ' Opens a Dimensioning page (WithDimension set as the licence would) and chooses tube 9.52,
     ' pattern 25x21.65, fin type A and the one spacing 2.5 mm.
     Private Shared Function DimPage(page As String) As Form1
-        ' The test runner shadow-copies the exe; the pictures lie beside the test output.
-        Global.obbeVik.main.Path = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
         Dim f = NewForm()
         f.GetType().GetField("WithDimension", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
-        f.tsddbLanguage.Tag = "UK"
+        f.tsmLanguageUK.PerformClick()
         f.tabDimVer.SelectedTab = f.tabDim
         Klick(f.tabDimVer)
         f.tabEvapCondHeatCoolDim.SelectedTab = f.tabEvapCondHeatCoolDim.TabPages(page)
