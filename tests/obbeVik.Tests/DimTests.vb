@@ -12,10 +12,6 @@ Public Class DimTests
         c.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
-    Private Shared Sub Pick(cbo As ComboBox, index As Integer)
-        cbo.SelectedIndex = index
-    End Sub
-
     ' Opens a Dimensioning page (WithDimension set as the licence would) and chooses tube 9.52,
     ' pattern 25x21.65, fin type A and the one spacing 2.5 mm.
     Private Shared Function DimPage(page As String) As Form1
@@ -31,8 +27,8 @@ Public Class DimTests
         Klick(f.rbADim)
         Klick(f.cb25Dim)
         f.txtHDim.Text = "600" : f.txtLDim.Text = "1000"
-        Pick(f.cboAirFlowVelDim, 0) : f.txtAirFlowVelDim.Text = "3000"
-        Pick(f.cboTuaQrDim, 0)
+        f.cboAirFlowVelDim.SelectedIndex = 0 : f.txtAirFlowVelDim.Text = "3000"
+        f.cboTuaQrDim.SelectedIndex = 0
         f.txtAltitudeDim.Text = "0"
         Return f
     End Function
@@ -44,18 +40,18 @@ Public Class DimTests
             Case "tabEvapDim"
                 f.txtTiaDim.Text = "27" : f.txtUiaDim.Text = "50" : f.txtTuaQrDim.Text = "8"
                 f.txtTeDim.Text = "2" : f.txtTsurDim.Text = "5" : f.txtTcDim.Text = "45" : f.txtTsubDim.Text = "3"
-                Pick(f.cboRefrDim, 9)
+                f.cboRefrDim.SelectedIndex = 9
             Case "tabCondDim"
                 f.txtTiaDim.Text = "30" : f.txtTuaQrDim.Text = "15"
                 f.txtTcCondDim.Text = "45" : f.txtTsubCondDim.Text = "3" : f.txtTeCondDim.Text = "5" : f.txtTsurCondDim.Text = "5"
-                Pick(f.cboRefrCondDim, 9)
+                f.cboRefrCondDim.SelectedIndex = 9
             Case "tabHeatDim"
                 f.txtTiaDim.Text = "10" : f.txtTuaQrDim.Text = "20"
-                f.txtTwiDim.Text = "80" : Pick(f.cboTwuFlowVelDim, 0) : f.txtTwuFlowVelDim.Text = "60"
+                f.txtTwiDim.Text = "80" : f.cboTwuFlowVelDim.SelectedIndex = 0 : f.txtTwuFlowVelDim.Text = "60"
                 f.txtGliDim.Text = "0" : f.txtMaxDPWDim.Text = "50"
             Case "tabCoolDim"
                 f.txtTiaDim.Text = "27" : f.txtUiaDim.Text = "50" : f.txtTuaQrDim.Text = "10"
-                f.txtTwiCoolDim.Text = "7" : Pick(f.cboTwuFlowVelCoolDim, 0) : f.txtTwuFlowVelCoolDim.Text = "12"
+                f.txtTwiCoolDim.Text = "7" : f.cboTwuFlowVelCoolDim.SelectedIndex = 0 : f.txtTwuFlowVelCoolDim.Text = "12"
                 f.txtGliCoolDim.Text = "30" : f.txtMaxDPWCoolDim.Text = "50"
         End Select
         Return f
@@ -184,6 +180,15 @@ Public Class DimTests
         Assert.NotEmpty(f.lswDim.Items)
     End Sub
 
+    <Fact>
+    Sub CopperTinnedFinsOn25x25OpenTheirSpacings()
+        Dim f = DimPage("tabEvapDim")
+        Klick(f.rb2525Dim)
+        Klick(f.rbSDim)
+        Assert.True(f.cb21Dim.Enabled And f.cb32Dim.Enabled)
+        Assert.False(f.cb36Dim.Enabled Or f.cb20Dim.Enabled)
+    End Sub
+
     <Theory>
     <InlineData("tabEvapDim")>
     <InlineData("tabCondDim")>
@@ -206,6 +211,9 @@ Public Class DimTests
         Assert.Contains("Offerta 42", data)
         Dim r = f.lswDim.Items(1)
         Assert.Equal(Cell(r, 1), data(Array.IndexOf(header, "Designation")))
+        ' The water pages copy the glycol share of their own page.
+        If page = "tabCoolDim" Then Assert.Equal(f.txtGliCoolDim.Text, data(Array.IndexOf(header, "GLI")))
+        If page = "tabHeatDim" Then Assert.Equal(f.txtGliDim.Text, data(Array.IndexOf(header, "GLI")))
         ' Every value the list shows for the row (pairs split at "/") is a cell of its copy; the
         ' water pages join the water pressure drop and the laminar-flow note in the last cell.
         For i = 2 To f.lswDim.Columns.Count - 1
