@@ -57,11 +57,11 @@ Partial Public Class obbeVik
 
         ' A1Dim is the rounded height in metres, so 1000 mm gives 1.
         A1Dim = Val(txtHDim.Text) / 1000
-        ' The report-language file must have at least 27 lines. The first 19 are geometry labels
-        ' in the order of the geometry Select below, and the next 8 are fin type labels. With
-        ' fewer lines, LineInput fails at end of file.
+        ' The report-language file is the one the verification report reads: a heading line,
+        ' skipped here, then 19 geometry labels in the order of the geometry Select below and 8
+        ' fin type labels. With fewer lines, LineInput fails at end of file.
         FileOpen(2, main.Path + "\" + cboPrintLanguage.Tag + "_PRINT.LNG", OpenMode.Input)
-        sTESTATA = LineInput(2)
+        LineInput(2) : sTESTATA = LineInput(2)
         sTESTATA1 = LineInput(2)
         sTESTATA2 = LineInput(2)
         sTESTATA3 = LineInput(2)
