@@ -82,7 +82,7 @@ Public Class ReportTests
             Assert.Contains("Legenda", text)
             Assert.Contains("perdita di carico lato aria", text)
             ' The head: program version and today's date.
-            Assert.Contains("obbeVik" & vbTab & "v 6.0.0.0", text)
+            Assert.Contains("obbeVik" & vbLf & "v 6.0.0.0", text)
             Assert.Contains(Format(Today, "dd/MM/yyyy"), text)
         Finally
             CleanUp("outputDim*.docx", "DOC_PRINTED_DIM.docx")
