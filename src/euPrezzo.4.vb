@@ -7,7 +7,7 @@ Partial Public Class euPrezzo
     ''' <summary>
     ''' Close disposes a modeless form; a form shown with ShowDialog is only hidden.
     ''' </summary>
-    Private Sub cmdExit_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdExit_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
         Me.Close()
     End Sub
 

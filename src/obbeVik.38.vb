@@ -173,7 +173,7 @@ Partial Public Class obbeVik
                     Datiprezzo.PiegaCoperchio = 40
                 End If
 
-                Datiprezzo.Sigla = Datiprezzo.Geom + " EXX " + Format(Tpr1, "00 ") + Format(Datiprezzo.Ranghi, "00 ") + Format(FinSpa * 10, "00 ") + Format(Datiprezzo.Lunghezza, "0000 ") + Format(Datiprezzo.Circuiti, "00") + Fins
+                Datiprezzo.Sigla = Datiprezzo.Geom + " EXX " + Format(Tpr1, "00 ") + Format(Val(txtRow.Text), "00 ") + Format(FinSpa * 10, "00 ") + Format(Val(txtL.Text), "0000 ") + Format(Val(txtCirc.Text), "00") + Fins
                 Datiprezzo.Funzionamento = "E"
                 Datiprezzo.Flusso = "O1"
 

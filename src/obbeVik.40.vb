@@ -160,11 +160,11 @@ Partial Public Class obbeVik
                     main.Datiprezzo.PiegaSpalla = 40
                     main.Datiprezzo.PiegaCoperchio = 40
                 End If
-                ' The code is built from Tpr1, FinSpa and Fins, plus Ranghi, Lunghezza and
-                ' Circuiti as the record holds them when this line runs. Example: Geom "2522",
+                ' The code is built from Tpr1, FinSpa and Fins, plus the rows, length and
+                ' circuits of the form (the record gets them only below). Example: Geom "2522",
                 ' Tpr1 12, Ranghi 4, FinSpa 2.1, Lunghezza 1200, Circuiti 6, Fins "A" gives "2522
                 ' WXX 12 04 21 1200 06A". Fins is appended with no space.
-                main.Datiprezzo.Sigla = main.Datiprezzo.Geom + " WXX " + Format(Tpr1, "00 ") + Format(main.Datiprezzo.Ranghi, "00 ") + Format(FinSpa * 10, "00 ") + Format(main.Datiprezzo.Lunghezza, "0000 ") + Format(main.Datiprezzo.Circuiti, "00") + Fins
+                main.Datiprezzo.Sigla = main.Datiprezzo.Geom + " WXX " + Format(Tpr1, "00 ") + Format(Val(txtRow.Text), "00 ") + Format(FinSpa * 10, "00 ") + Format(Val(txtL.Text), "0000 ") + Format(Val(txtCirc.Text), "00") + Fins
                 main.Datiprezzo.Funzionamento = "W"
                 main.Datiprezzo.Flusso = "O1"
                 ' Val reads only the leading numeric part and always uses "." as the decimal
