@@ -59,7 +59,7 @@ Partial Public Class obbeVik
         Dim Tsur As Single
 
         Dim FinThickness As Single = 0
-        Dim TOC_Prezzo As Integer = 0
+        Dim TOC_Prezzo As Single = 0
         Dim TOC_Install_string1 As String
         Dim TOC_Install_string2 As String
         Dim TOC_reader_restart As String

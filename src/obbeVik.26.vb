@@ -36,7 +36,7 @@ Partial Public Class obbeVik
         Dim StringaSearialNumberSingoloProgetto As String
         Dim StringaOpzioni As String
         Dim FinDatatoDPA As Single
-        Dim PriceEUR As Integer = 0
+        Dim PriceEUR As Single = 0
 
         Dim BatValido As Boolean
         BatValido = False

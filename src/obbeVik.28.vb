@@ -24,7 +24,7 @@ Partial Public Class obbeVik
         Dim Messaggio As String
         Dim FinNumber, Interstice, SpalleRang As Single
         Dim FinThickness As Single = 0
-        Dim PriceSingle As Integer = 0
+        Dim PriceSingle As Single = 0
         Dim CASE_L As String = Nothing
         Dim CASE_M As String = Nothing
         Dim CASE_N As String = Nothing

@@ -57,7 +57,7 @@ Partial Public Class obbeVik
         Dim PitchInfo As String
 
         Dim FinThick As Single = 0
-        Dim AziCalcolo As Integer = 0
+        Dim AziCalcolo As Single = 0
         Dim Pitch1 As String = Nothing
         Dim TitoloParziale1 As String = Nothing
         Dim TitoloParziale2 As String = Nothing
