@@ -205,9 +205,9 @@ Partial Public Class obbeVik
                         str2Clib = str2Clib & String.Format("{0,4:0.0}", FinSpa) & Chr(&H9)
                         str2Clib = str2Clib & String.Format("{0,4:0}", txtCirc.Text) & Chr(&H9)
                         str2Clib = str2Clib & Trim(txtUnusedTube.Text) & Chr(&H9)
-                        ' FTH is taken from subitem 19, although it is the fifteenth column of the
-                        ' table.
-                        str2Clib = str2Clib & String.Format("{0,5:0.00}", lswVer.Items(l).SubItems(19).Text) & Chr(&H9) 'FTH
+                        ' FTH is taken from subitem 20, the evaporator rows' F.Th. column, although it is
+                        ' the fifteenth column of the table.
+                        str2Clib = str2Clib & String.Format("{0,5:0.00}", lswVer.Items(l).SubItems(20).Text) & Chr(&H9) 'FTH
                         str2Clib = str2Clib & String.Format("{0,5:0}", txtAltitude.Text) & Chr(&H9)
                         str2Clib = str2Clib & String.Format("{0,6:0}", lswVer.Items(l).SubItems(1).Text) & Chr(&H9)    'QA
                         str2Clib = str2Clib & String.Format("{0,6:0.00}", lswVer.Items(l).SubItems(2).Text) & Chr(&H9)  'VA
@@ -250,9 +250,9 @@ Partial Public Class obbeVik
                     & "TAI" & Chr(&H9) & "TAO" & Chr(&H9) & "QTOT" & Chr(&H9) & "TC" & Chr(&H9) & "TU" & Chr(&H9) & "TE" & Chr(&H9) & "TS" & Chr(&H9) _
                     & "REFR" & Chr(&H9) & "QR" & Chr(&H9) & "DPR")
                 If cboAirFlowVel.SelectedIndex = 2 Then
-                    PrintLine(1, " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & "mm" & Chr(&H9) & "" & Chr(&H9) & "dm3 " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & "m" & Chr(&H9) & "kg/h" & Chr(&H9) & "m/s" & Chr(&H9) & "Pa" & Chr(&H9) & "°C" & Chr(&H9) & "°C" & Chr(&H9) & "kW" & Chr(&H9) & "°C" & Chr(&H9) & "K" & Chr(&H9) & "°C" & Chr(&H9) & "K" & Chr(&H9) & " " & Chr(&H9) & "kg/h" & Chr(&H9) & "kPa")
+                    PrintLine(1, " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & "mm" & Chr(&H9) & "dm3" & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & "m" & Chr(&H9) & "kg/h" & Chr(&H9) & "m/s" & Chr(&H9) & "Pa" & Chr(&H9) & "°C" & Chr(&H9) & "°C" & Chr(&H9) & "kW" & Chr(&H9) & "°C" & Chr(&H9) & "K" & Chr(&H9) & "°C" & Chr(&H9) & "K" & Chr(&H9) & " " & Chr(&H9) & "kg/h" & Chr(&H9) & "kPa")
                 Else
-                    PrintLine(1, " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & "mm" & Chr(&H9) & "" & Chr(&H9) & "dm3 " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & "m" & Chr(&H9) & "m3/h" & Chr(&H9) & "m/s" & Chr(&H9) & "Pa" & Chr(&H9) & "°C" & Chr(&H9) & "°C" & Chr(&H9) & "kW" & Chr(&H9) & "°C" & Chr(&H9) & "K" & Chr(&H9) & "°C" & Chr(&H9) & "K" & Chr(&H9) & " " & Chr(&H9) & "kg/h" & Chr(&H9) & "kPa")
+                    PrintLine(1, " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & "mm" & Chr(&H9) & "dm3" & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & " " & Chr(&H9) & " " & Chr(&H9) & "mm" & Chr(&H9) & "m" & Chr(&H9) & "m3/h" & Chr(&H9) & "m/s" & Chr(&H9) & "Pa" & Chr(&H9) & "°C" & Chr(&H9) & "°C" & Chr(&H9) & "kW" & Chr(&H9) & "°C" & Chr(&H9) & "K" & Chr(&H9) & "°C" & Chr(&H9) & "K" & Chr(&H9) & " " & Chr(&H9) & "kg/h" & Chr(&H9) & "kPa")
                 End If
 
                 For l As Integer = 0 To lswVer.Items.Count - 1 'if no check box is selected
@@ -411,7 +411,7 @@ Partial Public Class obbeVik
                         str2Clib = str2Clib & String.Format("{0,4:0.0}", FinSpa) & Chr(&H9)
                         str2Clib = str2Clib & String.Format("{0,4:0}", txtCirc.Text) & Chr(&H9)
                         str2Clib = str2Clib & Trim(txtUnusedTube.Text) & Chr(&H9)
-                        str2Clib = str2Clib & String.Format("{0,5:0.00}", lswVer.Items(l).SubItems(19).Text) & Chr(&H9) 'FTH
+                        str2Clib = str2Clib & String.Format("{0,5:0.00}", lswVer.Items(l).SubItems(21).Text) & Chr(&H9) 'FTH
                         str2Clib = str2Clib & String.Format("{0,5:0}", txtAltitude.Text) & Chr(&H9)
                         str2Clib = str2Clib & String.Format("{0,6:0}", lswVer.Items(l).SubItems(1).Text) & Chr(&H9) 'QA
                         str2Clib = str2Clib & String.Format("{0,6:0.00}", lswVer.Items(l).SubItems(2).Text) & Chr(&H9) 'VA
