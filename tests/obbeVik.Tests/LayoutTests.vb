@@ -35,9 +35,7 @@ Public Class LayoutTests
         Assert.Equal(31, f.lswVer.Columns.Count)
         Assert.Equal(30, f.lswDim.Columns.Count)
 
-        ' The 7 mm tube button on the Dimensioning tab reaches its handler (which loads its picture
-        ' from main.Path: the test runner's shadow copy holds no pictures, the output folder does).
-        Global.obbeVik.main.Path = AppDomain.CurrentDomain.BaseDirectory
+        ' The 7 mm tube button on the Dimensioning tab reaches its handler.
         Click(f.rb0700LDim)
         Assert.Equal("07", f.GetType().GetField("TubeDim", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
     End Sub
