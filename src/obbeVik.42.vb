@@ -45,6 +45,7 @@ Partial Public Class obbeVik
 		' Tag holds the current SelectedIndex. It is rewritten on every change, including -1 when
 		' the selection is cleared.
 		cboMatDim.Tag = cboMatDim.SelectedIndex
+		SelectedIndexMatDim = cboMatDim.SelectedIndex
 	End Sub
 
 	Private Sub cboMatDim_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboMatDim.KeyPress
@@ -55,6 +56,7 @@ Partial Public Class obbeVik
 
 	Private Sub cboMat_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboMat.SelectedIndexChanged
 		cboMat.Tag = cboMat.SelectedIndex
+		SelectedIndexMat = cboMat.SelectedIndex
 	End Sub
 
 	Private Sub cboMat_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboMat.KeyPress

@@ -47,6 +47,7 @@ Partial Public Class obbeVik
         ' is instead of throwing. Tag is set first, so it is updated either way.
         On Error Resume Next
         cboAirFlowVelDim.Tag = cboAirFlowVelDim.SelectedIndex
+        SelectedIndexAirFlowVelDim = cboAirFlowVelDim.SelectedIndex
 
         ' Index 2 is the only mass-flow unit. Every other index, including -1 for no selection,
         ' labels the column as volume flow.
@@ -104,6 +105,7 @@ Partial Public Class obbeVik
     Private Sub cboAirFlowVel_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAirFlowVel.SelectedIndexChanged
         On Error Resume Next
         cboAirFlowVel.Tag = cboAirFlowVel.SelectedIndex
+        SelectedIndexAirFlowVel = cboAirFlowVel.SelectedIndex
 
         If cboAirFlowVel.SelectedIndex = 2 Then
             lswVer.Columns(1).Text = "QA(kg/h)"
@@ -318,6 +320,7 @@ Partial Public Class obbeVik
                 ' Indices 20 to 98 and above 99 match neither case and leave Tag as it was. A
                 ' later undo from 99 then returns to the last pick in 0 to 19.
                 cboRefrDim.Tag = cboRefrDim.SelectedIndex
+                SelectedIndexRefrDim = cboRefrDim.SelectedIndex
         End Select
     End Sub
 
@@ -476,6 +479,7 @@ Partial Public Class obbeVik
                 cboRefr.SelectedIndex = cboRefr.Tag
             Case 0 To 19 'Case di selezione normale.
                 cboRefr.Tag = cboRefr.SelectedIndex
+                SelectedIndexRefr = cboRefr.SelectedIndex
         End Select
     End Sub
 
@@ -581,6 +585,7 @@ Partial Public Class obbeVik
                 cboRefrCondDim.SelectedIndex = cboRefrCondDim.Tag
             Case 0 To 19 'Case di selezione normale.
                 cboRefrCondDim.Tag = cboRefrCondDim.SelectedIndex
+                SelectedIndexRefrCondDim = cboRefrCondDim.SelectedIndex
         End Select
     End Sub
 

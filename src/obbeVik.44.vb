@@ -109,6 +109,7 @@ Partial Public Class obbeVik
             ' without changing Tag.
             Case 0 To 19
                 cboRefrCond.Tag = cboRefrCond.SelectedIndex
+                SelectedIndexRefrCond = cboRefrCond.SelectedIndex
         End Select
     End Sub
     Private Sub cboRefrCond_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboRefrCond.KeyPress
@@ -119,6 +120,7 @@ Partial Public Class obbeVik
     Private Sub cboTuaQrDim_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTuaQrDim.SelectedIndexChanged
         ' Tag mirrors the selected unit index.
         cboTuaQrDim.Tag = cboTuaQrDim.SelectedIndex
+        SelectedIndexTuaQrDim = cboTuaQrDim.SelectedIndex
     End Sub
     Private Sub cboTuaQrDim_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboTuaQrDim.KeyPress
         e.KeyChar = Chr(0)
@@ -170,12 +172,14 @@ Partial Public Class obbeVik
     Private Sub cboTwuFlowVelDim_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTwuFlowVelDim.SelectedIndexChanged
         ' Tag mirrors the selected flow or velocity unit index.
         cboTwuFlowVelDim.Tag = cboTwuFlowVelDim.SelectedIndex
+        SelectedIndexTwuFlowVelDim = cboTwuFlowVelDim.SelectedIndex
     End Sub
     Private Sub cboTwuFlowVelDim_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboTwuFlowVelDim.KeyPress
         e.KeyChar = Chr(0)
     End Sub
     Private Sub cboTwuFlowVelCoolDim_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTwuFlowVelCoolDim.SelectedIndexChanged
         cboTwuFlowVelCoolDim.Tag = cboTwuFlowVelCoolDim.SelectedIndex
+        SelectedIndexTwuFlowVelCoolDim = cboTwuFlowVelCoolDim.SelectedIndex
     End Sub
     Private Sub cboTwuFlowVelCoolDim_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboTwuFlowVelCoolDim.KeyPress
         e.KeyChar = Chr(0)

@@ -35,6 +35,7 @@ Partial Public Class obbeVik
     Private Sub cboTuwFlowVel_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTuwFlowVel.SelectedIndexChanged
         ' The selected index is kept in Tag. It is -1 when nothing is selected.
         cboTuwFlowVel.Tag = cboTuwFlowVel.SelectedIndex
+        SelectedIndexTuwFlowVel = cboTuwFlowVel.SelectedIndex
     End Sub
 
     Private Sub cboTuwFlowVel_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboTuwFlowVel.KeyPress
@@ -44,6 +45,7 @@ Partial Public Class obbeVik
     ' cboTuwFlowVelCool
     Private Sub cboTuwFlowVelCool_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTuwFlowVelCool.SelectedIndexChanged
         cboTuwFlowVelCool.Tag = cboTuwFlowVelCool.SelectedIndex
+        SelectedIndexTuwFlowVelCool = cboTuwFlowVelCool.SelectedIndex
     End Sub
 
     Private Sub cboTuwFlowVelCool_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboTuwFlowVelCool.KeyPress

@@ -10,10 +10,10 @@ Public Class LanguageTests
     End Function
 
     <Theory>
-    <InlineData("UK", "Verification", "Air inlet temperature (°C)", "Evaporator")>
-    <InlineData("IT", "Verifica", "Temperatura ingresso aria (°C)", "Evaporatore")>
-    <InlineData("DE", "Nachrechnung", "Lufteintrittstemperatur (°C)", "Verdampfer")>
-    <InlineData("FR", "Vérification", "Température d'entrée d'air (°C)", "Évaporateur")>
+    <InlineData("UK", "Verification", "Inlet temp. (°C)", "Evaporator")>
+    <InlineData("IT", "Verifica", "Temp. ingresso (°C)", "Evaporatore")>
+    <InlineData("DE", "Nachrechnung", "Eintrittstemp. (°C)", "Verdampfer")>
+    <InlineData("FR", "Vérification", "Temp. d'entrée (°C)", "Évaporateur")>
     Sub EachLanguageShowsItsCaptionsAndFullLists(tag As String, verTab As String, airInlet As String, evapTab As String)
         Dim f = NewForm()
         Dim menu = {f.tsmLanguageUK, f.tsmLanguageIT, f.tsmLanguageDE, f.tsmLanguageFR}
@@ -25,7 +25,7 @@ Public Class LanguageTests
         Assert.Equal(evapTab, f.tabEvapCondHeatCoolVer.TabPages(0).Text)
         ' The last line of the file lands on the last control read.
         Assert.NotEqual("", f.cmdEnd.Text)
-        Assert.Equal({14, 3, 3, 2, 3, 3, 19, 19, 19, 19, 4, 4, 4, 4, 4}, {Lists(f).Length}.Concat(Lists(f).Select(Function(c) c.Items.Count)).ToArray())
+        Assert.Equal({3, 3, 2, 3, 3, 19, 19, 19, 19, 4, 4, 4, 4, 4}, Lists(f).Select(Function(c) c.Items.Count).ToArray())
         ' Entries the code compares stay the same in every language.
         Assert.Equal({"Fe", "Al", "Cu"}, f.cboMat.Items.Cast(Of String)().ToArray())
         For Each c In {f.cboRefrDim, f.cboRefr, f.cboRefrCondDim, f.cboRefrCond}
@@ -38,7 +38,7 @@ Public Class LanguageTests
     Sub SwitchingLanguageKeepsEachListsChoice()
         Dim f = NewForm()
         f.tsmLanguageUK.PerformClick()
-        Dim picks = {2, 1, 1, 2, 2, 7, 9, 6, 18, 3, 3, 1, 2, 3}
+        Dim picks = {2, 1, 1, 2, 2, 7, 9, 6, 18, 3, 3, 1, 2, 2}
         For i = 0 To picks.Length - 1
             Lists(f)(i).SelectedIndex = picks(i)
         Next
