@@ -186,7 +186,7 @@ Partial Public Class obbeVik
 
                 picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_2525_I.jpg")
 
-            ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked = True And rb0952RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
+            ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
 
                 ' In this branch only 16 to 30 are allowed. Here 32 is also off, one step narrower
                 ' than the 1200 case below.
@@ -213,7 +213,7 @@ Partial Public Class obbeVik
 
                 picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_3026_I.jpg")
 
-            ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked = True And rb1200RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
+            ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
 
                 ' For 3026 with 1200 tubes, 16 to 32 are allowed.
                 cb50Dim.Enabled = False
@@ -239,7 +239,7 @@ Partial Public Class obbeVik
 
                 picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_3026_I.jpg")
 
-            ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked = True And rb1200RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
+            ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then 'INVALID FIN DIMENSIONS AND FIN SPACING
 
                 ' For 4035 here, 16 to 32 are allowed. The picture is shared with the 1200S case
                 ' below.
