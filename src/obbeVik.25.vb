@@ -231,7 +231,7 @@ Partial Public Class obbeVik
                                 .TubiPerRango = Tpr1
                                 .Ranghi = CInt(Ranghi)
                                 .TubiSaltati = CInt(TubiSaltati)
-                                .PassoAlette = FinSpa
+                                .PassoAlette = FinSpa * 10
                                 .Lunghezza = CInt(Lunghezza)
                                 .Circuiti = CInt(Circuiti)
                                 .Circuitazioni = 1

@@ -200,7 +200,7 @@ Partial Public Class obbeVik
                         main.Datiprezzo.TubiPerRango = Tpr1
                         main.Datiprezzo.Ranghi = CInt(A)
                         main.Datiprezzo.TubiSaltati = CInt(inutili)
-                        main.Datiprezzo.PassoAlette = FinSpa
+                        main.Datiprezzo.PassoAlette = FinSpa * 10
                         main.Datiprezzo.Lunghezza = CInt(L2)
                         main.Datiprezzo.Circuiti = CInt(Curva)
                         main.Datiprezzo.Circuitazioni = 1

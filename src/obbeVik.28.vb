@@ -186,7 +186,7 @@ Partial Public Class obbeVik
                                     Datiprezzo.TubiPerRango = Tpr1
                                     Datiprezzo.Ranghi = Row
                                     Datiprezzo.TubiSaltati = TubeUnused
-                                    Datiprezzo.PassoAlette = FinSpa
+                                    Datiprezzo.PassoAlette = FinSpa * 10
                                     Datiprezzo.Lunghezza = L
                                     Datiprezzo.Circuiti = Circ
                                     Datiprezzo.Circuitazioni = 1
@@ -370,7 +370,7 @@ Partial Public Class obbeVik
                                     Datiprezzo.TubiPerRango = Tpr1
                                     Datiprezzo.Ranghi = Row
                                     Datiprezzo.TubiSaltati = TubeUnused
-                                    Datiprezzo.PassoAlette = FinSpa
+                                    Datiprezzo.PassoAlette = FinSpa * 10
                                     Datiprezzo.Lunghezza = L
                                     Datiprezzo.Circuiti = Circ
                                     Datiprezzo.Circuitazioni = 1

@@ -277,7 +277,7 @@ Partial Public Class obbeVik
                                         main.Datiprezzo.TubiPerRango = Tpr1
                                         main.Datiprezzo.Ranghi = Row
                                         main.Datiprezzo.TubiSaltati = uTu
-                                        main.Datiprezzo.PassoAlette = FinSpa
+                                        main.Datiprezzo.PassoAlette = FinSpa * 10
                                         main.Datiprezzo.Lunghezza = L
                                         main.Datiprezzo.Circuiti = L_Circ
                                         main.Datiprezzo.Circuitazioni = 1
@@ -459,7 +459,7 @@ Partial Public Class obbeVik
                                         main.Datiprezzo.TubiPerRango = Tpr1
                                         main.Datiprezzo.Ranghi = Row
                                         main.Datiprezzo.TubiSaltati = uTu
-                                        main.Datiprezzo.PassoAlette = FinSpa
+                                        main.Datiprezzo.PassoAlette = FinSpa * 10
                                         main.Datiprezzo.Lunghezza = L
                                         main.Datiprezzo.Circuiti = L_Circ
                                         main.Datiprezzo.Circuitazioni = 1

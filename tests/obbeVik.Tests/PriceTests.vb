@@ -177,6 +177,7 @@ Public Class PriceTests
         Assert.Contains("ACME", quoteText)
         Assert.Equal("H 600 mm   +50 +30   HT 680 mm", doc.Sections(0).Paragraphs(2).Text)
         Assert.Equal(collectors, doc.Sections(0).Paragraphs(5).Text)
+        If calcType = "HEAT" Then Assert.Contains("m/s:      0.9", quoteText)         ' its water velocity, 0.85 m/s, to a tenth
         Assert.True(q.IsDisposed)
     End Sub
 End Class

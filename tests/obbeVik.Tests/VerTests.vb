@@ -53,6 +53,7 @@ Public Class VerTests
             Assert.InRange(Cell(it, 5, 1), Cell(it, 4, 1), 100)       ' and gets more humid
             Assert.InRange(Cell(it, 7), 0.1, Cell(it, 6))             ' 0 < QSEN <= QTOT
             Assert.InRange(Cell(it, 11), 1, 10000)                    ' refrigerant flow
+            Assert.InRange(Cell(it, 21), 25, 40)                      ' outside surface (m2): 4 rows of a 0.5 m2 face, fins at 2.5 mm
             q.Add(Cell(it, 6))
         Next
         Assert.Equal({"10.0/80", "12.0/80"}, f.lswVer.Items.Cast(Of ListViewItem).Select(Function(it) it.SubItems(4).Text))
@@ -74,6 +75,7 @@ Public Class VerTests
             Dim qtot = Cell(it, 6)
             Assert.InRange(qtot, 0.85 * AirHeat(3000, Cell(it, 5) - 30), 1.15 * AirHeat(3000, Cell(it, 5) - 30))
             Assert.InRange(Cell(it, 9), 1, 10000)                     ' refrigerant flow
+            Assert.InRange(Cell(it, 20), 25, 40)                      ' outside surface (m2): 4 rows of a 0.5 m2 face, fins at 2.5 mm
         Next
         Assert.Equal({"45.0/3", "50.0/3"}, f.lswVer.Items.Cast(Of ListViewItem).Select(Function(it) it.SubItems(7).Text))
         Assert.True(Cell(f.lswVer.Items(1), 6) > Cell(f.lswVer.Items(0), 6))
@@ -92,6 +94,7 @@ Public Class VerTests
         Assert.InRange(Cell(it, 6), 0.85 * AirHeat(3000, Cell(it, 5) - 5), 1.15 * AirHeat(3000, Cell(it, 5) - 5))
         Assert.InRange(Cell(it, 7), 1, 100000)                        ' water flow
         Assert.Equal("30", it.SubItems(10).Text)
+        Assert.InRange(Cell(it, 20), 25, 40)                          ' outside surface (m2): 4 rows of a 0.5 m2 face, fins at 2.5 mm
     End Sub
 
     <Fact>
@@ -109,6 +112,7 @@ Public Class VerTests
         ' Water side: 1500 l/h of 30 % glycol (about 3.7 kJ/kg K, 1.04 kg/l) over its rise.
         Dim qw = 1500 / 3600 * 1.04 * 3.7 * (Cell(it, 11, 1) - 7)
         Assert.InRange(Cell(it, 6), 0.85 * qw, 1.15 * qw)
+        Assert.InRange(Cell(it, 22), 25, 40)                          ' outside surface (m2): 4 rows of a 0.5 m2 face, fins at 2.5 mm
     End Sub
 
     <Fact>
