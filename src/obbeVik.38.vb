@@ -275,7 +275,7 @@ Partial Public Class obbeVik
                 ' CInt throws on text that isn't a number and rounds halves to the nearest even
                 ' value, so "12.5" gives 12. Unlike Val, CInt and CSng parse with the current
                 ' culture's decimal sign.
-                Datiprezzo.Price = CInt(lswVer.Items(r).Text)
+                Datiprezzo.Price = Val(lswVer.Items(r).Text)
                 Datiprezzo.FrameType = lswVer.Items(r).SubItems(15).Text
                 ' CSng throws if this column is empty or not numeric. The Val calls in this block
                 ' instead return 0 for such text.

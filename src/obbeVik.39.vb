@@ -309,7 +309,7 @@ Partial Public Class obbeVik
                 datiprezzo.Margine = 0.15
                 datiprezzo.Quantity = 1
                 ' The row's own text, column 0, carries the price.
-                datiprezzo.Price = lswVer.Items.item(i).Text
+                datiprezzo.Price = Val(lswVer.Items.item(i).Text)
                 datiprezzo.FrameType = lswVer.Items.item(i).SubItems.Item(14).Text
                 datiprezzo.FrameThickness = lswVer.Items.Item(i).SubItems.Item(15).Text
                 datiprezzo.TubeType = lswVer.Items.Item(i).SubItems.Item(16).Text

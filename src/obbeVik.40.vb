@@ -268,7 +268,7 @@ Partial Public Class obbeVik
                     main.Datiprezzo.VI = lswVer.Items(i).SubItems(21).Text
                     main.Datiprezzo.ProfonditaTelaio = lswVer.Items(i).SubItems(22).Text
                     ' The row's own text, column 0, is the price in both layouts.
-                    main.Datiprezzo.Price = lswVer.Items(i).Text
+                    main.Datiprezzo.Price = Val(lswVer.Items(i).Text)
                 Else
                     ' In the cooling layout, the same fields sit at columns 14 to 24.
                     main.Datiprezzo.CollIn = lswVer.Items(i).SubItems(14).Text
@@ -282,7 +282,7 @@ Partial Public Class obbeVik
                     main.Datiprezzo.SE = lswVer.Items(i).SubItems(22).Text
                     main.Datiprezzo.VI = lswVer.Items(i).SubItems(23).Text
                     main.Datiprezzo.ProfonditaTelaio = lswVer.Items(i).SubItems(24).Text
-                    main.Datiprezzo.Price = lswVer.Items(i).Text
+                    main.Datiprezzo.Price = Val(lswVer.Items(i).Text)
                 End If
 
                 ' Columns 1 to 6 hold air-side data and capacity and are shared by both layouts.

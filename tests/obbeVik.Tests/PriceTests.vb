@@ -117,10 +117,11 @@ Public Class PriceTests
 
     ' Verification rows as CalcEVAP_Vallevan and CalcHEAT_Vallevan list them: price, air,
     ' capacities, refrigerant or water, collectors, frame, tube, fins, surface, volume, depth.
+    ' Without the licence's coefficients the price cell reads NaN: the quote opens with 0.
     <Theory>
-    <InlineData("EVAP", "2522 EXX 24 04 25 1200 08A", "987|3000|2.54|45|27.0/50|13.4/88|15.23|11.02|3|2.0/5|45.0/3|350|25|22|35|AL|2.0|9.52|0.30|A|0.12|35.6|4.2|130||||")>
-    <InlineData("HEAT", "2522 WXX 24 04 25 1200 08A", "987|3000|2.54|45|10.0|30.2|20.40|890|0.85|80.0/60.0|0|14|22|35|AL|2.0|9.52|0.30|A|0.12|35.6|4.2|130||||")>
-    Sub DoubleClickingAVerificationRowQuotesThatCoil(calcType As String, sigla As String, row As String)
+    <InlineData("EVAP", "2522 EXX 24 04 25 1200 08A", "987", "987|3000|2.54|45|27.0/50|13.4/88|15.23|11.02|3|2.0/5|45.0/3|350|25|22|35|AL|2.0|9.52|0.30|A|0.12|35.6|4.2|130||||")>
+    <InlineData("HEAT", "2522 WXX 24 04 25 1200 08A", "0", "NaN|3000|2.54|45|10.0|30.2|20.40|890|0.85|80.0/60.0|0|14|22|35|AL|2.0|9.52|0.30|A|0.12|35.6|4.2|130||||")>
+    Sub DoubleClickingAVerificationRowQuotesThatCoil(calcType As String, sigla As String, price As String, row As String)
         SetField("CalcType", calcType)
         SetField("Geometry", "22")
         SetField("Tube", "10")
@@ -134,7 +135,7 @@ Public Class PriceTests
 
         ' The designation shows this row's rows, length and circuits, not those of the previous quote.
         Assert.Equal(sigla, Global.obbeVik.main.Datiprezzo.Sigla)
-        Assert.Equal({"600", "1200", "2.5", "130", "987"}, {q.lblAltezza.Text, q.lblLunghezza.Text, q.lblPassoAlette.Text, q.txtProfondita.Text, q.lblPrice.Text})
+        Assert.Equal({"600", "1200", "2.5", "130", price}, {q.lblAltezza.Text, q.lblLunghezza.Text, q.lblPassoAlette.Text, q.txtProfondita.Text, q.lblPrice.Text})
         Assert.Equal({"25x21.65mm", "1x Ø22mm"}, {q.lblSigla.Text, q.lblDiamDistr.Text})
     End Sub
 
