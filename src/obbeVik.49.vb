@@ -293,9 +293,6 @@ Partial Public Class obbeVik
 
                                     main.Datiprezzo.FinsThickness = FinPitch
 
-
-                                    main.Datiprezzo.FinsThickness = FinPitch
-
                                     ' The list row below shows the same string, thickness
                                     ' and quantity variables that are passed here.
                                     ResPrice = main.CalcolaPrezzo.PriceSingle("ESTERO", 1.0, main.Datiprezzo.TipoRefr, "", "NO", "Gabbia", "AUTO",
