@@ -168,8 +168,10 @@ Public Class PriceTests
         rb.Checked = True
         q.txtCoperchioSup.Text = "50"
         q.cmdUpdate.PerformClick()
+        Dim opener = LoggingProgram("xdg-open")
         q.cmdPrint.PerformClick()
 
+        Assert.Equal(IO.Path.Combine(Global.obbeVik.main.Path, "OUTPUT_SINGLE.DOCX") & vbLf, LoggedArguments(opener))
         Dim doc As New Spire.Doc.Document(IO.Path.Combine(Global.obbeVik.main.Path, "OUTPUT_SINGLE.DOCX"))
         Dim quoteText = doc.Sections(0).Paragraphs(0).Text
         Assert.Contains(priceLine, quoteText)

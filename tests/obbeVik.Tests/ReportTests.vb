@@ -62,12 +62,19 @@ Public Class ReportTests
         ' A row as CalcEVAP_DIM_Vallevan writes it (obbeVik.24.vb).
         f.lswDim.Items.Add(Row("0", "0517 EXX 25 04 21 1200 06A", "4", "2.1", "6", "5200", "2.45", "38", "25.0/85", "18.3/95", "12.50",
                                "9.10", "-2.0/5", "40.0/3", "16", "12[1.5K]", "16", "16", "Fe", "1.0", "Cu", "0.30", "Al", "0.12", "", "", "", ""))
+        Dim opener = LoggingProgram("xdg-open")
         Try
             Click(f.cmdSendToPrinterDim)
-            Assert.Equal("Dimens. to print: 1", f.tslCalculationToPrintDim.Text)
+            Click(f.cmdSendToPrinterDim)
+            Assert.Equal("Dimens. to print: 2", f.tslCalculationToPrintDim.Text)
             f.tslCalculationToPrintDim.PerformClick()
 
-            Dim text = DocText(IO.Path.Combine(Global.obbeVik.main.Path, "DOC_PRINTED_DIM.docx"))
+            ' The merged document goes to the desktop's opener, then the queue is emptied.
+            Dim printed = IO.Path.Combine(Global.obbeVik.main.Path, "DOC_PRINTED_DIM.docx")
+            Assert.Equal(printed & vbLf, LoggedArguments(opener))
+            Assert.Equal("Dimens. to print: 0", f.tslCalculationToPrintDim.Text)
+            Assert.Empty(Directory.GetFiles(Global.obbeVik.main.Path, "outputDim*.docx"))
+            Dim text = DocText(printed)
             Assert.Contains("DIMENSIONAMENTO EVAPORATORE", text)
             Assert.Contains("Cliente" & vbTab & "Rossi Srl", text)
             Assert.Contains("Riferimento" & vbTab & "Cella 4", text)
@@ -115,12 +122,18 @@ Public Class ReportTests
         ff.GetField("Tpr1", Hidden).SetValue(f, 30)
         f.lswVer.Items.Add(Row("0", "6400", "2.10", "41", "27.0/50", "14.2/92", "24.70", "18.40", "5.2", "4250", "0.95", "7.0/12.0", "30", "38",
                                "28", "28", "Fe", "1.0", "Cu", "0.35", "Al", "0.12", "", "", "", "laminar"))
+        Dim opener = LoggingProgram("xdg-open")
         Try
             Click(f.cmdSendToPrinter)
-            Assert.Equal("Verifing to print: 1", f.tslCalculationToPrint.Text)
+            Click(f.cmdSendToPrinter)
+            Assert.Equal("Verifing to print: 2", f.tslCalculationToPrint.Text)
             f.tslCalculationToPrint.PerformClick()
 
-            Dim text = DocText(IO.Path.Combine(Global.obbeVik.main.Path, "DOC_PRINTED.docx"))
+            Dim printed = IO.Path.Combine(Global.obbeVik.main.Path, "DOC_PRINTED.docx")
+            Assert.Equal(printed & vbLf, LoggedArguments(opener))
+            Assert.Equal("Verifing to print: 0", f.tslCalculationToPrint.Text)
+            Assert.Empty(Directory.GetFiles(Global.obbeVik.main.Path, "output*.docx"))
+            Dim text = DocText(printed)
             Assert.Contains("NACHRECHNUNG KÜHLUNG", text)
             Assert.Contains("Kunde" & vbTab & "Müller GmbH", text)
             Assert.Contains("Referenz" & vbTab & "Halle 2", text)
