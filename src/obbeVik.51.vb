@@ -123,11 +123,11 @@ Partial Public Class obbeVik
         Datiprezzo.PiegaCoperchio = Datiprezzo.PiegaSpalla
 
         ' The designation as the row shows it: "2522 EXX 24 04 25 1000 12A" holds the tubes per
-        ' row in its third field.
+        ' row in its third field, and the coil's height is those tubes times the tube pitch.
         Datiprezzo.Sigla = Riga.SubItems(1).Text
         Datiprezzo.Flusso = "O1"
-        Datiprezzo.Altezza = Val(txtHDim.Text)
         Datiprezzo.TubiPerRango = Val(Split(Datiprezzo.Sigla, " ")(2))
+        Datiprezzo.Altezza = Datiprezzo.TubiPerRango * Datiprezzo.PassoTubi
         Datiprezzo.Ranghi = Val(Riga.SubItems(2).Text)
         ' The fin spacing is stored times ten, so 2.5 gives 25.
         Datiprezzo.PassoAlette = CSng(Riga.SubItems(3).Text) * 10

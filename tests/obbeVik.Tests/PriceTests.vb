@@ -49,13 +49,13 @@ Public Class PriceTests
     End Function
 
     ' The Dim tab after a run of the given type: tube 9.52 smooth, pattern 25x21.65, fins A,
-    ' height 600, length 1000, frame Al.
+    ' height typed 630 (the rows' coil: 24 tubes at 25 mm, 600), length 1000, frame Al.
     Private Sub DimTab(calcType As String)
         SetField("CalcTypeDim", calcType)
         SetField("GeometryDim", "22")
         SetField("TubeDim", "10")
         SetField("FinsDim", "A")
-        f.txtHDim.Text = "600"
+        f.txtHDim.Text = "630"
         f.txtLDim.Text = "1000"
         Pick(f.cboMatDim, "Al")
         Pick(f.cboRefrDim, "R410A")
