@@ -18,6 +18,7 @@ Partial Public Class obbeVik
         ' Options are saved as Checked (True gives -1); the readers take any nonzero value as
         ' checked. Numbers go through Val, as the calculations read them, so a blank box saves 0.
         ' Customer and project are padded to their fixed 30 characters, as FilePut writes them.
+        ' Lists are saved by their handlers' SelectedIndex holders, which the restore reads back.
         aRecord.Lang = tsddbLanguage.Tag
         aRecord.DimVer = tabDimVer.SelectedIndex
         aRecord.Cli = LSet(txtCustomer.Text, 30)
@@ -71,15 +72,15 @@ Partial Public Class obbeVik
         aRecord.FinThicknessDim = Val(txtFinThicknessDim.Text)
         aRecord.HDim = Val(txtHDim.Text)
         aRecord.LDim = Val(txtLDim.Text)
-        aRecord.flgMatDim = cboMatDim.SelectedIndex
-        aRecord.flgTQDim = cboTuaQrDim.SelectedIndex
+        aRecord.flgMatDim = SelectedIndexMatDim
+        aRecord.flgTQDim = SelectedIndexTuaQrDim
         aRecord.TuaQrDim = Val(txtTuaQrDim.Text)
         aRecord.TiaDim = Val(txtTiaDim.Text)
         aRecord.UiaDim = Val(txtUiaDim.Text)
-        aRecord.flgAFVDim = cboAirFlowVelDim.SelectedIndex
+        aRecord.flgAFVDim = SelectedIndexAirFlowVelDim
         aRecord.AFVDim = Val(txtAirFlowVelDim.Text)
         aRecord.AltitudeDim = Val(txtAltitudeDim.Text)
-        aRecord.flgRefrDim = cboRefrDim.SelectedIndex
+        aRecord.flgRefrDim = SelectedIndexRefrDim
         aRecord.TeDim = Val(txtTeDim.Text)
         aRecord.TcDim = Val(txtTcDim.Text)
         aRecord.TsurDim = Val(txtTsurDim.Text)
@@ -88,18 +89,18 @@ Partial Public Class obbeVik
         aRecord.TeCondDim = Val(txtTeCondDim.Text)
         aRecord.TsubCondDim = Val(txtTsubCondDim.Text)
         aRecord.TsurCondDim = Val(txtTsurCondDim.Text)
-        aRecord.flgRefrCondDim = cboRefrCondDim.SelectedIndex
+        aRecord.flgRefrCondDim = SelectedIndexRefrCondDim
         aRecord.TwiDim = Val(txtTwiDim.Text)
         aRecord.TwiCoolDim = Val(txtTwiCoolDim.Text)
-        aRecord.flgTwuFVDim = cboTwuFlowVelDim.SelectedIndex
-        aRecord.flgTwuFVCoolDim = cboTwuFlowVelCoolDim.SelectedIndex
+        aRecord.flgTwuFVDim = SelectedIndexTwuFlowVelDim
+        aRecord.flgTwuFVCoolDim = SelectedIndexTwuFlowVelCoolDim
         aRecord.TwuFVDim = Val(txtTwuFlowVelDim.Text)
         aRecord.TwuFVCoolDim = Val(txtTwuFlowVelCoolDim.Text)
         aRecord.GliDim = Val(txtGliDim.Text)
         aRecord.GliCoolDim = Val(txtGliCoolDim.Text)
         aRecord.MaxDPWDim = Val(txtMaxDPWDim.Text)
         aRecord.MaxDPWCoolDim = Val(txtMaxDPWCoolDim.Text)
-        aRecord.flgPrintLanguage = cboPrintLanguage.SelectedIndex
+        aRecord.flgPrintLanguage = SelectedIndexPrintLanguage
         aRecord.EvapCondHeatCoolVer = tabEvapCondHeatCoolVer.SelectedIndex
 
         aRecord.L0500 = rb0500L.Checked
@@ -153,19 +154,19 @@ Partial Public Class obbeVik
         aRecord.Row = Val(txtRow.Text)
         aRecord.Circ = Val(txtCirc.Text)
         aRecord.UnTube = Val(txtUnusedTube.Text)
-        aRecord.flgMat = cboMat.SelectedIndex
+        aRecord.flgMat = SelectedIndexMat
         aRecord.TiaMin = Val(txtTiaMin.Text)
         aRecord.TiaMax = Val(txtTiaMax.Text)
         aRecord.TiaStp = Val(txtTiaStep.Text)
         aRecord.UiaMin = Val(txtUiaMin.Text)
         aRecord.UiaMax = Val(txtUiaMax.Text)
         aRecord.UiaStp = Val(txtUiaStep.Text)
-        aRecord.flgAFV = cboAirFlowVel.SelectedIndex
+        aRecord.flgAFV = SelectedIndexAirFlowVel
         aRecord.AFVmin = Val(txtAirFlowVelMin.Text)
         aRecord.AFVmax = Val(txtAirFlowVelMax.Text)
         aRecord.AFVstp = Val(txtAirFlowVelStep.Text)
         aRecord.Altitude = Val(txtAltitude.Text)
-        aRecord.flgRefr = cboRefr.SelectedIndex
+        aRecord.flgRefr = SelectedIndexRefr
         aRecord.TeMin = Val(txtTeMin.Text)
         aRecord.TeMax = Val(txtTeMax.Text)
         aRecord.TeStp = Val(txtTeStep.Text)
@@ -178,18 +179,18 @@ Partial Public Class obbeVik
         aRecord.Te = Val(txtTe.Text)
         aRecord.TsubCond = Val(txtTsubCond.Text)
         aRecord.TsurCond = Val(txtTsurCond.Text)
-        aRecord.flgRefrCond = cboRefrCond.SelectedIndex
+        aRecord.flgRefrCond = SelectedIndexRefrCond
         aRecord.TwiMin = Val(txtTwiMin.Text)
         aRecord.TwiMax = Val(txtTwiMax.Text)
         aRecord.TwiStp = Val(txtTwiStep.Text)
         aRecord.TwiCoolMin = Val(txtTwiCoolMin.Text)
         aRecord.TwiCoolMax = Val(txtTwiCoolMax.Text)
         aRecord.TwiCoolStp = Val(txtTwiCoolStep.Text)
-        aRecord.flgTwuFV = cboTuwFlowVel.SelectedIndex
+        aRecord.flgTwuFV = SelectedIndexTuwFlowVel
         aRecord.TwuFVmin = Val(txtTuwFlowVelMin.Text)
         aRecord.TwuFVmax = Val(txtTuwFlowVelMax.Text)
         aRecord.TwuFVstp = Val(txtTuwFlowVelStep.Text)
-        aRecord.flgTwuFVCool = cboTuwFlowVelCool.SelectedIndex
+        aRecord.flgTwuFVCool = SelectedIndexTuwFlowVelCool
         aRecord.TwuFVCoolmin = Val(txtTuwFlowVelCoolMin.Text)
         aRecord.TwuFVCoolmax = Val(txtTuwFlowVelCoolMax.Text)
         aRecord.TwuFVCoolstp = Val(txtTuwFlowVelCoolStep.Text)

@@ -57,6 +57,8 @@ Public Class ProjectTests
         Dim f = Start()
         Assert.Equal(0, f.cboProjects.Items.Count)
         Enter(f, "Zeta", "10", "300", True, 3)
+        ' A key typed into the list leaves SelectedIndex at -1 on Mono; its handler's holder keeps the choice.
+        f.cboRefr.SelectedIndex = -1
         Run(f, "SaveDataOfLastCalc")
         AnswerBoxes(Sub() f.tsbNewCalc.PerformClick(), DialogResult.Yes)
         Enter(f, "Alfa", "20", "900", False, 5)
