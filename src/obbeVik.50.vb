@@ -10,7 +10,11 @@ Partial Public Class obbeVik
         Select Case keyData
             Case Keys.Escape
                 ' Closes the help list if open, otherwise stops a running dimensioning at its next row count.
-                If lstReleaseHistory.Visible Then lstReleaseHistory.Visible = False Else UscitaCalcoloDim = True
+                If lstReleaseHistory.Visible Then
+                    lstReleaseHistory.Visible = False
+                Else
+                    UscitaCalcoloDim = True
+                End If
             Case Keys.F1
                 tsdReleaseHistory_Click(tsdReleaseHistory, EventArgs.Empty)
             Case Keys.F2
@@ -27,12 +31,20 @@ Partial Public Class obbeVik
             Case Keys.Control Or Keys.A, Keys.Control Or Keys.Z
                 If Not WithDimension Then Return MyBase.ProcessCmdKey(msg, keyData)
                 ' Each enabled spacing not yet as wanted is clicked, so its own Click handler runs.
-                For Each cb As CheckBox In grbFinsSpacingDim.Controls.OfType(Of CheckBox)().ToList()
-                    If cb.Enabled And cb.Checked <> (keyData = (Keys.Control Or Keys.A)) Then InvokeOnClick(cb, EventArgs.Empty)
+                For Each ctl As Control In grbFinsSpacingDim.Controls
+                    If TypeOf ctl Is CheckBox Then
+                        If ctl.Enabled And CType(ctl, CheckBox).Checked <> (keyData = (Keys.Control Or Keys.A)) Then InvokeOnClick(ctl, EventArgs.Empty)
+                    End If
                 Next
             Case Keys.Control Or Keys.Q
                 ' The first selected row, found as cmdCopyDim_Click finds them.
-                Dim row As ListViewItem = lswDim.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Selected)
+                Dim row As ListViewItem = Nothing
+                For Each item As ListViewItem In lswDim.Items
+                    If item.Selected Then
+                        row = item
+                        Exit For
+                    End If
+                Next
                 If Not WithDimension Or row Is Nothing Then Return MyBase.ProcessCmdKey(msg, keyData)
                 CopyDimRowToVer(row)
             Case Else
@@ -52,27 +64,66 @@ Partial Public Class obbeVik
         tabDimVer.SelectedIndex = 1
         tabEvapCondHeatCoolVer.SelectedIndex = tabEvapCondHeatCoolDim.SelectedIndex
         tabDimVer_Click(tabDimVer, EventArgs.Empty)
-        For Each rb As RadioButton In {grbGeomTubeDim, grbGeomPatternDim, grbFinsTypeDim}.SelectMany(Function(g) g.Controls.OfType(Of RadioButton)()).Where(Function(r) r.Checked).ToList()
-            InvokeOnClick(Controls.Find(Strings.Left(rb.Name, Len(rb.Name) - 3), True)(0), EventArgs.Empty)
+        ' The Ver button of each checked Dim button has its name without "Dim".
+        For Each grbDim As GroupBox In {grbGeomTubeDim, grbGeomPatternDim, grbFinsTypeDim}
+            For Each ctlDim As Control In grbDim.Controls
+                If TypeOf ctlDim Is RadioButton Then
+                    If CType(ctlDim, RadioButton).Checked Then
+                        For Each grb As GroupBox In {grbGeomTube, grbGeomPattern, grbFinsType}
+                            For Each ctl As Control In grb.Controls
+                                If ctl.Name & "Dim" = ctlDim.Name Then InvokeOnClick(ctl, EventArgs.Empty)
+                            Next
+                        Next
+                    End If
+                End If
+            Next
         Next
-        InvokeOnClick(Controls.Find("rb" & Replace(Replace(row.SubItems(3).Text, ".", ""), ",", ""), True)(0), EventArgs.Empty)
-        txtRow.Text = row.SubItems(2).Text : txtCirc.Text = row.SubItems(4).Text : txtUnusedTube.Text = row.SubItems(27).Text
-        txtH.Text = txtHDim.Text : txtL.Text = txtLDim.Text : txtFinThicknessVerify.Text = txtFinThicknessDim.Text
-        cboMat.SelectedIndex = cboMatDim.SelectedIndex : txtAltitude.Text = txtAltitudeDim.Text
-        txtTiaMin.Text = txtTiaDim.Text : txtTiaMax.Text = txtTiaDim.Text : txtUiaMin.Text = txtUiaDim.Text : txtUiaMax.Text = txtUiaDim.Text
-        cboAirFlowVel.SelectedIndex = cboAirFlowVelDim.SelectedIndex : txtAirFlowVelMin.Text = txtAirFlowVelDim.Text : txtAirFlowVelMax.Text = txtAirFlowVelDim.Text
+        For Each ctl As Control In grbFinsSpacing.Controls
+            If ctl.Name = "rb" & Replace(Replace(row.SubItems(3).Text, ".", ""), ",", "") Then InvokeOnClick(ctl, EventArgs.Empty)
+        Next
+        txtRow.Text = row.SubItems(2).Text
+        txtCirc.Text = row.SubItems(4).Text
+        txtUnusedTube.Text = row.SubItems(27).Text
+        txtH.Text = txtHDim.Text
+        txtL.Text = txtLDim.Text
+        txtFinThicknessVerify.Text = txtFinThicknessDim.Text
+        cboMat.SelectedIndex = cboMatDim.SelectedIndex
+        txtAltitude.Text = txtAltitudeDim.Text
+        txtTiaMin.Text = txtTiaDim.Text
+        txtTiaMax.Text = txtTiaDim.Text
+        txtUiaMin.Text = txtUiaDim.Text
+        txtUiaMax.Text = txtUiaDim.Text
+        cboAirFlowVel.SelectedIndex = cboAirFlowVelDim.SelectedIndex
+        txtAirFlowVelMin.Text = txtAirFlowVelDim.Text
+        txtAirFlowVelMax.Text = txtAirFlowVelDim.Text
         'EVAP
-        cboRefr.SelectedIndex = cboRefrDim.SelectedIndex : txtTeMin.Text = txtTeDim.Text : txtTeMax.Text = txtTeDim.Text
-        txtTc.Text = txtTcDim.Text : txtTsur.Text = txtTsurDim.Text : txtTsub.Text = txtTsubDim.Text
+        cboRefr.SelectedIndex = cboRefrDim.SelectedIndex
+        txtTeMin.Text = txtTeDim.Text
+        txtTeMax.Text = txtTeDim.Text
+        txtTc.Text = txtTcDim.Text
+        txtTsur.Text = txtTsurDim.Text
+        txtTsub.Text = txtTsubDim.Text
         'COND
-        cboRefrCond.SelectedIndex = cboRefrCondDim.SelectedIndex : txtTcMin.Text = txtTcCondDim.Text : txtTcMax.Text = txtTcCondDim.Text
-        txtTe.Text = txtTeCondDim.Text : txtTsurCond.Text = txtTsurCondDim.Text : txtTsubCond.Text = txtTsubCondDim.Text
+        cboRefrCond.SelectedIndex = cboRefrCondDim.SelectedIndex
+        txtTcMin.Text = txtTcCondDim.Text
+        txtTcMax.Text = txtTcCondDim.Text
+        txtTe.Text = txtTeCondDim.Text
+        txtTsurCond.Text = txtTsurCondDim.Text
+        txtTsubCond.Text = txtTsubCondDim.Text
         'HEAT
-        txtTwiMin.Text = txtTwiDim.Text : txtTwiMax.Text = txtTwiDim.Text : txtGli.Text = txtGliDim.Text
-        cboTuwFlowVel.SelectedIndex = cboTwuFlowVelDim.SelectedIndex : txtTuwFlowVelMin.Text = txtTwuFlowVelDim.Text : txtTuwFlowVelMax.Text = txtTwuFlowVelDim.Text
+        txtTwiMin.Text = txtTwiDim.Text
+        txtTwiMax.Text = txtTwiDim.Text
+        txtGli.Text = txtGliDim.Text
+        cboTuwFlowVel.SelectedIndex = cboTwuFlowVelDim.SelectedIndex
+        txtTuwFlowVelMin.Text = txtTwuFlowVelDim.Text
+        txtTuwFlowVelMax.Text = txtTwuFlowVelDim.Text
         'COOL
-        txtTwiCoolMin.Text = txtTwiCoolDim.Text : txtTwiCoolMax.Text = txtTwiCoolDim.Text : txtGliCool.Text = txtGliCoolDim.Text
-        cboTuwFlowVelCool.SelectedIndex = cboTwuFlowVelCoolDim.SelectedIndex : txtTuwFlowVelCoolMin.Text = txtTwuFlowVelCoolDim.Text : txtTuwFlowVelCoolMax.Text = txtTwuFlowVelCoolDim.Text
+        txtTwiCoolMin.Text = txtTwiCoolDim.Text
+        txtTwiCoolMax.Text = txtTwiCoolDim.Text
+        txtGliCool.Text = txtGliCoolDim.Text
+        cboTuwFlowVelCool.SelectedIndex = cboTwuFlowVelCoolDim.SelectedIndex
+        txtTuwFlowVelCoolMin.Text = txtTwuFlowVelCoolDim.Text
+        txtTuwFlowVelCoolMax.Text = txtTwuFlowVelCoolDim.Text
     End Sub
 
 End Class
