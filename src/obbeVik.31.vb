@@ -19,20 +19,21 @@ Partial Public Class obbeVik
         Dim i As Integer
         Dim pkInstalledPrinters As String
         Dim defaultPrinter As String
-        ' Retrieve the settings of the default printer.
-        Dim Settings As New System.Drawing.Printing.PrinterSettings
         Dim PageToPrint As System.Drawing.Printing.PrintDocument = New System.Drawing.Printing.PrintDocument()
         tsbPrinterSelection.Items.Clear()
         tsbPrinterSelection.Dock = DockStyle.Top
-        ' If this name is missing from the installed list, IndexOf returns -1 and no printer is
-        ' selected.
-        defaultPrinter = Settings.PrinterName
 
         For i = 0 To System.Drawing.Printing.PrinterSettings.InstalledPrinters.Count - 1
             ' Add to the list print to the combo box
             pkInstalledPrinters = System.Drawing.Printing.PrinterSettings.InstalledPrinters.Item(i)
             tsbPrinterSelection.Items.Add(pkInstalledPrinters)
         Next
+        ' Retrieve the settings of the default printer, after the installed list has been
+        ' enumerated (Mono refreshes the default's name only then).
+        Dim Settings As New System.Drawing.Printing.PrinterSettings
+        ' If this name is missing from the installed list, IndexOf returns -1 and no printer is
+        ' selected.
+        defaultPrinter = Settings.PrinterName
         ' Select the Windows default printer
         tsbPrinterSelection.SelectedIndex = tsbPrinterSelection.Items.IndexOf(defaultPrinter)
     End Sub

@@ -34,14 +34,14 @@ Module TestSupport
         Return seen
     End Function
 
-    ''' <summary>Puts a program of that name first on PATH that writes its arguments to the returned log file.</summary>
+    ''' <summary>Puts a program of that name first on PATH that writes its arguments, one a line, to the returned log file.</summary>
     Function LoggingProgram(name As String) As String
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "obbeVik.Tests.bin")
         Dim program = IO.Path.Combine(dir, name)
         Dim log = program & ".log"
         IO.Directory.CreateDirectory(dir)
         IO.File.Delete(log)
-        IO.File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo ""$@"" >> """ & log & """" & vbLf)
+        IO.File.WriteAllText(program, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" > """ & log & ".tmp"" && mv """ & log & ".tmp"" """ & log & """" & vbLf)
         Diagnostics.Process.Start("chmod", "+x """ & program & """").WaitForExit()
         If Not Environment.GetEnvironmentVariable("PATH").StartsWith(dir & ":") Then
             Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
@@ -52,7 +52,7 @@ Module TestSupport
     ''' <summary>The logged arguments, once the program (started without waiting) has written them.</summary>
     Function LoggedArguments(log As String) As String
         For i = 1 To 100
-            If IO.File.Exists(log) AndAlso IO.File.ReadAllText(log).EndsWith(vbLf) Then Return IO.File.ReadAllText(log)
+            If IO.File.Exists(log) Then Return IO.File.ReadAllText(log)
             Threading.Thread.Sleep(50)
         Next
         Return ""

@@ -126,6 +126,23 @@ Public Class ToolbarTests
     End Sub
 
     <Fact>
+    Sub ChoosingAPrinterMakesItTheDefault()
+        Dim f = NewForm()
+        Dim log = LoggingProgram("rundll32")
+        f.tsbPrinterSelection.Items.Add("Office ""Laser""")
+        f.tsbPrinterSelection.SelectedIndex = f.tsbPrinterSelection.Items.Count - 1
+        Assert.Equal("printui.dll,PrintUIEntry" & vbLf & "/y" & vbLf & "/n" & vbLf & "Office Laser" & vbLf, LoggedArguments(log))
+    End Sub
+
+    <Fact>
+    Sub CalculatorButtonStartsTheCalculator()
+        Dim f = NewForm()
+        Dim log = LoggingProgram("calc.exe")
+        f.tsmSetupCalcolatrice.PerformClick()
+        Assert.Equal(vbLf, LoggedArguments(log))
+    End Sub
+
+    <Fact>
     Sub LegendButtonAndCtrlLToggleThePrintLegend()
         Dim f = NewForm()
         Dim was = f.tsmSetupPrintLegend.Checked
