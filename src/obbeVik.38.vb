@@ -272,9 +272,7 @@ Partial Public Class obbeVik
                 Datiprezzo.Margine = 0.15
                 Datiprezzo.Quantity = 1
 
-                ' CInt throws on text that isn't a number and rounds halves to the nearest even
-                ' value, so "12.5" gives 12. Unlike Val, CInt and CSng parse with the current
-                ' culture's decimal sign.
+                ' Val gives 0 for the "NaN" a run without the licence's coefficients lists.
                 Datiprezzo.Price = Val(lswVer.Items(r).Text)
                 Datiprezzo.FrameType = lswVer.Items(r).SubItems(15).Text
                 ' CSng throws if this column is empty or not numeric. The Val calls in this block

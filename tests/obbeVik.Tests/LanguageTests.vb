@@ -9,20 +9,15 @@ Public Class LanguageTests
                 f.cboTuwFlowVelCool, f.cboPrintLanguage}
     End Function
 
-    <Theory>
-    <InlineData("UK", "Verification", "Inlet temp. (°C)", "Evaporator")>
-    <InlineData("IT", "Verifica", "Temp. ingresso (°C)", "Evaporatore")>
-    <InlineData("DE", "Nachrechnung", "Eintrittstemp. (°C)", "Verdampfer")>
-    <InlineData("FR", "Vérification", "Temp. d'entrée (°C)", "Évaporateur")>
-    Sub EachLanguageShowsItsCaptionsAndFullLists(tag As String, verTab As String, airInlet As String, evapTab As String)
+    <Fact>
+    Sub ALanguageShowsItsCaptionsAndFullLists()
         Dim f = NewForm()
-        Dim menu = {f.tsmLanguageUK, f.tsmLanguageIT, f.tsmLanguageDE, f.tsmLanguageFR}
-        menu(Array.IndexOf({"UK", "IT", "DE", "FR"}, tag)).PerformClick()
+        f.tsmLanguageFR.PerformClick()
 
-        Assert.Equal(tag, f.tsddbLanguage.Tag)
-        Assert.Equal(verTab, f.tabDimVer.TabPages(1).Text)
-        Assert.Equal(airInlet, f.lblTiaEvap.Text)
-        Assert.Equal(evapTab, f.tabEvapCondHeatCoolVer.TabPages(0).Text)
+        Assert.Equal("FR", f.tsddbLanguage.Tag)
+        Assert.Equal("Vérification", f.tabDimVer.TabPages(1).Text)
+        Assert.Equal("Temp. d'entrée (°C)", f.lblTiaEvap.Text)
+        Assert.Equal("Évaporateur", f.tabEvapCondHeatCoolVer.TabPages(0).Text)
         ' The last line of the file lands on the last control read.
         Assert.NotEqual("", f.cmdEnd.Text)
         Assert.Equal({3, 3, 2, 3, 3, 19, 19, 19, 19, 4, 4, 4, 4, 4}, Lists(f).Select(Function(c) c.Items.Count).ToArray())

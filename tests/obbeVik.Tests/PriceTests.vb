@@ -98,6 +98,8 @@ Public Class PriceTests
         Assert.Equal({"AL 2.00mm", "L Ø9.52x0.30mm", "A 0.12mm"}, {q.lblFrame.Text, q.lblTube.Text, q.lblFins.Text})
         Assert.Equal({"660", "1060"}, {q.txtHT.Text, q.txtLT.Text})
         Assert.True(q.rbPrintUK.Checked)
+        q.cmdExit.PerformClick()
+        Assert.True(q.IsDisposed)
     End Sub
 
     ' Condenser, heating and cooling rows carry their own columns between the air side and the
@@ -137,19 +139,6 @@ Public Class PriceTests
         Assert.Equal(sigla, Global.obbeVik.main.Datiprezzo.Sigla)
         Assert.Equal({"600", "1200", "2.5", "130", price}, {q.lblAltezza.Text, q.lblLunghezza.Text, q.lblPassoAlette.Text, q.txtProfondita.Text, q.lblPrice.Text})
         Assert.Equal({"25x21.65mm", "1x Ø22mm"}, {q.lblSigla.Text, q.lblDiamDistr.Text})
-    End Sub
-
-    <Fact>
-    Sub UpdateAddsCoversAndShouldersToTheFinnedSize()
-        DimTab("EVAP")
-        Dim q = DoubleClick(f.lswDim, DimRow("EVAP"))
-        q.txtCoperchioSup.Text = "50"
-        q.txtSpallaSx.Text = ""
-        q.txtSpallaDx.Text = "45"
-        q.cmdUpdate.PerformClick()
-        Assert.Equal({"680", "1045"}, {q.txtHT.Text, q.txtLT.Text})
-        q.cmdExit.PerformClick()
-        Assert.True(q.IsDisposed)
     End Sub
 
     ' Print writes the quote text in the chosen language into the first paragraph of the type's

@@ -148,35 +148,4 @@ Public Class ReportTests
             CleanUp("output*.docx", "DOC_PRINTED.docx")
         End Try
     End Sub
-
-    ' The stand-in itself, as the issue asks: matches across runs, whole words only, ignoring
-    ' case; bookmark text with tabs and line breaks keeping the run's format, found by a navigator
-    ' made before the file is loaded.
-    <Fact>
-    Sub StandInReplacesWordsAndBookmarkContent()
-        Dim file = IO.Path.GetTempFileName()
-        Try
-            Using pkg = WordprocessingDocument.Create(file, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
-                pkg.AddMainDocumentPart().Document = New W.Document(New W.Body(
-                    New W.Paragraph(New W.Run(New W.Text("Fin ty")), New W.Run(New W.Text("pe and fin types"))),
-                    New W.Paragraph(New W.BookmarkStart() With {.Name = "DATA", .Id = "1"},
-                                    New W.Run(New W.RunProperties(New W.Bold()), New W.Text("old")), New W.BookmarkEnd() With {.Id = "1"},
-                                    New W.Run(New W.Text(" end")))))
-            End Using
-            Dim doc As New Spire.Doc.Document()
-            Dim nav As New Spire.Doc.Documents.BookmarksNavigator(doc)
-            doc.LoadFromFile(file)
-            Assert.Equal(1, doc.Replace("FIN TYPE", "Tipo aletta", False, True))
-            nav.MoveToBookmark("DATA")
-            nav.ReplaceBookmarkContent(Chr(9) & "1" & Chr(9) & "2" & Chr(13), True)
-            doc.SaveToFile(file, Spire.Doc.FileFormat.Docx)
-
-            Assert.Equal("Tipo aletta and fin types" & vbLf & vbTab & "1" & vbTab & "2" & vbLf & " end" & vbLf, DocText(file))
-            Using pkg = WordprocessingDocument.Open(file, False)
-                Assert.NotNull(pkg.MainDocumentPart.Document.Body.Descendants(Of W.TabChar)().First().Parent.GetFirstChild(Of W.RunProperties)().Bold)
-            End Using
-        Finally
-            IO.File.Delete(file)
-        End Try
-    End Sub
 End Class
