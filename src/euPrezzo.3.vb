@@ -784,9 +784,9 @@ Partial Public Class euPrezzo
         ' The output name is fixed, so each run overwrites the previous quotation in the same
         ' folder.
         _objDocument.SaveToFile(Path & "\OUTPUT_SINGLE.DOCX", Spire.Doc.FileFormat.Docx)
-        ' Opens the file with whatever program the shell associates with .docx (under Linux the
-        ' desktop's opener, xdg-open, with a "/" path), without waiting for it.
-        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Path & "/OUTPUT_SINGLE.DOCX""") Else Process.Start(Path & "\OUTPUT_SINGLE.DOCX")
+        ' Opens the file with whatever program the shell associates with .docx, without waiting
+        ' for it.
+        OpenDocument(Path & "\OUTPUT_SINGLE.DOCX")
 
         ' The form closes right after the viewer starts, so the form's values are not kept for
         ' another print.

@@ -29,6 +29,15 @@ Module main
     ''' Holds the folder of the running assembly, not the current directory.
     ''' </summary>
     Public Path As String = System.IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly.Location)
+
+    ''' <summary>
+    ''' Opens a document with the program the shell associates with it, without waiting; under
+    ''' Linux with the desktop's opener (xdg-open) and a "/" path. Errors go to the caller.
+    ''' </summary>
+    Public Sub OpenDocument(FileName As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Replace(FileName, "\", "/") & """") Else Process.Start(FileName)
+    End Sub
+
     ''' <summary>
     ''' One shared instance each, built when the module first initialises; every caller sees the
     ''' same state.

@@ -62,8 +62,8 @@ Partial Public Class obbeVik
             ' save the file
             doc.SaveToFile(main.Path + "\DOC_PRINTED_DIM.docx", Spire.Doc.FileFormat.Docx)
 
-            ' launch word document (under Linux with the desktop's opener and a "/" path)
-            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" + main.Path + "/DOC_PRINTED_DIM.docx""") Else Process.Start(main.Path + "\DOC_PRINTED_DIM.docx")
+            ' launch word document
+            OpenDocument(main.Path + "\DOC_PRINTED_DIM.docx")
         Else
             ' Option Compare Text makes these tag matches case-insensitive. A tag outside the
             ' four cases shows no message.
@@ -169,8 +169,8 @@ ErrHandler:
             ' save the file
             doc.SaveToFile(main.Path + "\DOC_PRINTED.docx", Spire.Doc.FileFormat.Docx)
 
-            ' launch word document (under Linux with the desktop's opener and a "/" path)
-            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" + main.Path + "/DOC_PRINTED.docx""") Else Process.Start(main.Path + "\DOC_PRINTED.docx")
+            ' launch word document
+            OpenDocument(main.Path + "\DOC_PRINTED.docx")
         Else
             Select Case tsddbLanguage.Tag
                 Case "IT"
