@@ -87,24 +87,24 @@ Partial Public Class obbeVik
         txtH.Text = txtHDim.Text
         txtL.Text = txtLDim.Text
         txtFinThicknessVerify.Text = txtFinThicknessDim.Text
-        cboMat.SelectedIndex = cboMatDim.SelectedIndex
+        cboMat.SelectedIndex = SelectedIndexMatDim
         txtAltitude.Text = txtAltitudeDim.Text
         txtTiaMin.Text = txtTiaDim.Text
         txtTiaMax.Text = txtTiaDim.Text
         txtUiaMin.Text = txtUiaDim.Text
         txtUiaMax.Text = txtUiaDim.Text
-        cboAirFlowVel.SelectedIndex = cboAirFlowVelDim.SelectedIndex
+        cboAirFlowVel.SelectedIndex = SelectedIndexAirFlowVelDim
         txtAirFlowVelMin.Text = txtAirFlowVelDim.Text
         txtAirFlowVelMax.Text = txtAirFlowVelDim.Text
         'EVAP
-        cboRefr.SelectedIndex = cboRefrDim.SelectedIndex
+        cboRefr.SelectedIndex = SelectedIndexRefrDim
         txtTeMin.Text = txtTeDim.Text
         txtTeMax.Text = txtTeDim.Text
         txtTc.Text = txtTcDim.Text
         txtTsur.Text = txtTsurDim.Text
         txtTsub.Text = txtTsubDim.Text
         'COND
-        cboRefrCond.SelectedIndex = cboRefrCondDim.SelectedIndex
+        cboRefrCond.SelectedIndex = SelectedIndexRefrCondDim
         txtTcMin.Text = txtTcCondDim.Text
         txtTcMax.Text = txtTcCondDim.Text
         txtTe.Text = txtTeCondDim.Text
@@ -114,14 +114,14 @@ Partial Public Class obbeVik
         txtTwiMin.Text = txtTwiDim.Text
         txtTwiMax.Text = txtTwiDim.Text
         txtGli.Text = txtGliDim.Text
-        cboTuwFlowVel.SelectedIndex = cboTwuFlowVelDim.SelectedIndex
+        cboTuwFlowVel.SelectedIndex = SelectedIndexTwuFlowVelDim
         txtTuwFlowVelMin.Text = txtTwuFlowVelDim.Text
         txtTuwFlowVelMax.Text = txtTwuFlowVelDim.Text
         'COOL
         txtTwiCoolMin.Text = txtTwiCoolDim.Text
         txtTwiCoolMax.Text = txtTwiCoolDim.Text
         txtGliCool.Text = txtGliCoolDim.Text
-        cboTuwFlowVelCool.SelectedIndex = cboTwuFlowVelCoolDim.SelectedIndex
+        cboTuwFlowVelCool.SelectedIndex = SelectedIndexTwuFlowVelCoolDim
         txtTuwFlowVelCoolMin.Text = txtTwuFlowVelCoolDim.Text
         txtTuwFlowVelCoolMax.Text = txtTwuFlowVelCoolDim.Text
     End Sub

@@ -106,6 +106,10 @@ Public Class ToolbarTests
         Choose(f, f.rb2522Dim, "rb2522Dim_Click")
         Choose(f, f.rbADim, "rbADim_Click")
         f.txtHDim.Text = "500" : f.txtLDim.Text = "1200" : f.txtTiaDim.Text = "12" : f.txtTeDim.Text = "-8"
+        f.tsmLanguageUK.PerformClick()
+        f.cboRefrDim.SelectedIndex = 2
+        ' A key typed into the list leaves SelectedIndex at -1 on Mono; its handler's holder keeps the choice.
+        f.cboRefrDim.SelectedIndex = -1
         ' A row as the evaporator sizing writes it: price, designation, NR, FS, NC ... unused tubes (27).
         Dim row As New ListViewItem("0")
         Dim cells = {"E 2522 A", "4", "2.1", "6"}
@@ -121,6 +125,7 @@ Public Class ToolbarTests
         Assert.Same(f.tabEvapVer, f.tabEvapCondHeatCoolVer.SelectedTab)
         Assert.Equal({True, True, True, True}, {f.rb0952L.Checked, f.rb2522.Checked, f.rbA.Checked, f.rb21.Checked})
         Assert.True(f.cmdCalc.Enabled)
+        Assert.Equal(2, f.cboRefr.SelectedIndex)
         Assert.Equal({"4", "6", "1", "500", "1200", "12", "12", "-8", "-8"},
                      {f.txtRow.Text, f.txtCirc.Text, f.txtUnusedTube.Text, f.txtH.Text, f.txtL.Text, f.txtTiaMin.Text, f.txtTiaMax.Text, f.txtTeMin.Text, f.txtTeMax.Text})
     End Sub
