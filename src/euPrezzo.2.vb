@@ -18,12 +18,12 @@ Partial Public Class euPrezzo
         '                         1234567890123456789012345678901234567890123456789012345678901234567890123456789012345678901234567890123456789012345678901234567890123456789012345678901
 
         On Error Resume Next
-        ' On Error Resume Next stays in force for the whole procedure. A missing file on Kill is
-        ' skipped here, but so is every later failure, including file, template and save errors,
-        ' and the form still closes at the end.
+        ' On Error Resume Next covers only the Kill below, so a missing file is skipped there.
+        ' Every later failure, including file, template and save errors, is raised, and the form
+        ' does not close.
         Kill(Path & "\OUTPUT_P_DIM.TXT")
 
-        Resume
+        On Error GoTo 0
 
         ' File number 1 is used for the whole text output. The same number is opened again for
         ' input further down, so it must be closed before that reopen.
@@ -909,8 +909,8 @@ Partial Public Class euPrezzo
 
 
         ' The template must exist at Path\_TO_COPY_PRICE.DOCX and must have at least one section
-        ' whose first paragraph can receive the datasheet. Because errors are resumed, a missing
-        ' template produces no document and no message.
+        ' whose first paragraph can receive the datasheet. A missing template raises an error and
+        ' produces no document.
         Dim doc As Document = New Document(Path & "\_TO_COPY_PRICE.DOCX")
         Dim sec As Section = doc.Sections(0)
         Dim couriernewp As Paragraph = sec.Paragraphs(0)
@@ -949,14 +949,13 @@ Partial Public Class euPrezzo
         couriernewp.ApplyStyle(paraStyle1.Name)
 
         ' Each run overwrites the previous OUTPUT_SINGLE.DOCX. If that file is still open in
-        ' another program it cannot be replaced, and with errors resumed the older copy is what
-        ' opens next.
+        ' another program it cannot be replaced, and the save raises an error.
         doc.SaveToFile(Path & "\OUTPUT_SINGLE.DOCX", FileFormat.Docx)
         ' Process.Start on a .docx path opens the file with whatever program Windows associates
         ' with that extension.
         Process.Start(Path & "\OUTPUT_SINGLE.DOCX")
 
-        ' The form closes even if any earlier step failed, because errors are resumed.
+        ' The form closes only when every earlier step succeeded.
         Me.Close()
 
 

@@ -9,14 +9,13 @@ Partial Public Class euPrezzo
     ''' template bookmarks, saves OUTPUT_SINGLE.DOCX under Path, opens it and closes this form.
     ''' </summary>
     Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
-        ' This handler stays in force for the whole Sub. Any statement that raises an error is
-        ' skipped and the next one runs, including the file, template, bookmark and save steps
-        ' further down, so a failing step shows no message.
+        ' This handler covers only the Kill below. A later failure, such as a missing template or
+        ' an OUTPUT_SINGLE.DOCX still open in another program, is raised and the form stays open.
         On Error Resume Next
         ' Removes the previous report. If the file is absent the error is ignored under the
         ' handler above.
         Kill(Path & "\OUTPUT_P_DIM.TXT")
-        Resume
+        On Error GoTo 0
 
         ' File number 1 is hard-coded and must be closed before the same file is reopened for
         ' input below. OpenMode.Output creates the file or truncates an existing one.
