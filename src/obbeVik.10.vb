@@ -12,6 +12,7 @@ Partial Public Class obbeVik
     ''' </summary>
     Private Sub rbADim_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbADim.Click
         If rbADim.Checked = True Then
+            Dim oldFinsImage As Image = picFinsTypeDim.Image
             FinsDim = "A"
             ' The Dim calc button is enabled even though no spacing is set. In rbA_Click, cmdCalc
             ' is turned off instead.
@@ -261,6 +262,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = System.Drawing.Image.FromFile(main.Path + "/fin_4035_A.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsTypeDim.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' The spacing picture is cleared because FinSpaDim was reset. It sits after the If, so
             ' it runs on every path, including when no branch matched.
             picFinsSpacingDim.Image = Nothing
@@ -273,6 +275,7 @@ Partial Public Class obbeVik
     ''' </summary>
     Private Sub rbA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbA.Click
         If rbA.Checked = True Then
+            Dim oldFinsImage As Image = picFinsType.Image
             Fins = "A"
             ' cmdCalc goes off because FinSpa is back to 0. Nothing in this handler turns it on
             ' again.
@@ -713,6 +716,7 @@ Partial Public Class obbeVik
                 End If
                 picFinsType.Image = System.Drawing.Image.FromFile(main.Path & "/fin_4035_A.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsType.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' The spacing picture is cleared because FinSpa is 0 again. It runs on every path,
             ' including when no branch matched.
             picFinsSpacing.Image = Nothing

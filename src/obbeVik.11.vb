@@ -12,6 +12,7 @@ Partial Public Class obbeVik
         ' A click can leave the button unchecked (for example with AutoCheck off), so nothing
         ' changes unless it is checked after the click.
         If rbCDim.Checked = True Then
+            Dim oldFinsImage As Image = picFinsTypeDim.Image
             FinsDim = "C"
             ' Fin spacing is reset to zero whenever "C" is picked, so a spacing left from another
             ' fin type is not carried into the calculation.
@@ -266,6 +267,7 @@ Partial Public Class obbeVik
                 picFinsTypeDim.Image = Image.FromFile(main.Path & "/" & "fin_4035_C.jpg")
             End If
 
+            If oldFinsImage IsNot Nothing AndAlso picFinsTypeDim.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' The spacing drawing is cleared every time "C" is picked, including when no profile
             ' branch matched, because spacing was set to zero above.
             picFinsSpacingDim.Image = Nothing

@@ -10,6 +10,7 @@ Partial Public Class obbeVik
         ' All work is skipped if rbC is not checked when Click is raised, so Fins, FinSpa and the
         ' buttons change only when C is actually the selected fin type.
         If rbC.Checked = True Then
+            Dim oldFinsImage As Image = picFinsType.Image
             ' Fins is set before the branches so the fin type is recorded even when no geometry
             ' branch matches.
             Fins = "C"
@@ -861,6 +862,9 @@ Partial Public Class obbeVik
                 End If
                 ' Same picture as the rb1200L and rb1200R branch; only the geometry selects it.
                 picFinsType.Image = Image.FromFile(Path & "/fin_4035_C.jpg")
+            End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsType.Image IsNot oldFinsImage Then
+                oldFinsImage.Dispose()
             End If
             ' The spacing picture is cleared on every path, including when no branch matched,
             ' because no spacing is selected after this handler.

@@ -8,6 +8,7 @@ Partial Public Class obbeVik
     ''' </summary>
     Private Sub rbGDim_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbGDim.Click
         If rbGDim.Checked Then
+            Dim oldFinsImage As Image = picFinsTypeDim.Image
             FinsDim = "G"
             ' A spacing picked under another fin type is dropped here, so a new density must be
             ' picked after switching to plain fins.
@@ -279,6 +280,7 @@ Partial Public Class obbeVik
                 picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_4035_G.jpg")
 
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsTypeDim.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' Runs after any branch, or when none matched, so no spacing picture from an earlier
             ' fin type stays on screen.
             picFinsSpacingDim.Image = Nothing

@@ -10,6 +10,7 @@ Partial Public Class obbeVik
     Private Sub rbG_Click(sender As Object, e As EventArgs) Handles rbG.Click
         ' Nothing changes unless rbG is checked when the click is handled.
         If (rbG.Checked) Then
+            Dim oldFinsImage As Image = picFinsType.Image
             Fins = "G"
             FinSpa = 0.0#
             ' Disabling comes before the geometry test, so calculation stays off even when no
@@ -934,6 +935,7 @@ Partial Public Class obbeVik
                 End If
                 picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_G.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsType.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' Runs after every branch and also when no branch matched, for example rb2522 with
             ' rb1200L, rb3026 with rb0794L, or no geometry checked. In that case the spacing
             ' options and fin picture keep their earlier state, while FinSpa is zero and cmdCalc

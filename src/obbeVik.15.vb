@@ -18,6 +18,7 @@ Partial Public Class obbeVik
         ' Click also fires when an already checked button is clicked again, so the whole setup
         ' reruns each time. The Checked test skips everything when the button is not checked.
         If rbIDim.Checked = True Then
+            Dim oldFinsImage As Image = picFinsTypeDim.Image
             ' Fin type is stored as a string code; "I" is the only value set in this file.
             FinsDim = "I"
             ' Only FinSpaDim is reset. The spacing boxes keep their Checked state, including any
@@ -293,6 +294,7 @@ Partial Public Class obbeVik
                 picFinsTypeDim.Image = Image.FromFile(main.Path & "/fin_4035_I.jpg")
 
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsTypeDim.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' This runs whether or not a branch matched, so the spacing picture is blanked even
             ' when the enabled boxes and the fin picture are left from the previous selection.
             picFinsSpacingDim.Image = Nothing  'Forces re-selection of fin-spacing after each new fin-type clicked.
@@ -306,6 +308,7 @@ Partial Public Class obbeVik
     Private Sub rbI_Click(sender As System.Object, e As System.EventArgs) Handles rbI.Click
 
         If rbI.Checked = True Then
+            Dim oldFinsImage As Image = picFinsType.Image
             Fins = "I"
             ' FinSpa is 0 after every fin-type click, even when a spacing button that is still
             ' valid stays checked.
@@ -908,6 +911,7 @@ Partial Public Class obbeVik
                 picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_I.jpg")
 
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsType.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' This runs after any branch, or after none. Together with FinSpa at 0, no spacing is
             ' shown or stored after a fin-type click.
             picFinsSpacing.Image = Nothing  'Forces re-selection of fin-spacing after each new fin-type clicked.

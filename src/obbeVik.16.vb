@@ -8,6 +8,7 @@ Partial Public Class obbeVik
     ''' </summary>
     Private Sub rbKDim_Click(sender As Object, e As EventArgs) Handles rbKDim.Click
         If rbKDim.Checked = True Then
+            Dim oldFinsImage As Image = picFinsTypeDim.Image
             FinsDim = "K"
             FinSpaDim = 0
             ' Calculation is enabled before any layout is tested and stays enabled even when every
@@ -252,6 +253,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_4035_K.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsTypeDim.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' This runs after every branch, including when none matched, so a new fin type always
             ' drops the shown spacing. This keeps the picture in step with FinSpaDim reset to 0
             ' above.

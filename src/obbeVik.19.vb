@@ -9,6 +9,7 @@ Partial Public Class obbeVik
     ''' </summary>
     Private Sub rbSDim_Click(sender As Object, e As EventArgs) Handles rbSDim.Click
         If rbSDim.Checked() = True Then
+            Dim oldFinsImage As Image = picFinsTypeDim.Image
             ' FinsDim records the chosen style letter for later use by the form.
             FinsDim = "S"
             ' The spacing value is reset to 0 whenever the S style is picked, so any spacing
@@ -245,6 +246,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(Path + "/fin_4035_S.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsTypeDim.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' The spacing picture belongs to an earlier choice that picking a fin style resets. It
             ' is cleared on every S click, whether or not a branch matched.
             picFinsSpacingDim.Image = Nothing

@@ -10,6 +10,7 @@ Partial Public Class obbeVik
         ' Click also fires when rbS is already checked, so the whole reset below repeats on every
         ' click of rbS.
         If rbS.Checked = True Then
+            Dim oldFinsImage As Image = picFinsType.Image
             Fins = "S"
             ' FinSpa is zeroed before any branch runs. After this handler it is 0 even when an
             ' allowed spacing is still checked, so a spacing value left over from another fin type
@@ -270,6 +271,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
                 picFinsType.Image = Image.FromFile(Path & "/fin_4035_S.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsType.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' This runs after every branch and also when no branch matches, so the spacing picture
             ' is always cleared when S is chosen. When nothing matches, the spacing buttons keep
             ' their previous enabled and checked states and picFinsType keeps its previous image.

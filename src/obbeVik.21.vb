@@ -11,6 +11,7 @@ Partial Public Class obbeVik
         ' Profile, spacing and calculate button are set before the pattern checks. They are
         ' applied even when no pattern branch matches.
         If rbTDim.Checked Then
+            Dim oldFinsImage As Image = picFinsTypeDim.Image
 
             FinsDim = "T"
             ' Assigning Nothing to a Single stores 0, so any spacing picked under the previous
@@ -299,6 +300,7 @@ Partial Public Class obbeVik
 
             End If
 
+            If oldFinsImage IsNot Nothing AndAlso picFinsTypeDim.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' This runs after every branch, including when none matched, so the spacing picture is
             ' always cleared whenever rbTDim is checked.
             picFinsSpacingDim.Image = Nothing

@@ -14,6 +14,7 @@ Partial Public Class obbeVik
     Private Sub rbT_Click(ByVal sender As Object, ByVal e As EventArgs) Handles rbT.Click
 
         If rbT.Checked = True Then
+            Dim oldFinsImage As Image = picFinsType.Image
 
             ' The letter is stored before any branch is chosen, so it is kept even when no
             ' geometry and tube pair matches.
@@ -444,6 +445,7 @@ Partial Public Class obbeVik
 
             End If
 
+            If oldFinsImage IsNot Nothing AndAlso picFinsType.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' No spacing value is stored at this point, so the spacing picture is cleared in every
             ' case. This includes the case where no branch matched. A spacing click loads the
             ' picture again.
