@@ -15,6 +15,7 @@ Partial Public Class obbeVik
             ' pattern and tube-size pairs that no branch below matches. cmdCalc is left disabled
             ' even when the spacing that was checked is still allowed.
             Fins = "K" : FinSpa = 0 : Me.cmdCalc.Enabled = False
+            Dim oldFinsImage As Image = Me.picFinsType.Image
             ' The first matching branch wins. A pattern and tube-size pair not listed, such as
             ' rb3026 with rb0794L, matches no branch. In that case the Enabled states and
             ' picFinsType keep whatever they were, while the reset above and the cleared spacing
@@ -270,6 +271,7 @@ Partial Public Class obbeVik
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
                 Me.picFinsType.Image = Image.FromFile(main.Path & "/fin_4035_K.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso oldFinsImage IsNot Me.picFinsType.Image Then oldFinsImage.Dispose()
             ' The spacing picture is cleared on every path, including when no branch matched,
             ' because it belongs to the earlier spacing choice. This line is reached only if the
             ' image load above did not throw.
