@@ -20,6 +20,7 @@ Partial Public Class obbeVik
             ' The dimensioning tab enables calculation at once, while FinSpaDim is still Nothing.
             ' For 2512 and 2525 no spacing control is enabled at all.
             cmdCalcDim.Enabled = True
+            Dim oldFinsImage As Image = picFinsTypeDim.Image
             ' Branches are tried in order and the first match wins. A geometry and diameter pair
             ' not listed here, such as 2522 with 1200 or 3026 with 0794, matches no branch, and
             ' neither does having no geometry checked. Then the cb Enabled states and the fin
@@ -273,6 +274,7 @@ Partial Public Class obbeVik
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(Path & "/fin_4035_P.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsTypeDim.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' Runs after every branch, including when none matched, so the spacing picture is
             ' blank whenever FinSpaDim has just been reset.
             picFinsSpacingDim.Image = Nothing
@@ -297,6 +299,7 @@ Partial Public Class obbeVik
             ' switches it back on, even when a spacing button that stays enabled below is still
             ' checked.
             cmdCalc.Enabled = False
+            Dim oldFinsImage As Image = picFinsType.Image
             ' First match wins, as on the dimensioning tab. If no geometry and diameter pair
             ' matches, the rb Enabled and Checked states and the fin picture stay as they were.
             ' FinSpa is still Nothing and the spacing picture is still cleared.
@@ -972,6 +975,7 @@ Partial Public Class obbeVik
                 End If
                 picFinsType.Image = Image.FromFile(Path & "/fin_4035_P.jpg")
             End If
+            If oldFinsImage IsNot Nothing AndAlso picFinsType.Image IsNot oldFinsImage Then oldFinsImage.Dispose()
             ' Runs after every branch, including when none matched, so the spacing picture is
             ' blank whenever FinSpa has just been reset.
             picFinsSpacing.Image = Nothing
