@@ -157,7 +157,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(Path + "/fin_2525_S.jpg")
-            ElseIf rb3026.Checked = True And (rb0952LDim.Checked = True And rb0952RDim.Checked = True) Then
+            ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
                 cb45Dim.Enabled = False
@@ -179,7 +179,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(Path + "/fin_3026_S.jpg")
-            ElseIf rb3026.Checked = True And (rb1200LDim.Checked = True And rb1200RDim.Checked = True) Then
+            ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
                 cb45Dim.Enabled = False
@@ -201,7 +201,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(Path + "/fin_3026_S.jpg")
-            ElseIf rb4035.Checked = True And (rb1200LDim.Checked = True And rb1200RDim.Checked = True) Then
+            ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
                 cb45Dim.Enabled = False
@@ -223,7 +223,7 @@ Partial Public Class obbeVik
                 cb15Dim.Enabled = False
                 cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(Path + "/fin_4035_S.jpg")
-            ElseIf rb4035.Checked = True And rb1200SDim.Checked = True Then
+            ElseIf rb4035Dim.Checked = True And rb1200SDim.Checked = True Then
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
                 cb45Dim.Enabled = False

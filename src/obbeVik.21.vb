@@ -142,7 +142,7 @@ Partial Public Class obbeVik
             ElseIf rb2512Dim.Checked = True Then
 
                 ' Here every spacing box is disabled, yet cmdCalcDim was already enabled above and
-                ' FinSpaDim is left at 0. The rb2525, rb3026 and rb4035 branches below do the same
+                ' FinSpaDim is left at 0. The rb2525Dim, rb3026Dim and rb4035Dim branches below do the same
                 ' and differ only in the picture they load.
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -168,7 +168,7 @@ Partial Public Class obbeVik
 
                 picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2512_T.jpg")
 
-            ElseIf rb2525.Checked = True Then
+            ElseIf rb2525Dim.Checked = True Then
 
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -194,7 +194,7 @@ Partial Public Class obbeVik
 
                 picFinsTypeDim.Image = Image.FromFile(Path & "/fin_2525_T.jpg")
 
-            ElseIf rb3026.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
+            ElseIf rb3026Dim.Checked = True And (rb0952LDim.Checked = True Or rb0952RDim.Checked = True) Then
 
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -220,7 +220,7 @@ Partial Public Class obbeVik
 
                 picFinsTypeDim.Image = Image.FromFile(Path & "/fin_3026_T.jpg")
 
-            ElseIf rb3026.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
+            ElseIf rb3026Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
 
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -246,7 +246,7 @@ Partial Public Class obbeVik
 
                 picFinsTypeDim.Image = Image.FromFile(Path & "/fin_3026_T.jpg")
 
-            ElseIf rb4035.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
+            ElseIf rb4035Dim.Checked = True And (rb1200LDim.Checked = True Or rb1200RDim.Checked = True) Then
 
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
@@ -272,7 +272,7 @@ Partial Public Class obbeVik
 
                 picFinsTypeDim.Image = Image.FromFile(Path & "/fin_4035_T.jpg")
 
-            ElseIf rb4035.Checked = True And rb1200SDim.Checked = True Then
+            ElseIf rb4035Dim.Checked = True And rb1200SDim.Checked = True Then
 
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
