@@ -174,7 +174,7 @@ Partial Public Class obbeVik
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
                 picFinsType.Image = Image.FromFile(Path & "/fin_2525_S.jpg")
-            ElseIf rb3026.Checked = True And (rb0952L.Checked = True And rb0952R.Checked = True) Then
+            ElseIf rb3026.Checked = True And (rb0952L.Checked = True Or rb0952R.Checked = True) Then
                 ' Every spacing is disabled in this branch as well, so no spacing can be chosen
                 ' for this combination.
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
@@ -198,7 +198,7 @@ Partial Public Class obbeVik
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
                 picFinsType.Image = Image.FromFile(Path & "/fin_3026_S.jpg")
-            ElseIf rb3026.Checked = True And (rb1200L.Checked = True And rb1200R.Checked = True) Then
+            ElseIf rb3026.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then
                 ' Every spacing is disabled here too, and this branch loads the same picture as
                 ' the rb3026 branch above.
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
@@ -222,7 +222,7 @@ Partial Public Class obbeVik
                 rb15.Enabled = False : If rb15.Checked Then rb15.Checked = False : FinSpa = 0
                 rb14.Enabled = False : If rb14.Checked Then rb14.Checked = False : FinSpa = 0
                 picFinsType.Image = Image.FromFile(Path & "/fin_3026_S.jpg")
-            ElseIf rb4035.Checked = True And (rb1200L.Checked = True And rb1200R.Checked = True) Then
+            ElseIf rb4035.Checked = True And (rb1200L.Checked = True Or rb1200R.Checked = True) Then
                 ' Every spacing is disabled here. This branch and the rb1200S branch below both
                 ' show the rb4035 picture.
                 rb50.Enabled = False : If rb50.Checked Then rb50.Checked = False : FinSpa = 0
