@@ -37,20 +37,20 @@ Partial Public Class obbeVik
         Dim Ranghi As Single
         Dim Circuiti As Single
         Dim TubiSaltati As Single
-        Dim Ttub As Single
+        Dim Ttub As Decimal
         Dim TiaMin As Single
         Dim TiaMax As Single
         Dim TiaStep As Single
-        Dim Uaa As Single
+        Dim Uaa As Decimal
         Dim UiaMin As Single
         Dim UiaMax As Single
         Dim UiaStep As Single
-        Dim Tair As Single
+        Dim Tair As Decimal
         Dim AirVelMin As Single
         Dim AirVelMax As Single
         Dim AirVelStep As Single
         Dim Altitude As Integer
-        Dim TSATE As Single
+        Dim TSATE As Decimal
         Dim TeMin As Single
         Dim TeMax As Single
         Dim TeStep As Single

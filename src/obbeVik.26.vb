@@ -9,7 +9,7 @@ Partial Public Class obbeVik
     ''' </summary>
     Private Sub CalcCOND_Vallevan()
 
-        Dim tc1 As Single
+        Dim tc1 As Decimal
         Dim Curva As Single
         Dim TcIn As Single
         Dim TcOut As Single
@@ -22,7 +22,7 @@ Partial Public Class obbeVik
         Dim Err As Integer
         Dim MP As Single
         Dim MP1 As Single
-        Dim VelAria As Single
+        Dim VelAria As Decimal
 
         Dim LungColl As Single
         Dim DimColl As Single
@@ -50,7 +50,7 @@ Partial Public Class obbeVik
             Me.txtL.Focus()
             Exit Sub
         End If
-        Dim A_1 As Single
+        Dim A_1 As Decimal
         A = CSng(Val(Me.txtRow.Text))
         Curva = CSng(Val(Me.txtCirc.Text))
         Dim inutili As Single
@@ -163,7 +163,7 @@ Partial Public Class obbeVik
         ' Rows are cleared only here, so any early Exit Sub above leaves the previous results and
         ' the button states untouched.
         Me.lswVer.Items.Clear()
-        ' The loops run on Single values with velocity outermost and condensing temperature
+        ' The loops run on Decimal values with velocity outermost and condensing temperature
         ' innermost, so rows come out grouped by velocity, then inlet air. Example: Min 2, Max 3,
         ' Step 0.5 gives 2, 2.5 and 3.
         For VelAria = MP To MP1 Step StpMP1

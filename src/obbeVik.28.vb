@@ -17,10 +17,11 @@ Partial Public Class obbeVik
     ''' </summary>
     Private Sub CalcHEAT_Vallevan()
         Dim CASE_A As Integer
-        Dim H, L, Row, Circ, TubeUnused, Tia, TiaMin, TiaMax, TiaStep, AirFlowVel, AirFlowVelMIN, AirFlowVelMAX, AirFlowVelStep, RH1 As Single
+        Dim H, L, Row, Circ, TubeUnused, TiaMin, TiaMax, TiaStep, AirFlowVelMIN, AirFlowVelMAX, AirFlowVelStep, RH1 As Single
         Dim Alt As Integer
-        Dim TWI, TWIMIN, TWIMAX, TWIStep, DIFP, DIFPMIN, DIFPMAX, DIFPStep, TSUCT, SCTMIN, SCTMAX, SCTStep, TuwGliCoeff As Single
-        Dim VELoMIN, p2, TEV, TEVi, DPw, TuwMode, TCON, DTSE, TuwFlowVel, q As Single
+        Dim TWIMIN, TWIMAX, TWIStep, DIFPMIN, DIFPMAX, DIFPStep, TSUCT, SCTMIN, SCTMAX, SCTStep, TuwGliCoeff As Single
+        Dim VELoMIN, p2, TEV, TEVi, DPw, TuwMode, TCON, DTSE, q As Single
+        Dim Tia, AirFlowVel, TWI, DIFP, TuwFlowVel As Decimal
         Dim Messaggio As String
         Dim FinNumber, Interstice, SpalleRang As Single
         Dim FinThickness As Single = 0

@@ -27,28 +27,28 @@ Partial Public Class obbeVik
         Dim Row As Single
         Dim L_Circ As Single
         Dim uTu As Single
-        Dim HH As Single
+        Dim HH As Decimal
         Dim TiaMin As Single
         Dim TiaMax As Single
         Dim TiaStep As Single
-        Dim Uia As Single
+        Dim Uia As Decimal
         Dim UiaMin As Single
         Dim UiaMax As Single
         Dim UiaStep As Single
-        Dim AirFlowVel As Single
+        Dim AirFlowVel As Decimal
         Dim AirFlowMin As Single
         Dim AirFlowMax As Single
         Dim AirFlowStep As Single
         Dim AriaPressPa As Integer
-        Dim Twi As Single
+        Dim Twi As Decimal
         Dim TfrInMin As Single
         Dim TfrInMax As Single
         Dim TfrInStep As Single
-        Dim WaFlowVel_D As Single
+        Dim WaFlowVel_D As Decimal
         Dim WaFlowMin_D As Single
         Dim WaFlowMax_D As Single
         Dim WaFlowStep_D As Single
-        Dim WaFlowVel As Single
+        Dim WaFlowVel As Decimal
         Dim WaFlowMin As Single
         Dim WaFlowMax As Single
         Dim WaFlowStep As Single
@@ -209,8 +209,6 @@ Partial Public Class obbeVik
         PitchInfo = ""
         ' Rows appear with air speed outermost and water flow innermost. The number of calls is
         ' the product of the step counts, so 3 speeds, 2 HH, 2 Uia, 2 Twi and 4 flows give 96.
-        ' Single values accumulate rounding, so with fractional steps the last value of a range
-        ' may be missed.
         For AirFlowVel = AirFlowMin To AirFlowMax Step AirFlowStep
             For HH = TiaMin To TiaMax Step TiaStep
                 For Uia = UiaMin To UiaMax Step UiaStep

@@ -79,6 +79,12 @@ Public Class VerTests
         Next
         Assert.Equal({"45.0/3", "50.0/3"}, f.lswVer.Items.Cast(Of ListViewItem).Select(Function(it) it.SubItems(7).Text))
         Assert.True(Cell(f.lswVer.Items(1), 6) > Cell(f.lswVer.Items(0), 6))
+
+        ' A fractional step reaches the end of the range: 45 to 50 by 0.2 gives 26 rows.
+        f.txtTcStep.Text = "0.2"
+        Assert.Empty(Calc(f))
+        Assert.Equal(26, f.lswVer.Items.Count)
+        Assert.Equal("50.0/3", f.lswVer.Items(25).SubItems(7).Text)
     End Sub
 
     <Fact>
