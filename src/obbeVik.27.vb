@@ -347,7 +347,7 @@ Partial Public Class obbeVik
                                             main.Datiprezzo.TubiPerRango = TubesPerRow
                                             main.Datiprezzo.Ranghi = i
                                             main.Datiprezzo.TubiSaltati = SkippedTubes
-                                            main.Datiprezzo.PassoAlette = Int(Kappa * 10)
+                                            main.Datiprezzo.PassoAlette = CInt(Kappa * 10)
                                             main.Datiprezzo.Lunghezza = Ldim
                                             main.Datiprezzo.Circuiti = Circ
                                             main.Datiprezzo.Circuitazioni = 1
@@ -477,7 +477,7 @@ Partial Public Class obbeVik
                                             main.Datiprezzo.TubiPerRango = TubesPerRow
                                             main.Datiprezzo.Ranghi = i
                                             main.Datiprezzo.TubiSaltati = SkippedTubes
-                                            main.Datiprezzo.PassoAlette = Int(Kappa * 10)
+                                            main.Datiprezzo.PassoAlette = CInt(Kappa * 10)
                                             main.Datiprezzo.Lunghezza = Ldim
                                             main.Datiprezzo.Circuiti = Circ
                                             main.Datiprezzo.Circuitazioni = 1

@@ -327,7 +327,7 @@ Partial Public Class obbeVik
                                             main.Datiprezzo.TubiPerRango = NumA1
                                             main.Datiprezzo.Ranghi = Ranghi
                                             main.Datiprezzo.TubiSaltati = ANV
-                                            main.Datiprezzo.PassoAlette = Int(PassoAltT * 10)
+                                            main.Datiprezzo.PassoAlette = CInt(PassoAltT * 10)
                                             main.Datiprezzo.Lunghezza = L1
                                             main.Datiprezzo.Circuiti = L
                                             main.Datiprezzo.Circuitazioni = 1
@@ -445,7 +445,7 @@ Partial Public Class obbeVik
                                             main.Datiprezzo.TubiPerRango = NumA1
                                             main.Datiprezzo.Ranghi = Ranghi
                                             main.Datiprezzo.TubiSaltati = ANV
-                                            main.Datiprezzo.PassoAlette = Int(PassoAltT * 10)
+                                            main.Datiprezzo.PassoAlette = CInt(PassoAltT * 10)
                                             main.Datiprezzo.Lunghezza = L1
                                             main.Datiprezzo.Circuiti = L
                                             main.Datiprezzo.Circuitazioni = 1

@@ -273,7 +273,7 @@ Partial Public Class obbeVik
                                     main.Datiprezzo.TubiPerRango = NC_Est
                                     main.Datiprezzo.Ranghi = Nr
                                     main.Datiprezzo.TubiSaltati = TubesSkipped
-                                    main.Datiprezzo.PassoAlette = Int(CcrLoop * 10)
+                                    main.Datiprezzo.PassoAlette = CInt(CcrLoop * 10)
                                     main.Datiprezzo.Lunghezza = Tl
                                     main.Datiprezzo.Circuiti = Ne
                                     main.Datiprezzo.Circuitazioni = 1
