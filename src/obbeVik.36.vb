@@ -104,8 +104,8 @@ Partial Public Class obbeVik
         NrDocToPrintDim = 0
         Exit Sub
 ErrHandler:
-        ' Only error 57 shows a message. Any other error in the save or launch ends the
-        ' handler silently.
+        ' Error 57 shows a file-in-use message. Any other error in the save or launch shows
+        ' its description.
         If Err.Number = 57 Then
             Select Case tsddbLanguage.Tag
                 Case "IT"
@@ -117,6 +117,8 @@ ErrHandler:
                 Case "UK"
                     MsgBox("File 'DOC_PRINTED_DIM.docx' already open!" + Chr(13) + "Please close it.")
             End Select
+        Else
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
         End If
         On Error GoTo 0
     End Sub
@@ -217,6 +219,8 @@ ErrHandler:
                 Case "UK"
                     MsgBox("File 'DOC_PRINTED.docx' already open!" + Chr(13) + "Please close it.")
             End Select
+        Else
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
         End If
         On Error GoTo 0
 
