@@ -150,7 +150,7 @@ Partial Public Class obbeVik
 			End If
 
 			'Sicherheitsabfrage, gegen negative Werte
-			If Val(txtHDim.Text) <= 0 Then txtHDim.Text = 0
+			If Val(txtHDim.Text) <= 0 Then txtHDim.Text = 0 : ToolTip1.SetToolTip(txtHDim, "0")
 		End If
 	End Sub
 
@@ -236,7 +236,7 @@ Partial Public Class obbeVik
 			End If
 
 			'Sicherheitsabfrage, gegen negative Werte
-			If Val(txtH.Text) <= 0 Then txtH.Text = 0
+			If Val(txtH.Text) <= 0 Then txtH.Text = 0 : ToolTip1.SetToolTip(txtH, "0")
 		End If
 	End Sub
 
