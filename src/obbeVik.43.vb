@@ -30,11 +30,15 @@ Partial Public Class obbeVik
     Private Sub txtUiaStep_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtUiaStep.KeyPress
         Dim k As Short
         k = Asc(e.KeyChar)
-        ' Same rules as txtUiaMax, but a minus also passes here, and at any caret position.
+        ' Same rules as txtUiaMax, but a minus also passes here, at the start of the text only.
         If k < Asc("0") And k <> Asc(Chr(24)) And k <> Asc(Chr(8)) And e.KeyChar <> "-" Then
             k = 0
         ElseIf k > Asc("9") Then
             k = 0
+        ElseIf e.KeyChar = "-" Then
+            If txtUiaStep.SelectionStart > 0 Then
+                k = 0
+            End If
         End If
         e.KeyChar = Chr(k)
     End Sub
@@ -170,14 +174,17 @@ Partial Public Class obbeVik
         Dim k As Short
         k = Asc(e.KeyChar)
 
-        ' This step field also takes a minus, and unlike the Te fields no caret position is
-        ' checked for it.
+        ' This step field also takes a minus, at the start of the text only, as the Te fields do.
         If k < Asc("0") And k <> Asc(Chr(24)) And k <> Asc(Chr(8)) And e.KeyChar <> "." And e.KeyChar <> "," And e.KeyChar <> "-" Then
             k = 0
         ElseIf k > Asc("9") Then
             k = 0
         ElseIf e.KeyChar = "." Then
             If InStr(txtAirFlowVelStep.Text, ".") > 0 Then
+                k = 0
+            End If
+        ElseIf e.KeyChar = "-" Then
+            If txtAirFlowVelStep.SelectionStart > 0 Then
                 k = 0
             End If
         End If

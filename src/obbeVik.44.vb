@@ -45,6 +45,8 @@ Partial Public Class obbeVik
             KeyAscii = 0
         ElseIf e.KeyChar = "." Then
             If InStr(txtTcStep.Text, ".") > 0 Then KeyAscii = 0
+        ElseIf e.KeyChar = "-" Then
+            If txtTcStep.SelectionStart > 0 Then KeyAscii = 0
         End If
         e.KeyChar = Chr(KeyAscii)
     End Sub
