@@ -979,6 +979,8 @@ Partial Public Class obbeVik
             cb18Dim.Enabled = False
             cb17Dim.Enabled = False
             cb16Dim.Enabled = False
+            cb15Dim.Enabled = False
+            cb14Dim.Enabled = False
 
             ' Picture names follow "tube_" plus the four-digit size, the L or R letter and ".jpg",
             ' so this one is tube_1200R.jpg.

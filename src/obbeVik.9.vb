@@ -105,6 +105,8 @@ Partial Public Class obbeVik
             cb18Dim.Enabled = False
             cb17Dim.Enabled = False
             cb16Dim.Enabled = False
+            cb15Dim.Enabled = False
+            cb14Dim.Enabled = False
             picGeomTubeDim.Image = Image.FromFile(main.Path + "/tube_1200F.jpg")
             picGeomPatternDim.Image = Nothing
             picFinsTypeDim.Image = Nothing
