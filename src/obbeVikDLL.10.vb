@@ -103,7 +103,7 @@ Partial Public Class obbeVikDLL
             Voutput = 6
         ElseIf UMREL1 < 0 Then
             Voutput = 7
-        ElseIf QaVa < 0 Then
+        ElseIf QaVa <= 0 Then
             Voutput = 8
         Else
             ' A given outlet water temperature must lie strictly between the inlet water and inlet
@@ -526,7 +526,7 @@ Partial Public Class obbeVikDLL
                                                 Iter = 0
                                                 ErrPrec = 0
                                                 LimInf = QwMin
-                                                Qstima = QA * PesoSpecA * 1000 * (TSA1 - TW1 + 0.1)
+                                                Qstima = QA * PesoSpecA * CpA * 1000 * (TSA1 - TW1)
                                                 QwMax = Qstima / (CpW * RhoW * 1000 * (TuwCalc - TW1))
                                                 LimSup = QwMax
                                                 AlfaEst = AlfaE_FinThickness_euVent(Geom, NR, VA, Fins, FinSpa, CarAlfa1, CarAlfa2, CarAlfa3, CarAlfa4, CarAlfa5, CarAlfa6, CarAlfa7, CarAlfa8, FinThickness)
@@ -577,27 +577,28 @@ Partial Public Class obbeVikDLL
                                 End If
                             Loop
 
-                            ' Without convergence every output is cleared. Lamin and Geom become
-                            ' Nothing rather than empty strings.
-                            If Voutput <> -1 Then
-                                QA = 0
-                                VA = 0
-                                DPA = 0
-                                TUA = 0
-                                UUA = 0
-                                QTOT = 0
-                                QSEN = 0
-                                Deum = 0
-                                QW = 0
-                                Vw = 0
-                                DPW = 0
-                                Tuw = 0
-                                Lamin = Nothing
-                                Geom = Nothing
-                                Tpr1 = 0
-                                A1 = 0
-                            End If
                     End Select
+
+                    ' Without convergence every output is cleared. Lamin and Geom become
+                    ' Nothing rather than empty strings.
+                    If Voutput <> -1 Then
+                        QA = 0
+                        VA = 0
+                        DPA = 0
+                        TUA = 0
+                        UUA = 0
+                        QTOT = 0
+                        QSEN = 0
+                        Deum = 0
+                        QW = 0
+                        Vw = 0
+                        DPW = 0
+                        Tuw = 0
+                        Lamin = Nothing
+                        Geom = Nothing
+                        Tpr1 = 0
+                        A1 = 0
+                    End If
                 End If
             End If
         End If

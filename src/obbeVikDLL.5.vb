@@ -116,7 +116,7 @@ Partial Public Class obbeVikDLL
             Risultato = 5
         ElseIf TS < 0 Or TS > A / PassoTubi * NR Then
             Risultato = 6
-        ElseIf QaVa < 0 Then
+        ElseIf QaVa <= 0 Then
             Risultato = 7
         ElseIf UMREL1 < 0 Then
             Risultato = 8

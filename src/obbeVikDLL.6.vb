@@ -165,7 +165,7 @@ Partial Public Class obbeVikDLL
         If NR <= 0 Or NR > NRMax Then Return 4
         If NC = 0 Then Return 5
         If TS < 0 Or TS > A / LT * NR Then Return 6
-        If QaVa < 0 Then Return 7
+        If QaVa <= 0 Then Return 7
         If Te2 < -45 Then Return 8
         If Tsur < 0 Then Return 9
         If Tsub < 0 Then Return 10

@@ -251,7 +251,7 @@ Partial Public Class obbeVikDLL
             GoTo Fine
         End If
 
-        If QaVa < 0 Then
+        If QaVa <= 0 Then
             'numeri negativi non ammessi
             Ritorno = 7
             GoTo Fine

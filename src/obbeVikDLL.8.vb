@@ -204,7 +204,7 @@ ByRef Tpr1 As Single, ByRef A1 As Single) As Integer
             Case TS < 0 Or TS > A / TenReal * NR
                 CalcHEAT_Vallevan = 6
                 Exit Function
-            Case QaVa < 0
+            Case QaVa <= 0
                 CalcHEAT_Vallevan = 7
                 Exit Function
         End Select
@@ -756,7 +756,7 @@ ByRef Tpr1 As Single, ByRef A1 As Single) As Integer
             Case TS < 0 Or TS > A / TenReal * NR
                 CalcHEAT_Vallevan_euVent = 6
                 Exit Function
-            Case QaVa < 0
+            Case QaVa <= 0
                 CalcHEAT_Vallevan_euVent = 7
                 Exit Function
         End Select

@@ -123,7 +123,7 @@ Partial Public Class obbeVikDLL
             Risultato = 7
             Return CInt(Risultato)
         End If
-        If QaVa < 0 Then
+        If QaVa <= 0 Then
             Risultato = 8
             Return CInt(Risultato)
         End If
@@ -686,7 +686,7 @@ Partial Public Class obbeVikDLL
                                 ErrV = 0
 
                                 TW0 = QWmin
-                                Qlim = QA * Pressione * 1000 * (TSA1 - TW1 + 0.1)
+                                Qlim = QA * Pressione * Calore_sp * 1000 * (TSA1 - TW1)
                                 QWmax = Qlim / (Calore_spw * DNA * 1000 * (TwOut - TW1))
                                 TW2 = QWmax
                                 AlphaE_1 = AlfaE_FinThickness(Geom, NR, VA, Fins, FinSpa, Dtu, Epa, Dee, Dei, Spa, Epp, Eca, Fi, FinThickness)
