@@ -439,7 +439,12 @@ Partial Public Class obbeVikDLL
                         NextGeom = -1
                     Case "35"
                         NextGeom = -1
+                    ' Only a geometry missing from the list reaches this branch and sets NextTube.
+                    Case Else
+                        NextTube = -1
                 End Select
+            Case Else
+                NextTube = -1
         End Select
     End Sub
 
