@@ -448,7 +448,7 @@ Partial Public Class obbeVikDLL
                     Case 2.7F
                         SeSf = 15.491
                     Case 2.8F
-                        SeSf = 14.997
+                        SeSf = 14.977
                     Case 2.9F
                         SeSf = 14.463
                     Case 3
