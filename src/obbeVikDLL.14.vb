@@ -450,7 +450,7 @@ Partial Public Class obbeVikDLL
                     Case 2.7F
                         VarISo_ = 15.491
                     Case 2.8F
-                        VarISo_ = 14.997
+                        VarISo_ = 14.977
                     Case 2.9F
                         VarISo_ = 14.463
                     Case 3.0F
