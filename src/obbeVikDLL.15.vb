@@ -365,7 +365,7 @@ Partial Public Class obbeVikDLL
                     Case 2.9F : Valore = 24.43
                     Case 3.0F : Valore = 23.64
                     Case 3.1F : Valore = 22.91
-                    Case 3.2F : Valore = 22.34
+                    Case 3.2F : Valore = 22.23
                     Case 3.3F : Valore = 21.59
                     Case 3.4F : Valore = 20.99
                     Case 3.5F : Valore = 20.42
