@@ -673,7 +673,7 @@ Partial Public Class obbeVikDLL
                     Case 3.1F
                         Se_Ref_Vent = 22.91
                     Case 3.2F
-                        Se_Ref_Vent = 22.34
+                        Se_Ref_Vent = 22.23
                     Case 3.3F
                         Se_Ref_Vent = 21.59
                     Case 3.4F
