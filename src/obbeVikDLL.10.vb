@@ -138,7 +138,7 @@ Partial Public Class obbeVikDLL
                 ' Tubes per row are rounded down to whole pitches and the height is trimmed to
                 ' match. Example: A 0.66 m and PassoT 0.025 m give 660/25 = 26.4, so Tpr1 is 26
                 ' and A1 is 0.65 m. This trimmed A is used for every later area.
-                Tpr1 = Math.Floor(Int(A * 1000) / Int(PassoT * 1000))
+                Tpr1 = Math.Floor(Math.Round(A * 1000, 3) / Math.Round(PassoT * 1000, 3))
                 A1 = Tpr1 * PassoT
                 If A1 < A Then A = A1
 

@@ -134,10 +134,10 @@ Partial Public Class obbeVikDLL
             Risultato = 15
         Else
             Risultato = 100
-            ' Int truncates both height and pitch in millimetres, so 600 mm over a 25.4 mm pitch
-            ' gives 600 / 25 = 24 tubes per row. The height is then cut to whole pitches but never
-            ' raised: 24 × 25.4 = 609.6 mm exceeds 600, so A stays 600 mm.
-            Tpr1 = Math.Floor(Int(A * 1000) / Int(PassoTubi * 1000))
+            ' Height and pitch are taken in millimetres rounded to 0.001 mm, so a Single product
+            ' such as 4074.9998 for a 4075 mm height is not truncated: over a 25 mm pitch that gives
+            ' 163 tubes per row, not 162. The height is then cut to whole pitches but never raised.
+            Tpr1 = Math.Floor(Math.Round(A * 1000, 3) / Math.Round(PassoTubi * 1000, 3))
             A1 = Tpr1 * PassoTubi
             If A1 < A Then A = A1
             AreaFrontale = A * L

@@ -178,9 +178,10 @@ Partial Public Class obbeVikDLL
         ' 100 means no converged result, and only the success branch sets -1.
         CalcCOND_Vallevan_euVent = 100
 
-        ' Int truncates both sizes, so Tpr1 counts whole tube pitches in the height. A 512 mm with
-        ' LT 25 mm gives 20 and A1 0.5 m, and A is then trimmed to 0.5 m. A is never raised.
-        Tpr1 = Math.Floor(Int(A * 1000) / Int(LT * 1000)) : A1 = Tpr1 * LT
+        ' Both sizes are taken in millimetres rounded to 0.001 mm, so Tpr1 counts whole tube pitches
+        ' in the height. A 512 mm with LT 25 mm gives 20 and A1 0.5 m, and A is then trimmed to 0.5
+        ' m. A is never raised.
+        Tpr1 = Math.Floor(Math.Round(A * 1000, 3) / Math.Round(LT * 1000, 3)) : A1 = Tpr1 * LT
 
         If A1 < A Then A = A1
 

@@ -305,7 +305,7 @@ Partial Public Class obbeVikDLL
 
         ' Whole tube pitches that fit in the height, taken in millimetres, e.g. A 0.51 m with
         ' Deltal 0.025 m gives 510 / 25 = 20, so A1 is 0.5 m.
-        Tpr1 = Math.Floor(Int(A * 1000) / Int(Deltal * 1000))
+        Tpr1 = Math.Floor(Math.Round(A * 1000, 3) / Math.Round(Deltal * 1000, 3))
 
         A1 = Tpr1 * Deltal
 

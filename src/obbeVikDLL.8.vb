@@ -245,9 +245,9 @@ ByRef Tpr1 As Single, ByRef A1 As Single) As Integer
 
         Lamin = ""
 
-        ' Whole tube pitches in the height, in integer millimetres. Example: A = 0.61 m, TenReal =
+        ' Whole tube pitches in the height, in millimetres. Example: A = 0.61 m, TenReal =
         ' 0.025 m gives 610 / 25 = 24.4, which floors to 24.
-        Tpr1 = Math.Floor(Int(A * 1000) / Int(TenReal * 1000))
+        Tpr1 = Math.Floor(Math.Round(A * 1000, 3) / Math.Round(TenReal * 1000, 3))
 
         A1 = Tpr1 * TenReal
         ' A can only shrink to a whole number of pitches, never grow. In the example A becomes 24
@@ -794,7 +794,7 @@ ByRef Tpr1 As Single, ByRef A1 As Single) As Integer
         Lamin = ""
 
         ' Whole tube pitches, as in CalcHEAT_Vallevan: 610 / 25 floors to 24.
-        Tpr1 = Math.Floor(Int(A * 1000) / Int(TenReal * 1000))
+        Tpr1 = Math.Floor(Math.Round(A * 1000, 3) / Math.Round(TenReal * 1000, 3))
 
         A1 = Tpr1 * TenReal
         If A1 < A Then A = A1

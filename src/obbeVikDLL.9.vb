@@ -162,10 +162,10 @@ Partial Public Class obbeVikDLL
         '--------------------
         Lamin = ""
 
-        ' Int truncates both lengths before dividing, so only whole tube pitches count. Example: A
-        ' = 1010 mm and Lco = 0.025 give 1010 / 25 = 40 rows and A1 = 1.0, so A is cut from 1.01
-        ' to 1.0.
-        Tpr1 = Math.Floor(Int(A * 1000) / Int(Lco * 1000))
+        ' Both lengths are taken in millimetres rounded to 0.001 mm, so only whole tube pitches
+        ' count. Example: A = 1010 mm and Lco = 0.025 give 1010 / 25 = 40 rows and A1 = 1.0, so A
+        ' is cut from 1.01 to 1.0.
+        Tpr1 = Math.Floor(Math.Round(A * 1000, 3) / Math.Round(Lco * 1000, 3))
         A1 = Tpr1 * Lco
 
         ' The face area APa and all later heat-transfer terms use the trimmed height.
