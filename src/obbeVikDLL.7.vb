@@ -579,7 +579,7 @@ Partial Public Class obbeVikDLL
 
         'calcolo della temperatura di uscita dell'aria
         '******************************************************************
-        If Ts2 < Tcon Then
+        If Ts2 < Tcon AndAlso Cont <= 100 Then
 
             Tdiffi = (4.4575 - (0.91125 * Log(TcondC)))
 
@@ -602,7 +602,9 @@ Partial Public Class obbeVikDLL
                 Case "R152a"
                 Case "R22"
                 Case "R290"
+                    DPR = DPR * KappaDPR
                 Case "R32"
+                    DPR = DPR * KappaDPR
                 Case "R404A"
                     DPR = DPR * 1.1
                 Case "R407C"
@@ -614,6 +616,7 @@ Partial Public Class obbeVikDLL
                 Case "R450A"
                 Case "R452B"
                 Case "R454B"
+                    DPR = DPR * KappaDPR
                 Case "R454C"
                 Case "R507"
                     DPR = DPR * 1.2

@@ -87,6 +87,21 @@ Public Class VerTests
         Assert.Equal("50.0/3", f.lswVer.Items(25).SubItems(7).Text)
     End Sub
 
+    ' The condenser rating gives no result for a balance still open after its 100 passes, and
+    ' the pressure drop it reports for R290 carries the KappaDPR it was given.
+    <Fact>
+    Sub CondenserRatingRefusesAnOpenBalanceAndReportsTheScaledPressureDrop()
+        Dim qa, va, dpa, tua, qtot, qr, dpr, tpr1, a1, alfaI, alfaE, deltaT As Single, geom As String = ""
+        Dim Rate = Function(height As Single, length As Single, rows As Single, circuits As Integer, tia As Single, tc As Single, refr As Integer, kappa As Single) _
+            Global.obbeVik.main.Calcola.CalcCOND_Vallevan_ConAlfaI_e_KappaDPR(False, "22", "10R", height, length, rows, 2.5, circuits, 0, "A", 0, tia, 0, 3000, tc, 5, 5, 3, refr, 0,
+                                                                          qa, va, dpa, tua, qtot, qr, dpr, geom, tpr1, a1, alfaI, alfaE, deltaT, kappa)
+        Assert.Equal(100, Rate(300, 500, 1, 12, 25, 50, 6, 0))
+        Assert.Equal(-1, Rate(500, 1000, 4, 4, 30, 45, 5, 1))
+        Dim once = dpr
+        Assert.Equal(-1, Rate(500, 1000, 4, 4, 30, 45, 5, 2))
+        Assert.Equal(2, dpr / once, 1)
+    End Sub
+
     <Fact>
     Sub HeatingCoilWithGlycolAndAWaterTemperatureDifference()
         Dim f = Page(2)
