@@ -85,7 +85,7 @@ Partial Public Class obbeVikDLL
         Dim Qa, Va, DPA, TSA2, PT1, DPW As Single
         Dim SiglaBasic As String
         Dim Tpr1 As Integer
-        Dim Ltot_, LtotEsterna, LtotBest As Single
+        Dim Ltot_, Ltot_best, LtotEsterna, LtotBest As Single
         Dim Geomin As String
 
         InfoError = Nothing
@@ -312,9 +312,8 @@ Partial Public Class obbeVikDLL
                     ' skips to the next Geiletta through label 720.
                     If StopRighe Then Exit For
                     If StopGeometria Then GoTo 720
-                    ' Exceeding the row limit of the current geometry jumps to 700 and ends the
-                    ' whole search, including geometries not yet tried.
-                    If NR > NRMax Then GoTo 700
+                    ' Exceeding the row limit of the current geometry moves on to the next Geomin.
+                    If NR > NRMax Then GoTo 710
 
                     ' With FlagHtotLtot, Htot is the overall height and the covers are subtracted;
                     ' otherwise Htot is the coil height itself. Values convert from mm to m.
@@ -326,30 +325,26 @@ Partial Public Class obbeVikDLL
                         Ltot1 = Htot + CopSup + CopInf
                         Ltot_ = Ltot / 1000
                     End If
-                    ' These range checks run for each geometry and row count. Any failure jumps to
-                    ' 700 and ends the search, so a size outside one geometry's limits stops the
-                    ' trials of every geometry after it.
+                    ' These range checks run for each geometry and row count. A size outside one
+                    ' geometry's limits moves on to the next Geomin; its message stays only when no
+                    ' coil has been accepted.
                     If Dtot_ * 1000 < Ht_min Or Dtot_ * 1000 > Ht_max Then
-                        Risultato = 0
-                        InfoError = "Coil height out of range"
-                        GoTo 700
+                        If Risultato = 0 Then InfoError = "Coil height out of range"
+                        GoTo 710
                     End If
                     If Ltot_ * 1000 < Lt_min Or Ltot_ * 1000 > Lt_max Then
-                        Risultato = 0
-                        InfoError = "Coil lenght out of range"
-                        GoTo 700
+                        If Risultato = 0 Then InfoError = "Coil lenght out of range"
+                        GoTo 710
                     End If
                     ' FsMin and FsMax use the same unit as the geometry limits; the loop below
                     ' works in tenths of that unit.
                     If FsMax > FsMaxGeom Then
-                        Risultato = 0
-                        InfoError = "Max. Fin spacing out of range"
-                        GoTo 700
+                        If Risultato = 0 Then InfoError = "Max. Fin spacing out of range"
+                        GoTo 710
                     End If
                     If FsMin < FsMinGeom Then
-                        Risultato = 0
-                        InfoError = "Min. Fin spacing out of range"
-                        GoTo 700
+                        If Risultato = 0 Then InfoError = "Min. Fin spacing out of range"
+                        GoTo 710
                     End If
                     If FsMax < FsMin Then
                         Risultato = 0
@@ -379,6 +374,7 @@ Partial Public Class obbeVikDLL
                     ' the tubes left over after even-sized circuits exceed NC + 2 or reach a whole
                     ' circuit. Example: 20 tubes × 3 rows = 60; NC = 7 gives 8 tubes per circuit
                     ' and 4 left over, so it is kept.
+                    NC_old = 0
                     For NC = 1 To CInt(Int(NTubi * NR / 2))
                         TubiPerCircuito = Int(NTubi * NR / NC / 2) * 2
                         If NTubi * NR - TubiPerCircuito * NC > NC + 2 Or TubiPerCircuito <= NTubi * NR - TubiPerCircuito * NC Then
@@ -390,9 +386,8 @@ Partial Public Class obbeVikDLL
                         If TubiPerCircuito < ((NR - 1) \ 4 + 1) * 2 Then
                             Continue For
                         End If
-                        ' NC_old keeps its value across row counts and geometries. A first circuit
-                        ' count equal to the last one that reached the spacing loop is therefore
-                        ' skipped.
+                        ' NC_old is cleared before each circuit loop, so the first count of a new
+                        ' row count or geometry is not skipped.
                         If NC_old = NC Then
                             Continue For
                         End If
@@ -578,6 +573,7 @@ Partial Public Class obbeVikDLL
                                                 CoperchioSup_ = CoperchioSuperioreSingolo
                                                 CoperchioInf_ = CoperchioInferioreSingolo
                                                 LtotBest = LtotEsterna
+                                                Ltot_best = Ltot_
                                                 Ttot_ = Lunmax
                                                 If ((NR_ - 1) * PassoRanghi < Val(Tp) + Val(TiE)) Then
                                                     X1_ = (Ttot_ - Val(Tp) - Val(TiE)) / 2 + Val(Tp) / 2
@@ -642,6 +638,7 @@ Partial Public Class obbeVikDLL
                                                 SpallaCurve_ = SpessoreFin
                                                 SpallaForcine_ = SpessoreFin
                                                 LtotBest = LtotEsterna
+                                                Ltot_best = Ltot_
                                                 CoperchioSup_ = CoperchioSuperioreSingolo
                                                 CoperchioInf_ = CoperchioInferioreSingolo
                                                 Ttot_ = Lunmax
@@ -671,11 +668,14 @@ Partial Public Class obbeVikDLL
         Next I_lolo1 'Geometria
 
 700:
-        ' Runs after a success and after every input-check failure, so the outputs below always
-        ' come from this call. After a failure, Geiletta_, Geomin_ and the dimensions passed here
-        ' are still empty or zero.
-        EsitoCalcolo = CalcHEAT_Vallevan(True, Geiletta_, Geomin_, A1_, Ltot_ * 1000, NR_, FinSpa_ / 10, NC_, Opzione, Fins, InputFinThickness, TSA1, FlagQaVa, QaVa, TW1, FlagTuwQwVw, TuwQwVw, Glic, Altitude, Qa, Va, DPA, TSA2, PT1, Qw, VwDim, DPW, TuwDim, Lamina, SiglaBasic, Tpr1, Ausiliario)
         SinglePriceBest = 0
+        ' Without an accepted coil the outputs are left as they are.
+        If Risultato <> -1 Then Return CInt(Risultato)
+
+        InfoError = Nothing
+        ' The accepted coil is rated once more, at its own length, and the outputs below come from
+        ' this call.
+        EsitoCalcolo = CalcHEAT_Vallevan(True, Geiletta_, Geomin_, A1_, Ltot_best * 1000, NR_, FinSpa_ / 10, NC_, Opzione, Fins, InputFinThickness, TSA1, FlagQaVa, QaVa, TW1, FlagTuwQwVw, TuwQwVw, Glic, Altitude, Qa, Va, DPA, TSA2, PT1, Qw, VwDim, DPW, TuwDim, Lamina, SiglaBasic, Tpr1, Ausiliario)
         Qa1_ = Qa
         Va_ = Va
         DPA_ = DPA
@@ -690,7 +690,7 @@ Partial Public Class obbeVikDLL
         ' With FlagHtotLtot, L_ is the finned length. Without it, A1_ grows by both covers to an
         ' overall height and L_ is the external length with allowances.
         If FlagHtotLtot = True Then
-            L_ = Ltot_ * 1000
+            L_ = Ltot_best * 1000
         Else
             A1_ = A1_ + CoperchioSup_ + CoperchioInf_
             L_ = LtotBest
@@ -698,8 +698,8 @@ Partial Public Class obbeVikDLL
         DiaIn_ = TiE
         DiaOut_ = Tp
         Lamin_ = Lamina
-        ' Returns -1 when at least one coil met the target and 0 otherwise; InfoError is set only
-        ' by the input checks.
+        ' Returns -1 when at least one coil met the target and 0 otherwise; InfoError is set by the
+        ' input checks, or by a geometry limit when no coil was accepted.
         Return CInt(Risultato)
 
     End Function

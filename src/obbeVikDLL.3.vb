@@ -105,7 +105,7 @@ Partial Public Class obbeVikDLL
         Dim L1 As Single
         Dim MP As Single
         Dim NL1 As Single
-        Dim H_Coil, W_COIL, HTOT_Esterna, W_COIL_ext, BestLungh As Single
+        Dim H_Coil, W_COIL, W_COIL_best, HTOT_Esterna, W_COIL_ext, BestLungh As Single
         Dim TtotCalc As Single
         Dim MANIFOLD1, MANIFOLD2 As Single
         Dim FM_, FS_, FM1 As Single
@@ -319,9 +319,8 @@ Partial Public Class obbeVikDLL
                     GeometricCharacteristics(NomeDia, DID, Fins, Geom, PassoTubi, TubeDia, NL, LaminMin, LaminMax, LunghMin, LunghMax, Scamb, InfFsp, FlagCAL, FlagMANIF)
                     If FlagCAL Then Exit For
                     If FlagMANIF Then GoTo nextVR0
-                    ' This jump leaves every loop, not only the row loop, so no further diameter
-                    ' or code is tried. Esito keeps -1 if an earlier layout already passed.
-                    If NR > NL Then GoTo Handler 'STOP
+                    ' Past the row limit of this code the search moves on to the next code.
+                    If NR > NL Then GoTo nextDID1 'STOP
                     '----------------------------------------------------------
                     ' ## Calcolo della lunghezza della batteria
                     ' ----------------------------------------------------------
@@ -337,28 +336,24 @@ Partial Public Class obbeVikDLL
                         HTOT_Esterna = Htot + CopSup + CopInf
                         W_COIL = Ltot / 1000
                     End If
-                    ' Like the checks below, this runs for each geometry and jumps to Handler,
-                    ' which ends the whole search. It sets Esito to 0 even when an earlier
-                    ' geometry already passed.
+                    ' Like the checks below, this runs for each geometry. A size outside the
+                    ' limits of this code moves on to the next code; its message stays only when
+                    ' no layout has passed.
                     If (H_Coil * 1000 < LaminMin Or H_Coil * 1000 > LaminMax) Then
-                        Esito = 0.0#
-                        InfoError = "Coil height out of range"
-                        GoTo Handler
+                        If Esito = 0.0# Then InfoError = "Coil height out of range"
+                        GoTo nextDID1
                     End If
                     If (W_COIL * 1000 < LunghMin Or W_COIL * 1000 > LunghMax) Then
-                        Esito = 0.0#
-                        InfoError = "Coil lenght out of range"
-                        GoTo Handler
+                        If Esito = 0.0# Then InfoError = "Coil lenght out of range"
+                        GoTo nextDID1
                     End If
                     If (FsMax > Scamb) Then
-                        Esito = 0.0#
-                        InfoError = "Max. Fin spacing out of range"
-                        GoTo Handler
+                        If Esito = 0.0# Then InfoError = "Max. Fin spacing out of range"
+                        GoTo nextDID1
                     End If
                     If (FsMin < InfFsp) Then
-                        Esito = 0.0#
-                        InfoError = "Min. Fin spacing out of range"
-                        GoTo Handler
+                        If Esito = 0.0# Then InfoError = "Min. Fin spacing out of range"
+                        GoTo nextDID1
                     End If
                     If FsMax < FsMin Then
                         Esito = 0.0#
@@ -383,6 +378,7 @@ Partial Public Class obbeVikDLL
                         MANIFOLD2 = CopInf + (Htot - H_Coil * 1000) / 2
                     End If
                     '----------------------------------------------------------
+                    N1 = 0
                     For I = 1 To Int(NL1 * NR / 2) Step 1
                         ' Largest even number of tubes per circuit. With 96 tubes and 7 circuits,
                         ' 96/7/2 = 6.86, Int gives 6, and times 2 gives 12.
@@ -597,6 +593,7 @@ Partial Public Class obbeVikDLL
                                                             NR_ = NR
                                                             FinSpa_ = FM1
                                                             NC_ = I
+                                                            W_COIL_best = W_COIL
                                                             '###############################################################################################################################################
                                                             'DETERMINAZIONE APERTURA RICCIONI
                                                             A1_ = Tpr1_ * PassoTubi * 1000
@@ -674,6 +671,7 @@ Partial Public Class obbeVikDLL
                                                             NR_ = NR
                                                             FinSpa_ = FM1
                                                             NC_ = I
+                                                            W_COIL_best = W_COIL
                                                             '###############################################################################################################################################
                                                             'DETERMINAZIONE APERTURA RICCIONI
                                                             A1_ = Tpr1_ * PassoTubi * 1000
@@ -716,15 +714,18 @@ nextVR0:
         Next I1
 Handler:
 
-        ' The calculation runs once more with the recorded diameter, code, height, rows, spacing
-        ' and circuits, so the returned values come from that layout. This run also happens after
-        ' a validation error.
-        CONTROLLO = CalcCOOL_Vallevan(
-                True,
-                DescrConstr, DescrFinsL, A1_, W_COIL * 1000, NR_, FinSpa_ / 10, NC_, L1, Fins, InputFinThickness, TSA1, UMREL1, FlagQaVa, QaVa, TW1, FlagTuwQwVw, TuwQwVw, Glic, Altitude,
-                Qa1, Va, DPA, TSA2, Uua, PT1, PT2, Deum, QWcal, VelQW, DPW, Tuw, Lamatr_, Geom, Tpr1, NRout)
         ' This is always 0 on return, whether or not a layout was found.
         SinglePriceBest = 0.0#
+        ' Without a layout that passed, the outputs are left as they are.
+        If Esito <> -1 Then Return CInt(Esito)
+
+        InfoError = Nothing
+        ' The calculation runs once more with the recorded diameter, code, height, rows, spacing,
+        ' circuits and width, so the returned values come from that layout.
+        CONTROLLO = CalcCOOL_Vallevan(
+                True,
+                DescrConstr, DescrFinsL, A1_, W_COIL_best * 1000, NR_, FinSpa_ / 10, NC_, L1, Fins, InputFinThickness, TSA1, UMREL1, FlagQaVa, QaVa, TW1, FlagTuwQwVw, TuwQwVw, Glic, Altitude,
+                Qa1, Va, DPA, TSA2, Uua, PT1, PT2, Deum, QWcal, VelQW, DPW, Tuw, Lamatr_, Geom, Tpr1, NRout)
         'VALORI PER VISUALIZZAZIONE DEI DATI IN FORM
         Qa1_ = Qa1
         Va_ = Va
@@ -744,7 +745,7 @@ Handler:
         ' CopSup 50 and CopInf 40 with 24 tubes: 600 + 55 + 45 = 700.
         If (FlagHtotLtot = True) Then
             A1_ = A1_
-            L_ = W_COIL * 1000
+            L_ = W_COIL_best * 1000
         Else
             A1_ = A1_ + CoperchioSup_ + CoperchioInf_
             L_ = BestLungh

@@ -65,6 +65,7 @@ Partial Public Class obbeVikDLL
         Dim Hcoil As Single
         Dim HtotUnit As Single
         Dim Lcoil As Single
+        Dim Lcoil_best As Single
         Dim LtotUnit As Single
         Dim L2 As Single
         Dim TtotFunzTubeRow As Single
@@ -299,7 +300,7 @@ Partial Public Class obbeVikDLL
             GoTo Fine
         End If
 
-        If FlagQtotTua = 0 And TSA1 <= 0 Then
+        If FlagQtotTua = 0 And QtotTua <= 0 Then
             Esito = 0
             InfoError = "Requested capacity <= 0"
             GoTo Fine
@@ -375,7 +376,7 @@ Partial Public Class obbeVikDLL
                     End If
 
                     If TubeRow > NRmax Then
-                        GoTo Fine
+                        GoTo NextTubeGroup
                     End If
 
                     ' Heights and lengths are held in thousandths of the input units. When
@@ -394,27 +395,23 @@ Partial Public Class obbeVikDLL
                     ' The limits are in input units, so the coil values are scaled back by 1000
                     ' before comparing.
                     If Hcoil * 1000 < HminCoil Or Hcoil * 1000 > HmaxCoil Then
-                        Esito = 0
-                        InfoError = "Coil height out of range"
-                        GoTo Fine
+                        If Esito = 0 Then InfoError = "Coil height out of range"
+                        GoTo NextTubeGroup
                     End If
 
                     If Lcoil * 1000 < LminCoil Or Lcoil * 1000 > LmaxCoil Then
-                        Esito = 0
-                        InfoError = "Coil lenght out of range"
-                        GoTo Fine
+                        If Esito = 0 Then InfoError = "Coil lenght out of range"
+                        GoTo NextTubeGroup
                     End If
 
                     If FsMax > FinsSpaMax Then
-                        Esito = 0
-                        InfoError = "Max. Fin spacing out of range"
-                        GoTo Fine
+                        If Esito = 0 Then InfoError = "Max. Fin spacing out of range"
+                        GoTo NextTubeGroup
                     End If
 
                     If FsMin < FinsSpaMin Then
-                        Esito = 0
-                        InfoError = "Min. Fin spacing out of range"
-                        GoTo Fine
+                        If Esito = 0 Then InfoError = "Min. Fin spacing out of range"
+                        GoTo NextTubeGroup
                     End If
 
                     If FsMax < FsMin Then
@@ -442,6 +439,7 @@ Partial Public Class obbeVikDLL
                         InfCoper = CopInf + ((Htot - Hcoil * 1000) / 2)
                     End If
 
+                    NCircPrec = 0
                     ' Circuit counts run from 1 up to half the total tube count.
                     For NCirc = 1 To Int(ColPhGroup * TubeRow / 2)
 
@@ -637,6 +635,7 @@ Partial Public Class obbeVikDLL
                                                 NR_ = TubeRow
                                                 FinSpa_ = FinSpa
                                                 NC_ = NCirc
+                                                Lcoil_best = Lcoil
                                                 ' Example: 39 tubes × 0.025 × 1000 gives a height of
                                                 ' 975.
                                                 A1_ = Tpr1_ * PassoTub * 1000
@@ -709,6 +708,7 @@ Partial Public Class obbeVikDLL
                                                 NR_ = TubeRow
                                                 FinSpa_ = FinSpa
                                                 NC_ = NCirc
+                                                Lcoil_best = Lcoil
                                                 A1_ = Tpr1_ * PassoTub * 1000
                                                 SpallaCurve_ = SpallaCurva
                                                 SpallaForcine_ = SpallaCurva
@@ -750,14 +750,17 @@ NextTubeGroup:
 nextGeometricGroup:
         Next
 
-' Every exit comes through here, including rejected input. The stored best candidate is evaluated
-' once more, and its results overwrite the performance outputs.
+' Every exit comes through here, including rejected input. When a candidate was stored, it is
+' evaluated once more, and its results overwrite the performance outputs.
 Fine:
-
-        ReturnVALUE = CalcCOND_Vallevan_ConAlfaI_e_KappaDPR(True, Tubicello_best, TubeGroup_best, A1_, Lcoil * 1000, NR_, FinSpa_ / 10, NC_, PCalc, Fins, InputFinThickness, TSA1, FlagQaVa, QaVa, Tc, Te, Tsur, Tsub, FlagRefr, Altitude, Qa1, Va1, DPA, TSA2, PT1, QR, DPR, Geom, Tpr1, NR1, 0, 0, 0, 0)
 
         ' SinglePriceBest is always returned as 0.
         SinglePriceBest = 0
+
+        If Esito <> -1 Then Return Esito
+
+        InfoError = Nothing
+        ReturnVALUE = CalcCOND_Vallevan_ConAlfaI_e_KappaDPR(True, Tubicello_best, TubeGroup_best, A1_, Lcoil_best * 1000, NR_, FinSpa_ / 10, NC_, PCalc, Fins, InputFinThickness, TSA1, FlagQaVa, QaVa, Tc, Te, Tsur, Tsub, FlagRefr, Altitude, Qa1, Va1, DPA, TSA2, PT1, QR, DPR, Geom, Tpr1, NR1, 0, 0, 0, 0)
 
         Qa1_ = Qa1
         Va_ = Va1
@@ -775,7 +778,7 @@ Fine:
         If FlagHtotLtot = True Then
 
             A1_ = A1_
-            L_ = Lcoil * 1000
+            L_ = Lcoil_best * 1000
 
         Else
 

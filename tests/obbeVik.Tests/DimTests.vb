@@ -226,4 +226,19 @@ Public Class DimTests
         Assert.DoesNotContain(Cell(f.lswDim.Items(0), 1), lines(2))
     End Sub
 
+    ' The calculation library's condenser dimensioning, as an outside caller runs it: inlet air
+    ' below 0 °C is valid, a requested capacity of 0 is not.
+    <Fact>
+    Sub LibraryCondenserDimensioningTakesColdAirAndRefusesNoCapacity()
+        Dim qa, va, dpa, tsa2, pt1, qr, dpr, spacing, bends, hairpins, coverTop, coverBottom, length, depth, x1, y1, x2, y2, frameThickness, tubeThickness, finThickness, price As Single
+        Dim tubesPerRow, rows, circuits, height As Integer
+        Dim geom, diaIn, diaOut, sigla, info, frame, tube, fins As String
+        Dim Size = Function(capacity As Single, airIn As Single) New Global.obbeVik.obbeVikDLL().CalcCOND_DIM_Vallevan(
+            0, "", "2522", "A", 2, 2.5, 0.1, False, 600, 1000, 0, 0, "Z", 0, capacity, airIn, 0, 3000, 45, 3, 5, 5, 9, 50, 0,
+            qa, va, dpa, tsa2, pt1, qr, dpr, geom, tubesPerRow, rows, spacing, circuits, bends, hairpins, coverTop, coverBottom, height, length, depth,
+            x1, y1, x2, y2, diaIn, diaOut, sigla, info, frame, frameThickness, tube, tubeThickness, fins, finThickness, price)
+        Assert.Equal(-1, Size(5, -5))
+        Assert.Equal(0, Size(0, 30))
+        Assert.Equal("Requested capacity <= 0", info)
+    End Sub
 End Class
