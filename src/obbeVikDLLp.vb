@@ -855,7 +855,7 @@ Public Class obbeVikDLLp
 
         End If
         Dim NotePrimaLav As String = ""
-        If (Geom = "0822") * (tprSpec <= 60) * (LSpec <= 2500) * (rSpec <= 6) * (LSpec >= 200) * (DSpec <> "K") + (Geom = "2522") * ((tprSpec <= 60) * (LSpec <= 2500) * (rSpec <= 6) + (tprSpec <= 50) * (LSpec <= 2040) * (rSpec <= 8)) * (LSpec >= 160) + (Geom = "2525") * (tprSpec <= 40) * (rSpec <= 6) * (LSpec <= 1600) * (LSpec >= 190) + (Geom = "2512") * (tprSpec <= 30) * (LSpec <= 1600) * (rSpec <= 12) * (LSpec >= 190) + (Geom = "0517") * (LSpec <= 2200) * (LSpec >= 120) * ((tprSpec <= 66) * (rSpec <= 4) + (tprSpec <= 55) * (rSpec <= 5) + (tprSpec <= 40) * (rSpec <= 6)) > 0 Then
+        If (Geom = "0822") * (tprSpec <= 60) * (LSpec <= 2500) * (rSpec <= 6) * (LSpec >= 200) * (DSpec <> "K") + (Geom = "2522") * ((tprSpec <= 60) * (LSpec <= 2500) * (rSpec <= 6) + (tprSpec <= 50) * (LSpec <= 2040) * (rSpec <= 8)) * (LSpec >= 160) + (Geom = "2525") * (tprSpec <= 40) * (rSpec <= 6) * (LSpec <= 1600) * (LSpec >= 190) + (Geom = "2512") * (tprSpec <= 30) * (LSpec <= 1600) * (rSpec <= 12) * (LSpec >= 190) + (Geom = "0517") * (LSpec <= 2200) * (LSpec >= 120) * ((tprSpec <= 66) * (rSpec <= 4) + (tprSpec <= 55) * (rSpec <= 5) + (tprSpec <= 40) * (rSpec <= 6)) <> 0 Then
             NotePrimaLav = ""
         Else
             NotePrimaLav = "Mand. orizzontale!"
@@ -911,7 +911,7 @@ Public Class obbeVikDLLp
             End Select
         End If
         Dim NoteOverOverSecondaLav As String = ""
-        If (Geom = "0822") * (tprSpec <= 60) * (LSpec <= 2500) * (rSpec > 6) * (LSpec >= 200) + (Geom = "2522") * ((tprSpec <= 60) * (LSpec <= 2500) * (rSpec > 6) + (tprSpec <= 50) * (LSpec <= 2040) * (rSpec > 8)) * (LSpec >= 160) + (Geom = "2525") * (tprSpec <= 40) * (rSpec > 6) * (LSpec <= 1600) * (LSpec >= 190) + (Geom = "2512") * (tprSpec <= 30) * (LSpec <= 1600) * (rSpec > 12) * (LSpec >= 190) + (Geom = "0517") * (LSpec <= 2200) * (LSpec >= 120) * ((tprSpec <= 66) * (rSpec > 4) + (tprSpec <= 55) * (rSpec > 5) + (tprSpec <= 40) * (rSpec > 6)) > 0 Then
+        If (Geom = "0822") * (tprSpec <= 60) * (LSpec <= 2500) * (rSpec > 6) * (LSpec >= 200) + (Geom = "2522") * ((tprSpec <= 60) * (LSpec <= 2500) * (rSpec > 6) + (tprSpec <= 50) * (LSpec <= 2040) * (rSpec > 8)) * (LSpec >= 160) + (Geom = "2525") * (tprSpec <= 40) * (rSpec > 6) * (LSpec <= 1600) * (LSpec >= 190) + (Geom = "2512") * (tprSpec <= 30) * (LSpec <= 1600) * (rSpec > 12) * (LSpec >= 190) + (Geom = "0517") * (LSpec <= 2200) * (LSpec >= 120) * ((tprSpec <= 66) * (rSpec > 4) + (tprSpec <= 55) * (rSpec > 5) + (tprSpec <= 40) * (rSpec > 6)) <> 0 Then
             NoteOverOverSecondaLav = "Mand. in + volte"
         End If
         Dim NoteTipoTrasp As String = "Trasp.Blygold"
@@ -2310,7 +2310,7 @@ Public Class obbeVikDLLp
             End If
             CostoCollettori = CostoCollettori * 1.1
             If HF836 = 0 Then
-                CostoCollettori = CostoCollettori * (MCollIn + MCollOut + HL ^ 0.5 * (2 * (cSpec / CtotSpec) ^ 0.8) / ValoreE19 + 0) / ValoreE19
+                CostoCollettori = CostoCollettori * (MCollIn + MCollOut + HL ^ 0.5 * (2 * (cSpec / CtotSpec) ^ 0.8) / ValoreE19 + 0)
             Else
                 CostoCollettori = CostoCollettori * (MCollIn + MCollOut + HL ^ 0.5 * (2 * (cSpec / CtotSpec) ^ 0.8) / ValoreE19 + HF836 ^ 0.5 * (2 * (cSpec / CtotSpec) ^ 0.8) / ValoreE19)
             End If
