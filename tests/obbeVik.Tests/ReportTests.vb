@@ -59,7 +59,7 @@ Public Class ReportTests
         f.txtLDim.Text = "1200"
         f.txtAltitudeDim.Text = "350.6"
         f.cboRefrDim.SelectedIndex = 2
-        ' A row as CalcEVAP_DIM_Vallevan writes it (obbeVik.24.vb).
+        ' A row as CalcEVAP_DIM_Vallevan writes it (obbeVik.EvapCalcDim.vb).
         f.lswDim.Items.Add(Row("0", "0517 EXX 25 04 21 1200 06A", "4", "2.1", "6", "5200", "2.45", "38", "25.0/85", "18.3/95", "12.50",
                                "9.10", "-2.0/5", "40.0/3", "16", "12[1.5K]", "16", "16", "Fe", "1.0", "Cu", "0.30", "Al", "0.12", "", "", "", ""))
         Dim opener = LoggingProgram("xdg-open")
@@ -115,7 +115,7 @@ Public Class ReportTests
         f.txtGliCool.Text = "30"
         f.txtFinThicknessVerify.Text = "0.12"
         f.lblVolInt.Text = "9.8"
-        ' What CalcCOOL_Vallevan leaves behind (obbeVik.30.vb): geometry code, fin spacing, tube pitch.
+        ' What CalcCOOL_Vallevan leaves behind (obbeVik.CoolCalcVer.vb): geometry code, fin spacing, tube pitch.
         Dim ff = GetType(Global.obbeVik.obbeVik)
         ff.GetField("Geom", Hidden).SetValue(f, "1226R")
         ff.GetField("FinSpa", Hidden).SetValue(f, 2.5F)

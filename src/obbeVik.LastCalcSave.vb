@@ -216,7 +216,7 @@ Partial Public Class obbeVik
         FileClose(1)
         tslblRecordNr.Text = Format(main.CurrentRecord, "0")
 
-        ' Salva la chiave dell'ultimo progetto, cercata al prossimo avvio (obbeVik.5.vb)
+        ' Salva la chiave dell'ultimo progetto, cercata al prossimo avvio (obbeVik.LastCalcRead.vb)
         FileOpen(1, main.Path & "\obbeVikLASTCALC6.DAT", OpenMode.Output)
         PrintLine(1, Strings.Left(cboProjects.Items(main.CurrentRecord - 1), 61))
         FileClose(1)
