@@ -90,7 +90,7 @@ Partial Public Class obbeVik
                 Dim RispostaSpessore As Integer = 0
                 GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr, TubeDim)
 
-                SteStd = SetFinSpacingStd(Geom, FinsDim, CcrLoop, 0)
+                SteStd = SetFinThicknessStd(Geom, FinsDim, CcrLoop, 0)
 
                 If (SteStd < Val(txtFinThicknessDim.Text)) Then
 
@@ -225,7 +225,7 @@ Partial Public Class obbeVik
 
                             Ste = Val(txtFinThicknessDim.Text)
 
-                            FinPitch = SetFinSpacingStd(GeomDim, FinsDim, Val(Format(CcrLoop, "0.0")), Ste)
+                            FinPitch = SetFinThicknessStd(GeomDim, FinsDim, Val(Format(CcrLoop, "0.0")), Ste)
 
                             Res = main.Calcola.CalcCOND_Vallevan_ConAlfaI_e_KappaDPR(True, GeometryDim, TubeDim, Th, Tl, Nr,
                                                                                      Val(Format(CcrLoop, "0.0")),

@@ -133,7 +133,7 @@ Partial Public Class obbeVik
         ' before the loops start.
         Call GetGeometricCharacteristics(Geometry, LungColl, DimColl, Geom, PassoAlettaDPA)
 
-        passoalloggaggio = SetFinSpacingStd(Geom, Fins, FinSpa, 0)
+        passoalloggaggio = SetFinThicknessStd(Geom, Fins, FinSpa, 0)
         ' The user is asked only when the standard value is below the entered one. An equal or
         ' smaller entered value goes through silently.
         If passoalloggaggio < FinDatatoDPA Then
@@ -175,7 +175,7 @@ Partial Public Class obbeVik
                     ' The value returned here is passed back in on the next pass, so the fin
                     ' thickness accepted for one combination becomes the input for the next. It is
                     ' also written back to the text box.
-                    FinDatatoDPA = SetFinSpacingStd(Geom, Fins, FinSpa, FinDatatoDPA)
+                    FinDatatoDPA = SetFinThicknessStd(Geom, Fins, FinSpa, FinDatatoDPA)
 
                     txtFinThicknessVerify.Text = FinDatatoDPA
 

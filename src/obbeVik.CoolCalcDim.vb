@@ -109,7 +109,7 @@ Partial Public Class obbeVik
 
         ' This pre-check runs before the search. It finds the first checked and enabled fin pitch
         ' in ascending order and compares the value in txtFinThicknessDim with the one
-        ' SetFinSpacingStd returns. It runs for that one pitch only, because setting PassoAltT to
+        ' SetFinThicknessStd returns. It runs for that one pitch only, because setting PassoAltT to
         ' PassoMax below makes Next step past the end.
         For PassoAltT = PassoMin To PassoMax Step 0.1
             If cb50Dim.Checked And cb50Dim.Enabled And cb50Dim.Text = Format(PassoAltT, "0.0") Or
@@ -138,7 +138,7 @@ Partial Public Class obbeVik
 
                 GetGeometricCharacteristics(GeometryDim, InterasseTub, EspAltTub, Geom, A1, TubeDim)
 
-                FinSpacingCheck = SetFinSpacingStd(Geom, FinsDim, PassoAltT, 0)
+                FinSpacingCheck = SetFinThicknessStd(Geom, FinsDim, PassoAltT, 0)
 
                 ' The user is asked only when the entered value is above the standard. Answering
                 ' No writes the standard back to the text box, and the search later reads that box
@@ -279,13 +279,13 @@ Partial Public Class obbeVik
 
                             ' The first call runs with the previous FinsThickness (0 on the first
                             ' pass), before the standard thickness for this pitch is known.
-                            ' SetFinSpacingStd below reads GeomDim, which this call receives as an
+                            ' SetFinThicknessStd below reads GeomDim, which this call receives as an
                             ' argument. Esito from this call is replaced by the second call.
                             Esito = main.Calcola.CalcCOOL_Vallevan(True, GeometryDim, TubeDim, H, L1, Ranghi, Val(Format(PassoAltT, "0.0")), L, ANV, FinsDim, FinsThickness, Tia, Uia, Val(cboAirFlowVelDim.Tag), AFV, TwiCool, TwuSelectionCool, TwuCool, GliCool, Altitude, Ma_Asp, VelAria, DPA, Tua, Uua, Qr, QSens, QLat, PortataW, VW, DPW, Twu, ErrorCalc, GeomDim, NumA1, A1Dim)
 
                             FinsThickness = Val(txtFinThicknessDim.Text)
 
-                            PassoAletteStd = SetFinSpacingStd(GeomDim, FinsDim, Val(Format(PassoAltT, "0.0")), FinsThickness)
+                            PassoAletteStd = SetFinThicknessStd(GeomDim, FinsDim, Val(Format(PassoAltT, "0.0")), FinsThickness)
 
                             ' This second call uses the standard thickness, and its Esito and
                             ' outputs decide acceptance, the list row and the price.

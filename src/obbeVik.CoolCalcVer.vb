@@ -177,7 +177,7 @@ Partial Public Class obbeVik
         GetGeometricCharacteristics(Geometry, GeoErr, WTPercent, Geom, Ct)
 
 
-        DPerr = SetFinSpacingStd(Geom, Fins, FinSpa, 0)
+        DPerr = SetFinThicknessStd(Geom, Fins, FinSpa, 0)
 
         ' The prompt appears only when the entered thickness exceeds that value; a smaller one is
         ' kept without asking. If the language Tag is none of the four, no box shows, msgbx stays
@@ -220,7 +220,7 @@ Partial Public Class obbeVik
                                 ' FinThick is replaced by the returned value on every pass, so
                                 ' each call's result feeds the next one, and the text box shows
                                 ' the value actually passed to the calculation.
-                                FinThick = SetFinSpacingStd(Geom, Fins, FinSpa, FinThick)
+                                FinThick = SetFinThicknessStd(Geom, Fins, FinSpa, FinThick)
 
                                 txtFinThicknessVerify.Text = FinThick
 
@@ -409,7 +409,7 @@ Partial Public Class obbeVik
                                 End If
 
                                 GetGeometricCharacteristics(Geometry, GeoErr, WTPercent, Geom, Ct)
-                                FinThick = SetFinSpacingStd(Geom, Fins, FinSpa, FinThick)
+                                FinThick = SetFinThicknessStd(Geom, Fins, FinSpa, FinThick)
 
                                 txtFinThicknessVerify.Text = FinThick
 

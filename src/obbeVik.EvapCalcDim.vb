@@ -110,7 +110,7 @@ Partial Public Class obbeVik
                 Dim RispostaSpessore As Integer = 0
                 GetGeometricCharacteristics(GeometryDim, Dpa, Dpc, Geom, Dpr, TubeDim)
 
-                SteStd = SetFinSpacingStd(Geom, FinsDim, CcrLoop, 0)
+                SteStd = SetFinThicknessStd(Geom, FinsDim, CcrLoop, 0)
 
                 ' A No answer replaces the entered thickness with the standard one, and Yes keeps
                 ' the entered value. Neither answer cancels the run. If the language Tag matches
@@ -293,7 +293,7 @@ Partial Public Class obbeVik
 
                             ' FinPitch takes the place of Ste in the next call. It is also stored
                             ' as FinsThickness and scales Dp6.
-                            FinPitch = SetFinSpacingStd(GeomDim, FinsDim, Val(Format(CcrLoop, "0.0")), Ste)
+                            FinPitch = SetFinThicknessStd(GeomDim, FinsDim, Val(Format(CcrLoop, "0.0")), Ste)
 
                             Res = main.Calcola.CalcEVAP_Vallevan_ConAlfaI_e_KappaDPR_e_TEI(True, GeometryDim, TubeDim, Th, Tl,
                                                                                            Val(Format(CcrLoop, "0.0")),

@@ -157,7 +157,7 @@ Partial Public Class obbeVik
 
         ' Passing 0 here yields the standard thickness for this geometry, fin type and
         ' spacing, used only to decide whether to warn.
-        FinThicknessStd = SetFinSpacingStd(Geom, Fins, FinSpa, 0)
+        FinThicknessStd = SetFinThicknessStd(Geom, Fins, FinSpa, 0)
         If FinThicknessStd < FinThickness Then
             ' If the Tag matches none of these cases, ris stays 0, no prompt is shown and the
             ' entered thickness is kept. Option Compare Text makes the match case-insensitive.
@@ -176,7 +176,7 @@ Partial Public Class obbeVik
                                  "Do you want to continue?", vbYesNo)
             End Select
             ' Answering No does not stop the run. It only sets the thickness passed to
-            ' SetFinSpacingStd in the loop to 0.
+            ' SetFinThicknessStd in the loop to 0.
             If ris = vbNo Then FinThickness = 0
 
         End If
@@ -200,7 +200,7 @@ Partial Public Class obbeVik
                         ' The value returned here replaces FinThickness on every pass and is
                         ' shown in the text box, so the next pass and the next run start from
                         ' it.
-                        FinThickness = SetFinSpacingStd(Geom, Fins, FinSpa, FinThickness)
+                        FinThickness = SetFinThicknessStd(Geom, Fins, FinSpa, FinThickness)
                         txtFinThicknessVerify.Text = FinThickness
 
                         ' Esito = -1 means success, and any other value is an error code

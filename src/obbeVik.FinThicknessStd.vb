@@ -13,13 +13,13 @@ Partial Public Class obbeVik
     Inherits Form
 
     ''' <summary>
-    ''' Returns a fin thickness, not a spacing, picked from the catalogue for Geom and Fins. A zero
+    ''' Returns a fin thickness picked from the catalogue for Geom and Fins. A zero
     ''' request gives the standard thickness for FinSpa. A request below that standard is raised to
     ''' it. A catalogued request is returned unchanged. Any other request drops to the nearest
     ''' smaller catalogued value. Example for "0722"/"A" with FinSpa 4.0 (standard 0.12): 0 or 0.1
     ''' gives 0.12, 0.15 gives 0.15, 0.16 gives 0.15, and 0.25 gives 0.18.
     ''' </summary>
-    Public Function SetFinSpacingStd(ByVal Geom As String, ByVal Fins As String, ByVal FinSpa As Single, ByVal FinThickness As Single) As Single
+    Public Function SetFinThicknessStd(ByVal Geom As String, ByVal Fins As String, ByVal FinSpa As Single, ByVal FinThickness As Single) As Single
         ' Slot 0 is never filled. Slots 1 to 5 hold the catalogue in ascending order, and trailing
         ' zeros mark unused slots. The fallback search below depends on that ascending order, so
         ' new values must keep it.
@@ -593,13 +593,13 @@ Partial Public Class obbeVik
         ' A zero request means "use the standard". It is handled before the catalogue search,
         ' where it would otherwise equal the zero padding slots.
         If FinThickness = 0 Then
-            SetFinSpacingStd = SpaStd
+            SetFinThicknessStd = SpaStd
             Exit Function
         End If
         ' Thinner than standard is raised to the standard. When SpaStd is 0, only a negative
         ' request gets here, and it returns 0.
         If FinThickness < SpaStd Then
-            SetFinSpacingStd = SpaStd
+            SetFinThicknessStd = SpaStd
             Exit Function
         End If
         ' Starts at slot 1 because slot 0 is always empty. The match is an exact Single
@@ -609,7 +609,7 @@ Partial Public Class obbeVik
             If FinThickness = FinThicknessVett(i) Then
                 ' A catalogued value is accepted even when it is thicker than the standard for
                 ' this FinSpa, e.g. 0.18 with a 0.1 standard.
-                SetFinSpacingStd = FinThickness
+                SetFinThicknessStd = FinThickness
                 found = True
                 Exit For
             End If
@@ -626,7 +626,7 @@ Partial Public Class obbeVik
                 ' The zero test skips the padding slots and slot 0, so an unused slot is never
                 ' returned as a thickness.
                 If FinThickness > FinThicknessVett(i) And Not FinThicknessVett(i) = 0 Then
-                    SetFinSpacingStd = FinThicknessVett(i)
+                    SetFinThicknessStd = FinThicknessVett(i)
                     Exit For
                 End If
             Next i

@@ -154,7 +154,7 @@ Partial Public Class obbeVik
                 ' This check uses the sizing tab's pattern, tube and fin type, as the sizing
                 ' below does.
                 GetGeometricCharacteristics(GeometryDim, A1, TubesPerFeetTubes, Geom, RowStep, TubeDim)
-                FinSpacingSTD = SetFinSpacingStd(Geom, FinsDim, Kappa, 0)
+                FinSpacingSTD = SetFinThicknessStd(Geom, FinsDim, Kappa, 0)
 
                 ' This prompts only when the entered thickness exceeds the standard one. An empty
                 ' or non-numeric box gives 0 through Val and never prompts.
@@ -303,7 +303,7 @@ Partial Public Class obbeVik
                             cb14Dim.Checked = True And cb14Dim.Enabled = True And cb14Dim.Text = Format(Kappa, "0.0") Then
 
                             ' The Esito of this call is replaced by the next call. This call runs
-                            ' before SetFinSpacingStd, which reads GeomDim, one of its arguments.
+                            ' before SetFinThicknessStd, which reads GeomDim, one of its arguments.
                             ' On the first pass FinSpacing is still 0.
                             Esito = main.Calcola.CalcHEAT_Vallevan(True, GeometryDim, TubeDim, Hdim, Ldim, i, Val(Format(Kappa, "0.0")), Circ, SkippedTubes, FinsDim, FinSpacing,
                                                                   Tui, Val(cboAirFlowVelDim.Tag), AirFlowVelDim, Tin, TwuFlowVelDimType, TwuFlowVelDim, GliDim, Altitude,
@@ -312,7 +312,7 @@ Partial Public Class obbeVik
                             ' Finsp, the thickness matched to the standard for this geometry, fin
                             ' type and pitch, drives the second calculation, the air pressure-drop
                             ' factor and the price.
-                            Finsp = SetFinSpacingStd(GeomDim, FinsDim, Val(Format(Kappa, "0.0")), FinSpacing)
+                            Finsp = SetFinThicknessStd(GeomDim, FinsDim, Val(Format(Kappa, "0.0")), FinSpacing)
 
                             Esito = main.Calcola.CalcHEAT_Vallevan(True, GeometryDim, TubeDim, Hdim, Ldim, i, Val(Format(Kappa, "0.0")), Circ, SkippedTubes, FinsDim, Finsp,
                                                                   Tui, Val(cboAirFlowVelDim.Tag), AirFlowVelDim, Tin, TwuFlowVelDimType, TwuFlowVelDim, GliDim, Altitude,

@@ -113,7 +113,7 @@ Partial Public Class obbeVik
         GetGeometricCharacteristics(Geometry, FinNumber, SpalleRang, Geom, Interstice)
 
         ' Adjust actual fins spacing and thickness to standard (according to geometry)
-        D1 = SetFinSpacingStd(Geom, Fins, FinSpa, 0)
+        D1 = SetFinThicknessStd(Geom, Fins, FinSpa, 0)
 
 
         ' Extra fin thickness warning
@@ -130,7 +130,7 @@ Partial Public Class obbeVik
             End Select
 
             ' Answering No resets the thickness to 0, the same input that produced D1. The loop
-            ' then lets SetFinSpacingStd choose the thickness.
+            ' then lets SetFinThicknessStd choose the thickness.
             If response = vbNo Then
                 ' Set Fin thickness to 0
                 FinThickness = 0
@@ -163,7 +163,7 @@ Partial Public Class obbeVik
                                 GetGeometricCharacteristics(Geometry, FinNumber, SpalleRang, Geom, Interstice)
 
                                 ' Adjust actual fins spacing and thickness to standard (according to geometry)
-                                FinThickness = SetFinSpacingStd(Geom, Fins, FinSpa, FinThickness)
+                                FinThickness = SetFinThicknessStd(Geom, Fins, FinSpa, FinThickness)
 
                                 ' The thickness returned on each pass is fed into the next pass.
                                 ' The field shows the value the latest rating used.
@@ -349,7 +349,7 @@ Partial Public Class obbeVik
                                 GetGeometricCharacteristics(Geometry, FinNumber, SpalleRang, Geom, Interstice)
 
                                 ' Adjust actual fins spacing and thickness to standard (according to geometry)
-                                FinThickness = SetFinSpacingStd(Geom, Fins, FinSpa, FinThickness)
+                                FinThickness = SetFinThicknessStd(Geom, Fins, FinSpa, FinThickness)
 
                                 txtFinThicknessVerify.Text = FinThickness
 
