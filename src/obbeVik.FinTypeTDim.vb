@@ -142,8 +142,8 @@ Partial Public Class obbeVik
             ElseIf rb2512Dim.Checked = True Then
 
                 ' Here every spacing box is disabled, yet cmdCalcDim was already enabled above and
-                ' FinSpaDim is left at 0. The rb2525Dim, rb3026Dim and rb4035Dim branches below do the same
-                ' and differ only in the picture they load.
+                ' FinSpaDim is left at 0. The rb2525Dim, rb3026Dim and rb4035Dim branches below do
+                ' the same and differ only in the picture they load.
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
                 cb45Dim.Enabled = False
