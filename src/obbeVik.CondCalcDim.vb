@@ -180,7 +180,7 @@ Partial Public Class obbeVik
 
                 Ne = Int(NcmaxDPR * Nr / Ncmin4)
 
-                If Ne * Ncmin4 - (NcmaxDPR * Nr) < Nr And Ne <> NeOld Then
+                If (NcmaxDPR * Nr) - Ne * Ncmin4 < Nr And Ne <> NeOld Then
 
                     TubesSkipped = (NcmaxDPR * Nr) - (Ne * Ncmin4)
 

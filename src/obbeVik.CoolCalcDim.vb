@@ -241,9 +241,10 @@ Partial Public Class obbeVik
 
                 ' L <> PRCV skips a split whose L equals the last one tried, so two NumCircuiti
                 ' values giving the same L are calculated only once; PRCV is not reset between row
-                ' counts. ANV holds the tubes the split leaves over. For example, R 40, Ranghi 3
-                ' and NumCircuiti 14 give L = Int(120 / 14) = 8 and ANV = 120 - 112 = 8.
-                If ((L * NumCircuiti) - (R * Ranghi)) < Ranghi And L <> PRCV Then
+                ' counts. A split is kept only when it leaves fewer tubes over than there are
+                ' rows, and ANV holds them. For example, R 40, Ranghi 3 and NumCircuiti 14 give L
+                ' = Int(120 / 14) = 8 and 120 - 112 = 8 left over, so that split is skipped.
+                If ((R * Ranghi) - (L * NumCircuiti)) < Ranghi And L <> PRCV Then
                     ANV = R * Ranghi - L * NumCircuiti
 
                     PRCV = CInt(L)

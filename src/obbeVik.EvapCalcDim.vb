@@ -233,11 +233,11 @@ Partial Public Class obbeVik
 
                 ' Several consecutive Ncmin4 values give the same Ne; the NeOld test makes each
                 ' circuit count run only once, at the largest Ncmin4 that produces it.
-                If Ne * Ncmin4 - (NcmaxDPR * Nr) < Nr And Ne <> NeOld Then
+                If (NcmaxDPR * Nr) - Ne * Ncmin4 < Nr And Ne <> NeOld Then
 
-                    ' The remainder left after Ne equal groups of Ncmin4. Example: 40 tubes per
-                    ' row over 3 rows is 120; with Ncmin4 = 58, Ne = 2 and 120 - 116 = 4 tubes are
-                    ' skipped.
+                    ' The remainder left after Ne equal groups of Ncmin4, fewer than the rows.
+                    ' Example: 41 tubes per row over 3 rows is 123; with Ncmin4 = 122, Ne = 1 and
+                    ' 123 - 122 = 1 tube is skipped.
                     TubesSkipped = (NcmaxDPR * Nr) - (Ne * Ncmin4)
 
                     NeOld = Ne

@@ -265,16 +265,16 @@ Partial Public Class obbeVik
             ' When Tubes is below TubesMin, this row count yields no candidates.
             For SaltedTubes = Tubes To TubesMin Step -2
                 ' Circuits are the whole number of SaltedTubes groups in the CalcParametric * i
-                ' tubes of the coil. Example: 24 per row, 2 rows and 14 per circuit give Int(48 /
-                ' 14) = 3 circuits.
+                ' tubes of the coil. Example: 24 per row, 3 rows and 14 per circuit give Int(72 /
+                ' 14) = 5 circuits.
                 Circ = Int(CalcParametric * i / SaltedTubes)
                 ' Circuits is not reset between row counts, so the comparison is against the last
                 ' circuit count accepted in any earlier pass. A tubes-per-circuit value giving
                 ' that same count is skipped.
-                If (Circ * SaltedTubes - CalcParametric * i) < i And Not (Circ = Circuits) Then
+                If (CalcParametric * i - Circ * SaltedTubes) < i And Not (Circ = Circuits) Then
 
-                    ' Tubes left outside any circuit. In the example above this is 48 - 3 * 14 =
-                    ' 6.
+                    ' Tubes left outside any circuit, fewer than the rows. In the example above
+                    ' this is 72 - 5 * 14 = 2.
                     SkippedTubes = CalcParametric * i - Circ * SaltedTubes
                     Circuits = Circ
                     ' Pitches run from widest to narrowest, so the rows for one circuit count are

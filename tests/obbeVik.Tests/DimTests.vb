@@ -149,6 +149,24 @@ Public Class DimTests
         Next
     End Sub
 
+    ' A coil 675 high has 27 tubes a row: a circuiting that leaves as many tubes out of its
+    ' circuits as the coil has rows is not listed.
+    <Theory>
+    <InlineData("tabEvapDim")>
+    <InlineData("tabCondDim")>
+    <InlineData("tabHeatDim")>
+    <InlineData("tabCoolDim")>
+    Sub CircuitingsLeaveFewerTubesOutThanRows(page As String)
+        Dim f = Filled(page)
+        f.txtHDim.Text = "675"
+        Calculate(f)
+        Assert.NotEmpty(f.lswDim.Items)
+        For Each r As ListViewItem In f.lswDim.Items
+            Dim rows = CInt(Under(f, r, "NR")), circuits = CInt(Under(f, r, "NC")), tubes = 27 * rows
+            Assert.True(tubes - circuits * ((tubes \ circuits \ 2) * 2) < rows, Cell(r, 1))
+        Next
+    End Sub
+
     <Fact>
     Sub InputsTheCodeRejectsListNothing()
         ' A new tube choice clears pattern, fin type and spacing: calculate is off again.
