@@ -48,7 +48,7 @@ Partial Public Class obbeVik
             ElseIf (rb2522Dim.Checked And (rb0794LDim.Checked Or rb0794RDim.Checked)) Then
 
                 ' For the 2522 geometry with 0794 tubes, only densities 16 to 36 stay selectable.
-                ' 15 and 38 to 50 are disabled.
+                ' 14, 15 and 38 to 50 are disabled.
                 cb50Dim.Enabled = False
                 cb48Dim.Enabled = False
                 cb45Dim.Enabled = False
@@ -68,7 +68,7 @@ Partial Public Class obbeVik
                 cb17Dim.Enabled = True
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
-                cb15Dim.Enabled = False
+                cb14Dim.Enabled = False
                 ' Image.FromFile throws if the file is missing under main.Path. The handler then
                 ' stops before the spacing picture is cleared.
                 picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_G.jpg")
@@ -96,7 +96,7 @@ Partial Public Class obbeVik
                 cb17Dim.Enabled = True
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
-                cb15Dim.Enabled = False
+                cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_G.jpg")
 
             ElseIf (rb2522Dim.Checked And (rb0700LDim.Checked Or rb0700RDim.Checked)) Then
@@ -121,7 +121,7 @@ Partial Public Class obbeVik
                 cb17Dim.Enabled = True
                 cb16Dim.Enabled = True
                 cb15Dim.Enabled = False
-                cb15Dim.Enabled = False
+                cb14Dim.Enabled = False
                 picFinsTypeDim.Image = Image.FromFile(main.Path + "/fin_2522_G.jpg")
 
             ElseIf rb2512Dim.Checked Then

@@ -45,6 +45,12 @@ Public Class ChoiceTests
             Assert.NotNull(f.picFinsTypeDim.Image)
             Assert.Equal({False, True, True, False}, Enabled(f.cb15Dim, f.cb16Dim, f.cb32Dim, f.cb36Dim))
         Next
+
+        ' Plain fins on 25x22 with the 7 mm tube, after fin A opened 1.4 mm: 1.6 to 3.6 mm.
+        Klick(f.rb0700LDim) : Klick(f.rb2522Dim) : Klick(f.rbADim)
+        Assert.True(f.cb14Dim.Enabled)
+        Klick(f.rbGDim)
+        Assert.Equal({False, False, True, True, False}, Enabled(f.cb14Dim, f.cb15Dim, f.cb16Dim, f.cb36Dim, f.cb38Dim))
     End Sub
 
     <Fact>
