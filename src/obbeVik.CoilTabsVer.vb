@@ -145,9 +145,9 @@ Partial Public Class obbeVik
                     lswVer.Columns(27).Width = 0
                 Else
                     lswVer.Columns(26).Text = "ALFAI"
-                    lswVer.Columns(28).Width = 0
+                    lswVer.Columns(26).Width = 0
                     lswVer.Columns(27).Text = "ALFAE"
-                    lswVer.Columns(29).Width = 0
+                    lswVer.Columns(27).Width = 0
                 End If
                 ' Rows from the previous type would not fit the new headers, so the list is
                 ' emptied.

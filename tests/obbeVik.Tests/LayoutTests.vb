@@ -25,6 +25,12 @@ Public Class LayoutTests
         Assert.Same(f.tabCondDim, f.grbRefrCondDim.Parent)
         Assert.Same(f.tabEvapDim, f.grbRefrEvapDim.Parent)
 
+        ' With prices shown, the evaporator page hides its coefficient columns as the others do.
+        f.GetType().GetField("P_enabled", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, True)
+        f.tabEvapCondHeatCoolVer.SelectedIndex = 0
+        Click(f.tabEvapCondHeatCoolVer)
+        Assert.Equal({59, 0, 0}, {f.lswVer.Columns(0).Width, f.lswVer.Columns(26).Width, f.lswVer.Columns(27).Width})
+
         ' The outer click moves the customer row to the page shown and runs the inner page's click.
         f.tabEvapCondHeatCoolVer.SelectedIndex = 3
         f.tabDimVer.SelectedIndex = 1
