@@ -75,7 +75,7 @@ Partial Public Class obbeVikDLL
         ByRef FinsType As String,
         ByRef FinsThickness As Single,
         ByRef SinglePriceBest As Single,
-        ByVal Lamin_ As String
+        ByRef Lamin_ As String
         ) As Integer
 
         'P_enabled 0/1 spalle assemblate nel prezzo
@@ -600,6 +600,7 @@ Partial Public Class obbeVikDLL
 
                                                             SpallaCurve_ = SpForcine
                                                             SpallaForcine_ = SpForcine
+                                                            BestLungh = W_COIL_ext
                                                             CoperchioSup_ = MANIFOLD1
                                                             CoperchioInf_ = MANIFOLD2
 

@@ -332,13 +332,13 @@ Partial Public Class obbeVikDLL
                         End If
                     Case "35"
                         If Tube = "12" Then
-                            Geom = "1235" : PASSOT = 0.04 : PR = 35 : Rmax = 24 : Hmin = 120 : Hmax = 10020 : Lmin = 200 : Lmax = 99999
+                            Geom = "1235" : PASSOT = 0.04 : PR = 35 : Rmax = 24 : Hmin = 140 : Hmax = 10010 : Lmin = 200 : Lmax = 99999
                             FinSpaMax = 3.2 : FinSpaMin = 1.6
                         ElseIf Tube = "12R" Then
-                            Geom = "1235R" : PASSOT = 0.04 : PR = 35 : Rmax = 24 : Hmin = 120 : Hmax = 10020 : Lmin = 200 : Lmax = 99999
+                            Geom = "1235R" : PASSOT = 0.04 : PR = 35 : Rmax = 24 : Hmin = 140 : Hmax = 10010 : Lmin = 200 : Lmax = 99999
                             FinSpaMax = 3.2 : FinSpaMin = 1.6
                         ElseIf Tube = "12S" Then
-                            Geom = "1235S" : PASSOT = 0.04 : PR = 35 : Rmax = 24 : Hmin = 120 : Hmax = 10020 : Lmin = 200 : Lmax = 99999
+                            Geom = "1235S" : PASSOT = 0.04 : PR = 35 : Rmax = 24 : Hmin = 140 : Hmax = 10010 : Lmin = 200 : Lmax = 99999
                             FinSpaMax = 3.2 : FinSpaMin = 1.6
                         Else
                             NextGeom = -1

@@ -258,5 +258,29 @@ Public Class DimTests
         Assert.Equal(-1, Size(5, -5))
         Assert.Equal(0, Size(0, 30))
         Assert.Equal("Requested capacity <= 0", info)
+        ' Plain-sheet fins P on the 40x35 pattern start at a coil 140 high, as fins A and I do.
+        Dim Low = Function(coilHeight As Single) New Global.obbeVik.obbeVikDLL().CalcCOND_DIM_Vallevan(
+            0, "", "1235", "P", 2, 2.5, 0.1, False, coilHeight, 1000, 0, 0, "Z", 0, 0.5, 30, 0, 500, 45, 3, 5, 5, 9, 50, 0,
+            qa, va, dpa, tsa2, pt1, qr, dpr, geom, tubesPerRow, rows, spacing, circuits, bends, hairpins, coverTop, coverBottom, height, length, depth,
+            x1, y1, x2, y2, diaIn, diaOut, sigla, info, frame, frameThickness, tube, tubeThickness, fins, finThickness, price)
+        Assert.Equal(0, Low(130))
+        Assert.Equal("Coil height out of range", info)
+        Assert.Equal(-1, Low(160))
+    End Sub
+
+    ' The library's cooling-coil dimensioning for a coil height and width given without covers,
+    ' water at 0.2 m/s: the outer length, allowances included, and the laminar-flow mark come back
+    ' to the caller.
+    <Fact>
+    Sub LibraryCoolingDimensioningReturnsTheOuterLengthAndLaminarMark()
+        Dim qa, va, dpa, tsa2, uua, pt1, pt2, deum, qw, vw, dpw, tw2, spacing, bends, hairpins, coverTop, coverBottom, length, depth, x1, y1, x2, y2, frameThickness, tubeThickness, finThickness, price As Single
+        Dim tubesPerRow, rows, circuits, height As Integer
+        Dim geom, diaIn, diaOut, sigla, info, frame, tube, fins, lamin As String
+        Assert.Equal(-1, New Global.obbeVik.obbeVikDLL().CalcCOOL_DIM_Vallevan(
+            0, "", "2522", "A", 2, 2.5, 0.1, False, 600, 1000, 0, 0, "Z", 0, 0.5, 27, 50, 0, 500, 7, 2, 0.2, 30, 50, 0,
+            qa, va, dpa, tsa2, uua, pt1, pt2, deum, qw, vw, dpw, tw2, geom, tubesPerRow, rows, spacing, circuits, bends, hairpins, coverTop, coverBottom, height, length, depth,
+            x1, y1, x2, y2, diaIn, diaOut, sigla, info, frame, frameThickness, tube, tubeThickness, fins, finThickness, price, lamin))
+        Assert.Equal(CSng(1000 + 40 + 60 + 20), length)
+        Assert.Equal(" L", lamin)
     End Sub
 End Class
