@@ -333,11 +333,11 @@ Partial Public Class obbeVik
     End Sub
 
     ''' <summary>
-    ''' The same rule applies to the project field. If both fields are blank, each one keeps pulling
-    ''' the focus back.
+    ''' The same rule applies to the project field once the customer field is filled. While both
+    ''' are blank only the customer field pulls the focus back, so the two do not take it in turns.
     ''' </summary>
     Private Sub txtProject_LostFocus(sender As Object, e As EventArgs) Handles txtProject.LostFocus
-        If Len(Trim(txtProject.Text)) = 0 Then
+        If Len(Trim(txtProject.Text)) = 0 And Len(Trim(txtCustomer.Text)) <> 0 Then
             txtProject.Focus()
         End If
     End Sub
