@@ -605,6 +605,8 @@ Partial Public Class obbeVikDLL
                                                             CoperchioInf_ = MANIFOLD2
 
                                                             Ttot_ = TtotCalc
+                                                            DENT_U = HeaderSize(NC_)
+                                                            TUBO_U = DENT_U
                                                             '###############################################################################################################################################
                                                             'DETERMINAZIONE DELLE QUOTE X SUL DISEGNO
 
@@ -687,6 +689,8 @@ Partial Public Class obbeVikDLL
                                                             CoperchioInf_ = MANIFOLD2
 
                                                             Ttot_ = TtotCalc
+                                                            DENT_U = HeaderSize(NC_)
+                                                            TUBO_U = DENT_U
                                                             '###############################################################################################################################################
                                                             'DETERMINAZIONE DELLE QUOTE X SUL DISEGNO
 
@@ -757,6 +761,23 @@ Handler:
         ' Esito is converted from Single to Integer, giving -1 when a layout passed and 0
         ' otherwise.
         CalcCOOL_DIM_Vallevan = Esito
+    End Function
+
+    ' Both headers of a water coil take the size that its circuit count gives, as the form's own
+    ' dimensioning sizes them: 3 circuits give 16 and 9 circuits give 28.
+    Private Function HeaderSize(ByVal Circuits As Integer) As String
+        Select Case Circuits
+            Case Is <= 3 : Return "16"
+            Case Is <= 8 : Return "22"
+            Case Is <= 14 : Return "28"
+            Case Is <= 21 : Return "35"
+            Case Is <= 30 : Return "42"
+            Case Is <= 50 : Return "54"
+            Case Is <= 75 : Return "67"
+            Case Is <= 110 : Return "76"
+            Case Is <= 200 : Return "108"
+            Case Else : Return "146"
+        End Select
     End Function
 
 

@@ -575,6 +575,8 @@ Partial Public Class obbeVikDLL
                                                 LtotBest = LtotEsterna
                                                 Ltot_best = Ltot_
                                                 Ttot_ = Lunmax
+                                                TiE = HeaderSize(NC_)
+                                                Tp = TiE
                                                 If ((NR_ - 1) * PassoRanghi < Val(Tp) + Val(TiE)) Then
                                                     X1_ = (Ttot_ - Val(Tp) - Val(TiE)) / 2 + Val(Tp) / 2
                                                 Else
@@ -642,6 +644,8 @@ Partial Public Class obbeVikDLL
                                                 CoperchioSup_ = CoperchioSuperioreSingolo
                                                 CoperchioInf_ = CoperchioInferioreSingolo
                                                 Ttot_ = Lunmax
+                                                TiE = HeaderSize(NC_)
+                                                Tp = TiE
                                                 If ((NR_ - 1) * PassoRanghi < Val(Tp) + Val(TiE)) Then
                                                     X1_ = (Ttot_ - Val(Tp) - Val(TiE)) / 2 + Val(Tp) / 2
                                                 Else

@@ -282,5 +282,24 @@ Public Class DimTests
             x1, y1, x2, y2, diaIn, diaOut, sigla, info, frame, frameThickness, tube, tubeThickness, fins, finThickness, price, lamin))
         Assert.Equal(CSng(1000 + 40 + 60 + 20), length)
         Assert.Equal(" L", lamin)
+        ' One circuit in one row 70 deep: both headers 16, side by side, 8 above each cover.
+        Assert.Equal({"16", "16"}, {diaIn, diaOut})
+        Assert.Equal({27.0F, 8.0F, 8.0F}, {x1, y1, y2})
+    End Sub
+
+    ' The library's heating-coil dimensioning for 20 kW at 0.5 m/s water: the headers take the
+    ' size of its 12 circuits, and the drawing positions follow from it.
+    <Fact>
+    Sub LibraryHeatingDimensioningSizesTheHeadersByCircuits()
+        Dim qa, va, dpa, tsa2, pt1, qw, vw, dpw, tw2, spacing, bends, hairpins, coverTop, coverBottom, length, depth, x1, y1, x2, y2, frameThickness, tubeThickness, finThickness, price As Single
+        Dim tubesPerRow, rows, circuits, height As Integer
+        Dim geom, diaIn, diaOut, sigla, info, frame, tube, fins, lamin As String
+        Assert.Equal(-1, New Global.obbeVik.obbeVikDLL().CalcHEAT_DIM_Vallevan(
+            0, "", "2522", "A", 2, 2.5, 0.1, False, 600, 1000, 0, 0, "Z", 0, 20, 10, 0, 3000, 70, 2, 0.5, 0, 50, 0,
+            qa, va, dpa, tsa2, pt1, qw, vw, dpw, tw2, geom, tubesPerRow, rows, spacing, circuits, bends, hairpins, coverTop, coverBottom, height, length, depth,
+            x1, y1, x2, y2, diaIn, diaOut, sigla, info, frame, frameThickness, tube, tubeThickness, fins, finThickness, price, lamin))
+        Assert.Equal({1, 12}, {rows, circuits})
+        Assert.Equal({"28", "28"}, {diaIn, diaOut})
+        Assert.Equal({21.0F, 14.0F, 14.0F}, {x1, y1, y2})
     End Sub
 End Class
